@@ -158,10 +158,6 @@ Partial Module COMMONMDL
         Dim endDate As String
     End Structure
 
-    Public Structure fromToDate
-        Dim startDay As String
-        Dim endDay As String
-    End Structure
 
 
     Public Structure syInfo

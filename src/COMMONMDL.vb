@@ -80,35 +80,8 @@ Partial Module COMMONMDL
             ByVal nPosition As Long, _
             ByVal wFlags As Long) As Long
 
-    ''' <summary>INIファイルの書込み</summary>
-    ''' <param name="lpAppName">Section名</param>
-    ''' <param name="lpKeyName">Key名</param>
-    ''' <param name="lpString">書き込み項目内容</param>
-    ''' <param name="lpFileName">対象ファイルPath</param>
-    ''' <remarks>API(WritePrivateProfileString)説明</remarks>
-    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" _
-            Alias "WritePrivateProfileStringA" _
-            (ByVal lpAppName As String, _
-            ByVal lpKeyName As String, _
-            ByVal lpString As String, _
-            ByVal lpFileName As String) As Integer
-
-    ''' <summary>INIファイルの読込み</summary>
-    ''' <param name="lpAppName">Section名</param>
-    ''' <param name="lpKeyName">Key名</param>
-    ''' <param name="lpDefValue">初期設定値</param>
-    ''' <param name="lpReturnedString">取得値格納先メモリ</param>
-    ''' <param name="nSize">lpReturnedStringの文字数</param>
-    ''' <param name="lpFileName">対象ファイルPath</param>
-    ''' <remarks>API(GetPrivateProfileString)説明</remarks>
-    Public Declare Function GetPrivateProfileString Lib "KERNEL32.DLL" _
-            Alias "GetPrivateProfileStringA" _
-            (ByVal lpAppName As String, _
-            ByVal lpKeyName As String, _
-            ByVal lpDefValue As String, _
-            ByVal lpReturnedString As String, _
-            ByVal nSize As Integer, _
-            ByVal lpFileName As String) As Integer
+    ' WritePrivateProfileString / GetPrivateProfileString (kernel32) come from the managed
+    ' replacement in stubs/ (PrivateProfile), which fills the returned buffer as the API does.
     ''' <summary>INIファイルの読込み</summary>
     ''' <param name="SecName">Section名</param>
     ''' <param name="KeyName">Key名</param>

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms.ListBox
 Imports AxFbrFreeControl
 
 Partial Public Class frmInpDen

@@ -2,7 +2,6 @@ Imports FBR.FbrReport
 Imports FBR.FbrReportMgr
 Imports System.Math
 Imports Microsoft.VisualBasic.FileIO
-Imports DAO = Microsoft.Office.Interop.DAO
 Partial Public Class frmNpUriage
     Inherits System.Windows.Forms.Form
 #Region "Format"

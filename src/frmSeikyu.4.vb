@@ -48,7 +48,7 @@ Partial Public Class frmSeikyu
                             itm.SubItems.Add(" ")
                         End If
                         ' Only the first character of the tax class name is shown.
-                        itm.SubItems.Add(Left(zeiName(FT10ArrayList.Item(i).uriZeiKub, False), 1))
+                        itm.SubItems.Add(Strings.Left(zeiName(FT10ArrayList.Item(i).uriZeiKub, False), 1))
                         ' Only the last row is highlighted.
                         If i = FT10ArrayList.Count - 1 Then
                             itm.BackColor = Color.AliceBlue
@@ -103,7 +103,7 @@ Partial Public Class frmSeikyu
                             .Items(i).SubItems.Add(" ")
                         End If
 
-                        .Items(i).SubItems.Add(Left(zeiName(FT10ArrayList.Item(i).uriZeiKub, False), 1))
+                        .Items(i).SubItems.Add(Strings.Left(zeiName(FT10ArrayList.Item(i).uriZeiKub, False), 1))
                     Next
                 End With
                 If FT10ArrayList.Count >= 5 Then

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports Interop
 Partial Public Class frmshMoto
     Inherits System.Windows.Forms.Form
 

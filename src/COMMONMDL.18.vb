@@ -1,0 +1,85 @@
+Option Strict Off
+Option Explicit On
+
+Partial Module COMMONMDL
+
+    '----------------------------------------------------------------------
+    '機能：年コンボボックスの設定
+    '引数：IN  setCmb   -> 年コンボボックス
+    '　　：IN  nowDate  -> 基準日（省略時は本日）
+    '　　：IN  blnSel   -> True:一覧が設定済みなら選択のみ行う
+    '　　：IN  blnNext  -> True:基準年の翌年まで一覧に含める
+    '戻値：年をコンボボックスへセット
+    '----------------------------------------------------------------------
+    Public Function setNen(ByVal setCmb As ComboBox, Optional ByVal nowDate As String = Nothing,
+                           Optional ByVal blnSel As Boolean = False, Optional ByVal blnNext As Boolean = False) As Boolean
+        Dim setYear(9) As String
+        Dim tIDAY() As String
+        Dim i As Integer
+        Try
+            If nowDate <> vbNullString Then
+                tIDAY = Split(cnvSeireki(nowDate), sMark)
+            Else
+                tIDAY = Split(Date.Today, sMark)
+            End If
+
+            If Not (blnSel And setCmb.Items.Contains(tIDAY(0))) Then
+                If Not yearStart(setYear) Then Return False
+                Dim years As New List(Of String)(setYear)
+                If Not years.Contains(tIDAY(0)) Then years.Add(tIDAY(0))
+                If blnNext And Not years.Contains(CStr(CInt(tIDAY(0)) + 1)) Then years.Add(CStr(CInt(tIDAY(0)) + 1))
+                years.Sort()
+                With setCmb
+                    .BeginUpdate()
+                    .Items.Clear()
+                    For i = 0 To years.Count - 1
+                        .Items.Add(years(i))
+                    Next
+                    .EndUpdate()
+                End With
+            End If
+            setCmb.SelectedIndex = setCmb.Items.IndexOf(tIDAY(0))
+
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
+    '----------------------------------------------------------------------
+    '機能：月コンボボックスの設定
+    '引数：IN  setCmb   -> 月コンボボックス
+    '　　：IN  nowDate  -> 基準日（省略時は本日）
+    '　　：IN  blnSel   -> True:一覧が設定済みなら選択のみ行う
+    '戻値：月をコンボボックスへセット
+    '----------------------------------------------------------------------
+    Public Function setMdate(ByVal setCmb As ComboBox, Optional ByVal nowDate As String = Nothing,
+                             Optional ByVal blnSel As Boolean = False) As Boolean
+        Dim tIDAY() As String
+        Dim i As Integer
+        Try
+            If nowDate <> vbNullString Then
+                tIDAY = Split(cnvSeireki(nowDate), sMark)
+            Else
+                tIDAY = Split(Date.Today, sMark)
+            End If
+
+            If Not (blnSel And setCmb.Items.Count = setMonth.Length) Then
+                With setCmb
+                    .BeginUpdate()
+                    .Items.Clear()
+                    For i = 0 To setMonth.Length - 1
+                        .Items.Add(setMonth(i))
+                    Next
+                    .EndUpdate()
+                End With
+            End If
+            setCmb.SelectedIndex = CInt(tIDAY(1)) - 1
+
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+
+End Module

@@ -1,0 +1,8 @@
+Option Strict Off
+Option Explicit On
+
+' PLACEHOLDER: to be written (see issues)
+Public Class frmshSyohin
+    Inherits System.Windows.Forms.Form
+
+End Class
