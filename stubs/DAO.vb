@@ -100,7 +100,7 @@ Namespace DAO
         End Property
 
         Friend Sub Begin()
-            If tr Is Nothing Then tr = cn.BeginTransaction()
+            If tr Is Nothing Then tr = cn.BeginTransaction(True)
         End Sub
 
         Friend Sub Finish(ByVal commit As Boolean)

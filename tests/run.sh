@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, then runs every test with NUnit's console runner under Mono.
+# Needs a display (DISPLAY, e.g. Xvfb) and, for the print tests, CUPS with the PDF printer (tests/printer.sh).
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build Artemis.Tests.vbproj -nologo -v q
+cd bin/Debug
+MONO_IOMAP=all LANG=ja_JP.UTF-8 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@"
