@@ -118,7 +118,7 @@ Partial Module COMMONMDL
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
+            If System.Runtime.InteropServices.Marshal.IsComObject(fso) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
             fso = Nothing
         End Try
     End Function
@@ -157,7 +157,7 @@ Partial Module COMMONMDL
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
+            If System.Runtime.InteropServices.Marshal.IsComObject(fso) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
             fso = Nothing
         End Try
     End Function
@@ -212,7 +212,7 @@ Partial Module COMMONMDL
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
+            If System.Runtime.InteropServices.Marshal.IsComObject(fso) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
             fso = Nothing
         End Try
     End Function
@@ -241,7 +241,7 @@ Partial Module COMMONMDL
         Catch ex As Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
+            If System.Runtime.InteropServices.Marshal.IsComObject(fso) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fso)
             fso = Nothing
         End Try
     End Function

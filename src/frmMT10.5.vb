@@ -285,7 +285,7 @@ Partial Public Class frmMT10
                     End With
 
                     ' This drops the .NET reference to Excel. The visible Excel window stays open.
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsApp)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(xlsApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlsApp)
                     xlsApp = Nothing
                     ' The collection clears leftover runtime wrappers from chained calls such as
                     ' .Worksheets and .Range, which would otherwise keep references to Excel.

@@ -1103,7 +1103,7 @@ Public Class frmMT30
                     End If
                     System.Windows.Forms.Cursor.Current = Cursors.Default  'カーソルを元に戻す
                 End With
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjBook)
+                If System.Runtime.InteropServices.Marshal.IsComObject(ObjBook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ObjBook)
                 ObjBook = Nothing  'オブジェクトを開放
                 System.GC.Collect()
             End If

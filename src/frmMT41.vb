@@ -1114,7 +1114,7 @@ Public Class frmMT41
                     End With      '"With-End With
 
                     'リリース処理
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApfff)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(xlApfff) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApfff)
                     ' ReleaseComObject drops this form's reference to Excel, so the Excel process
                     ' is not held by the application. The collection clears any remaining
                     ' wrappers.

@@ -181,7 +181,7 @@ Partial Public Class frmNpShiire
             Throw
         Finally
             ' Runs on success and failure; the Excel window stays open for the user.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(excel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
             excel = Nothing
             System.GC.Collect()
         End Try

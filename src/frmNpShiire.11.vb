@@ -158,7 +158,7 @@ Partial Public Class frmNpShiire
         Finally
 
             'ワークシートのクリーンアップ
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
             GC.Collect()
 

@@ -157,7 +157,7 @@ Partial Public Class frmNpShiire
 
         Finally
             ' This runs on both success and error, so the COM reference is always released.
-            Marshal.ReleaseComObject(appExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(appExcel) Then Marshal.ReleaseComObject(appExcel)
             appExcel = Nothing
             GC.Collect()
 

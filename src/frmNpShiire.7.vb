@@ -196,7 +196,7 @@ Partial Public Class frmNpShiire
             Throw
         Finally
             'EXCEL解放
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objXls) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
             objXls = Nothing
             ' Dropping the reference and forcing a collection lets the runtime release the Excel
             ' COM object now, rather than at some later collection.

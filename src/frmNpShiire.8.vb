@@ -193,7 +193,7 @@ Partial Public Class frmNpShiire
         Finally
             ' Runs on both success and error. Excel stays open because it was made visible, and
             ' only this reference is released.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             GC.Collect()
         End Try

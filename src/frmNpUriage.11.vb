@@ -168,7 +168,7 @@ Partial Public Class frmNpUriage
         Finally
             ' Release the COM reference so this process no longer holds the Excel instance, which
             ' stays open for the user.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(excel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excel)
             excel = Nothing
             GC.Collect()
         End Try

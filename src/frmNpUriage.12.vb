@@ -237,7 +237,7 @@ Partial Public Class frmNpUriage
             Throw
         Finally
             '後始末
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             GC.Collect() 'ガーベッジコレクションを実行
         End Try

@@ -259,7 +259,7 @@ Partial Public Class frmNpUriage
         Catch ex As Exception
             Throw
         Finally
-            ReleaseComObject(obj)
+            If IsComObject(obj) Then ReleaseComObject(obj)
             obj = Nothing
             GC.Collect()
         End Try

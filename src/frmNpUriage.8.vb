@@ -144,7 +144,7 @@ Partial Public Class frmNpUriage
             Throw
         Finally
             ' Only this process's reference is released; the visible Excel instance keeps running.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(XL)
+            If System.Runtime.InteropServices.Marshal.IsComObject(XL) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(XL)
             XL = Nothing
             GC.Collect()
         End Try

@@ -314,7 +314,7 @@ next_:
         Catch ex As Exception
             Throw
         Finally
-            Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
             GC.Collect()
         End Try

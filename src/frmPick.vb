@@ -530,7 +530,7 @@ Exit_Proc:
             Throw
         Finally
             'ガベージコレクション
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             GC.Collect()
         End Try

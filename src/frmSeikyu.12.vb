@@ -265,7 +265,7 @@ Partial Public Class frmSeikyu
             Throw
         Finally
             'オブジェクトを解放
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
             'GC
             GC.Collect()

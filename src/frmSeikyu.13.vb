@@ -93,7 +93,7 @@ Partial Public Class frmSeikyu
         Finally
             '後処理
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
             objApp = Nothing
             GC.Collect()
         End Try

@@ -106,7 +106,7 @@ Partial Public Class frmSeikyu
             Throw
         Finally
             '終了処理
-            Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             objExcel = Nothing
             ' Collect also frees COM wrappers made inside the With blocks.
             GC.Collect()

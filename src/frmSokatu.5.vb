@@ -252,7 +252,7 @@ Partial Public Class frmSokatu
             ' Releasing the reference does not close the visible Excel instance. The
             ' GC.Collect call lets wrappers left by the late-bound Range and Worksheet calls
             ' be finalized.
-            Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
             objApp = Nothing
             GC.Collect()
         End Try

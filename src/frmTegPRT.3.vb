@@ -349,7 +349,7 @@ Partial Public Class frmTegPRT
         Finally
             If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) Then
                 ' Drops this process's reference to the Excel application object.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(seihinExcel)
+                If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(seihinExcel)
             End If
             seihinExcel = Nothing
             ' Forces a collection so COM wrappers that are no longer referenced can be

@@ -124,7 +124,7 @@ Partial Public Class frmUriBunseki
             Throw
         Finally
             'WorkSheetの解放
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(exApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(exApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(exApp)
             exApp = Nothing
             ' This collects the Workbooks, Range and Cells wrappers that were never released one
             ' by one.

@@ -131,7 +131,7 @@ Partial Public Class frmUriBunseki
 
         Finally
             '23/11/21
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcelApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcelApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcelApp)
             objExcelApp = Nothing
 
             ' Runs on success and on error, so the Excel process is not left running.

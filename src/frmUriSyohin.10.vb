@@ -262,7 +262,7 @@ syExcel_Error:
         Finally
 
             'EXCELを開放する
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objXls) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
             ' Releasing this reference leaves the visible Excel instance to the user.
             objXls = Nothing
             ' The cell and range objects created above are never released one by one. Collecting

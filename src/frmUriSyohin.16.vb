@@ -194,7 +194,7 @@ Partial Public Class frmUriSyohin
         Finally
             ' This releases the COM reference so the Excel process is not held by this form.
             ' GC.Collect clears any remaining wrappers.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(MyXL)
+            If System.Runtime.InteropServices.Marshal.IsComObject(MyXL) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(MyXL)
             MyXL = Nothing
             GC.Collect()
         End Try

@@ -215,7 +215,7 @@ Partial Public Class frmUriSyohin
 
             ' Runs even after an exception, so the COM reference is released. A visible Excel
             ' stays open for the user.
-            Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)      ' 解放
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)      ' 解放
             objExcel = Nothing
             GC.Collect()
         End Try

@@ -212,7 +212,7 @@ Partial Public Class frmUriTanto
         Finally
 
             '解放
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(XlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(XlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(XlApp)
             XlApp = Nothing
 
             '最後に

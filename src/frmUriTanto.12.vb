@@ -184,7 +184,7 @@ Partial Public Class frmUriTanto
         Catch ex As System.Exception
             Throw
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(ToEx)
+            If System.Runtime.InteropServices.Marshal.IsComObject(ToEx) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ToEx)
             ToEx = Nothing
             System.GC.Collect()
         End Try

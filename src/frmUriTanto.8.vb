@@ -212,7 +212,7 @@ Partial Public Class frmUriTanto
             Throw
         Finally
             'キャッシュを解放する
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             ' Only this program's reference is released. Excel stays open for the user because it
             ' was made visible above.
             objExcel = Nothing

@@ -650,7 +650,7 @@ Public Class frmUrikake
         Finally
             ' Releasing the COM reference and collecting lets this process drop its hold on Excel.
             ' The workbook stays open for the user because Visible was set to True.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlApp = Nothing
             System.GC.Collect()
 
