@@ -358,9 +358,9 @@ Partial Module COMMONMDL
 			
 			If FETCHCLS.exeSQL(strSQL, Nothing, Nothing) = False Then
 				tbCheck = False
+			Else
+				tbCheck = True
 			End If
-			
-			tbCheck = True
 		Catch ex As Exception
 			Throw 
 		End Try

@@ -119,9 +119,57 @@ Namespace DAO
 
         Public Sub Execute(ByVal Query As String, Optional ByVal Options As Object = Nothing)
             If Jet.IsEmpty(Query) Then Return
+            Dim m = Regex.Match(Query.Trim().TrimEnd(";"c), "^alter\s+table\s+(\w+)\s+alter\s+column\s+(\w+)\s+(.+)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If m.Success Then
+                AlterColumn(m.Groups(1).Value, m.Groups(2).Value, m.Groups(3).Value.Trim())
+                Return
+            End If
             Using cmd = Command(Query)
                 cmd.ExecuteNonQuery()
             End Using
+        End Sub
+
+        ''' <summary>
+        ''' Jet's ALTER TABLE … ALTER COLUMN, which SQLite lacks: the table is rebuilt with the column's new
+        ''' type (its values cast to it), then its indexes are made again.
+        ''' </summary>
+        Private Sub AlterColumn(ByVal table As String, ByVal column As String, ByVal newType As String)
+            Dim ddl As String = Nothing
+            Dim indexes As New List(Of String)
+            Using cmd = Command("select type, sql from sqlite_master where tbl_name = @t and sql is not null")
+                cmd.Parameters.AddWithValue("@t", table)
+                Using rd = cmd.ExecuteReader()
+                    While rd.Read()
+                        If rd.GetString(0) = "table" Then ddl = rd.GetString(1) Else indexes.Add(rd.GetString(1))
+                    End While
+                End Using
+            End Using
+            If ddl Is Nothing Then Throw New InvalidOperationException("テーブルが見つかりません: " & table)
+            Dim colDef = "\b" & Regex.Escape(column) & "\s+\w+(\s*\(\s*\d+\s*\))?(\s+collate\s+nocase)?"
+            If Not Regex.IsMatch(ddl, colDef, RegexOptions.IgnoreCase) Then Throw New InvalidOperationException("フィールドが見つかりません: " & column)
+            Dim colType = If(Regex.IsMatch(newType, "^text\b", RegexOptions.IgnoreCase), newType & " collate nocase", newType)
+            Dim body = Regex.Replace(ddl.Substring(ddl.IndexOf("("c)), colDef, column & " " & colType, RegexOptions.IgnoreCase)
+            Dim cols As New List(Of String)
+            Using cmd = Command("pragma table_info(" & table & ")")
+                Using rd = cmd.ExecuteReader()
+                    While rd.Read()
+                        Dim nm = rd.GetString(1)
+                        cols.Add(If(String.Equals(nm, column, StringComparison.OrdinalIgnoreCase), "cast(" & nm & " as " & newType & ")", nm))
+                    End While
+                End Using
+            End Using
+            Dim work = table & "_jet_alter"
+            Dim steps As New List(Of String) From {
+                "create table " & work & body,
+                "insert into " & work & " select " & String.Join(",", cols) & " from " & table,
+                "drop table " & table,
+                "alter table " & work & " rename to " & table}
+            steps.AddRange(indexes)
+            For Each stmt In steps
+                Using cmd = Command(stmt)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
         End Sub
 
         ''' <summary>Runs a query (or reads a whole table) into a fully loaded recordset.</summary>
@@ -390,7 +438,7 @@ Namespace DAO
             s = Regex.Replace(s, "\bleft\s*\(", "jet_left(", RegexOptions.IgnoreCase)
             ' Jet compares and sorts text without regard to case
             If Regex.IsMatch(s, "^create\s+table\b", RegexOptions.IgnoreCase) Then
-                s = Regex.Replace(s, "\btext(\s*\(\s*\d+\s*\))?", "$0 collate nocase", RegexOptions.IgnoreCase)
+                s = Regex.Replace(s, "\btext\b(\s*\(\s*\d+\s*\))?", "$0 collate nocase", RegexOptions.IgnoreCase)
             End If
             ' Jet returns DISTINCT and GROUP BY results sorted
             If Not Regex.IsMatch(s, "\border\s+by\b", RegexOptions.IgnoreCase) Then
