@@ -15,9 +15,8 @@ Public Class frmImpConfirm
     ''' </summary>
     Private Sub toolstripUpd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolstripUpd.Click
         Try
-            ' Dispose closes the window and frees its controls; the close button ends it in
-            ' exactly the same way.
-            Me.Dispose()
+            ' frmImportFS30 imports only when the dialog ends with OK; the close button disposes it.
+            Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Catch ex As Exception
             errProc("frmImpConfirm-toolstripUpd_Click", ex.ToString)
@@ -28,7 +27,9 @@ Public Class frmImpConfirm
     ''' </summary>
     Private Sub toolstripEnd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolstripEnd.Click
         Try
-            Me.Dispose()
+            ' Close ends the modal dialog without OK; disposing it there would leave the main window
+            ' disabled under Mono.
+            Me.Close()
 
         Catch ex As Exception
             errProc("frmImportFS30-toolstripEnd_Click", ex.ToString)

@@ -204,7 +204,9 @@ Public Class frmsysEnv
     End Sub
     Private Sub menuEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Me.Dispose()
+            ' Close ends the modal dialog (FormClosing disposes it); disposing it here directly would
+            ' leave the main window disabled under Mono.
+            Me.Close()
         Catch ex As Exception
             errProc("frmsysEnv-menuEnd_Click", ex.ToString)
         End Try
@@ -733,8 +735,6 @@ Public Class frmsysEnv
         Dim setCnt As Integer
         Dim I As Integer
 
-        ' The query and the fetch run outside the Try, so their exceptions reach the caller
-        ' instead of turning into False.
         If opUri.Checked Then   '売掛
             SQLbuf = "select * from FS50 where FS50010 <= '2'"
         Else                    '買掛
@@ -743,12 +743,13 @@ Public Class frmsysEnv
         End If
         SQLbuf &= " and FS50260 <> " & "'" & "*" & "'"   '圧縮済みマーク
         SQLbuf &= " order by FS50040"
-        ' The result is split on ";" into a first and a second date. The part before the first
-        ' sMark in each is joined with the zero-padded FC00240K and FC00280Z.
-        dateBuf = FETCHCLS.fetchMeiStartEnd(SQLbuf)
-        dateDim = Split(dateBuf, ";")
         MinData = New String() {}
         Try
+            ' The result is split on ";" into a first and a second date. The part before the first
+            ' sMark in each is joined with the zero-padded FC00240K and FC00280Z. With no slips
+            ' the fetch throws and the list stays empty.
+            dateBuf = FETCHCLS.fetchMeiStartEnd(SQLbuf)
+            dateDim = Split(dateBuf, ";")
             MinData = Split(dateDim(0), sMark)
             minDate = MinData(0) & sMark
             minDate &= zeroAdd(FC00240K) & sMark
@@ -818,8 +819,6 @@ Public Class frmsysEnv
                     End With
                     AddHandler cmbDate.SelectedIndexChanged, AddressOf cmbDate_SelectedIndexChanged
                 End If
-            Else
-                errProc("frmsysEnv_cmbDateSet", "圧縮対象日付取得に失敗しました")
             End If
         Catch ex As Exception
             Throw
