@@ -242,7 +242,7 @@ Public Class frmImportTk
                 retStr &= "' ',"       '電話１
                 retStr &= "' ',"       '電話２
                 retStr &= "' ',"        'FAX
-                If IsNumeric(csvArray(i, cmbShime.SelectedIndex - 1)) Then
+                If cmbShime.Text <> "--" AndAlso IsNumeric(csvArray(i, cmbShime.SelectedIndex - 1)) Then
                     ' The customer closing day goes through shimeInt. The supplier branch stores
                     ' the value as read.
                     retStr &= "'" & shimeInt(csvArray(i, cmbShime.SelectedIndex - 1)) & "',"      '締日
@@ -300,7 +300,7 @@ Public Class frmImportTk
                 retStr &= "' ',"       '電話１
                 retStr &= "' ',"       '電話２
                 retStr &= "' ',"        'FAX
-                If IsNumeric(csvArray(i, cmbShime.SelectedIndex - 1)) Then
+                If cmbShime.Text <> "--" AndAlso IsNumeric(csvArray(i, cmbShime.SelectedIndex - 1)) Then
                     retStr &= "'" & csvArray(i, cmbShime.SelectedIndex - 1) & "',"      '締日
                 Else
                     retStr &= "' ',"       '締日
