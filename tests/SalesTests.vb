@@ -103,6 +103,45 @@ Public Class SalesTests
     End Function
 
     <Test>
+    Public Sub ExploreSeikyu()
+        Seed()
+        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 20).ToArray())
+            Dim f = Open(App.Forms.frmSeikyu)
+            f.cmbNen.Text = "2025" : f.cmbMonth.SelectedIndex = 10
+            Dump("days", f.cmbDay.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+            For Each day In {"末", "20"}
+                f.cmbDay.Text = day
+                For tb = 0 To 2
+                    f.seiPage.SelectedIndex = tb
+                    Tool(f, "検索").PerformClick()
+                    Ui.Pump(100)
+                    Dump(day & " tab" & tb, Rows({f.seiView, f.seikyu_header, f.nyuView}(tb)))
+                Next
+            Next
+            f.seiPage.SelectedIndex = 1
+            f.cmbDay.Text = "末"
+            Tool(f, "検索").PerformClick()
+            f.seikyu_header.Items(0).Selected = True
+            Click(f.seikyu_header)
+            Dump("meisai", Rows(f.seikyu_meisai))
+            Tool(f, "プレビュー").PerformClick()
+            Ui.Pump(200)
+            Dump("preview", {App.Forms.frmSeikyuPrint.請求AxFBRX.PreviewText})
+            App.Forms.frmSeikyuPrint.Close()
+            Tool(f, "エクセル").PerformClick()
+            Ui.Pump(200)
+            Dump("excel", {Newest("*.tsv")})
+            f.seiPage.SelectedIndex = 0
+            Tool(f, "検索").PerformClick()
+            Tool(f, "エクセル").PerformClick()
+            Ui.Pump(200)
+            Dump("excel", {Newest("*.tsv")})
+            Dump("dialogs", d.Shown)
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
     Public Sub Explore()
         Seed()
         Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 20).ToArray())
