@@ -191,12 +191,13 @@ Public Class frmSonekiBunki
             ' Both totals use the same range, built from the year and month chosen in the combo
             ' boxes.
             If fromToSet(selDate, sDate) = True Then
-                ' Rows with FS50010 = '1' are totalled as sales. BETWEEN includes both ends of the
-                ' range.
+                ' Rows with FS50010 = '1' are totalled as sales, leaving out tax rows and the slip
+                ' total rows (99). BETWEEN includes both ends of the range.
                 strSql = "select * from FS50"
                 strSql = strSql & " where FS50010 = '1'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
+                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
                         ' Only FS50020R = "1" adds the amount, and every other value subtracts it.
@@ -237,10 +238,11 @@ Public Class frmSonekiBunki
             If fromToSet(selDate, sDate) = True Then
                 strSql = "select * from FS50"
                 ' Rows with FS50010 = '3' are totalled as recorded variable costs, with the same
-                ' sign rule as sales.
+                ' sign rule and the same rows left out as sales.
                 strSql = strSql & " where FS50010 = '3'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
+                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
                         If arylst.Item(ll).FS50020R = "1" Then

@@ -57,17 +57,10 @@ Public Class SalesTests
 
     ''' <summary>A toolbar item (or drop-down item) of a form by the start of its text.</summary>
     Private Shared Function Tool(ByVal f As Form, ByVal name As String) As ToolStripItem
-        For Each ts In AllControls(f).OfType(Of ToolStrip)()
-            For Each it As ToolStripItem In ts.Items
-                If it.Text.StartsWith(name) Then Return it
-                If TypeOf it Is ToolStripDropDownItem Then
-                    For Each sub1 As ToolStripItem In DirectCast(it, ToolStripDropDownItem).DropDownItems
-                        If sub1.Text.StartsWith(name) Then Return sub1
-                    Next
-                End If
-            Next
-        Next
-        Throw New ArgumentException(name)
+        Dim items = AllControls(f).OfType(Of ToolStrip)().SelectMany(Function(ts) ts.Items.Cast(Of ToolStripItem)()).ToList()
+        items = items.SelectMany(Function(it) If(TypeOf it Is ToolStripDropDownItem AndAlso DirectCast(it, ToolStripDropDownItem).DropDownItems.Count > 0,
+                                                  DirectCast(it, ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem)(), {it})).ToList()
+        Return items.First(Function(it) it.Text.StartsWith(name))
     End Function
 
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
@@ -93,6 +86,7 @@ Public Class SalesTests
     End Function
 
     Private Shared Sub Dump(ByVal title As String, ByVal lines As IEnumerable(Of String))
+        IO.File.AppendAllText("/tmp/s/dump.txt", "=== " & title & vbLf & String.Join(vbLf, lines) & vbLf)
         TestContext.Progress.WriteLine("=== " & title & vbLf & String.Join(vbLf, lines))
     End Sub
 
@@ -101,6 +95,111 @@ Public Class SalesTests
         If fs.Length = 0 Then Return "(none)"
         Return fs.Last() & vbLf & IO.File.ReadAllText(fs.Last())
     End Function
+
+    Private Shared Sub DumpForm(ByVal f As Form)
+        For Each lv In AllControls(f).OfType(Of ListView)()
+            Dump(f.Name & "." & lv.Name, Rows(lv))
+        Next
+        Dump(f.Name & " texts", AllControls(f).OfType(Of TextBox)().Where(Function(t) t.Text <> "").Select(Function(t) t.Name & "=" & t.Text))
+    End Sub
+
+    ''' <summary>Text of the PDF the printer writes next (cups-pdf), waited for.</summary>
+    Private Shared Function NextPdf(ByVal before As String(), ByVal marker As String) As String
+        For n = 1 To 150
+            For Each f In Pdfs().Except(before)
+                Threading.Thread.Sleep(200)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & f & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim t = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                If t.Contains(marker) Then Return t
+            Next
+            Ui.Pump(100)
+        Next
+        Return "(no pdf)"
+    End Function
+
+    Private Shared Function Pdfs() As String()
+        Dim dirs = {"/var/spool/cups-pdf/ANONYMOUS", IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")}.Where(Function(x) IO.Directory.Exists(x)).ToArray()
+        Return dirs.SelectMany(Function(x) IO.Directory.GetFiles(x, "*.pdf")).ToArray()
+    End Function
+
+    <Test>
+    Public Sub ExplorePrints()
+        Seed()
+        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 40).ToArray())
+            Dim u = Open(App.Forms.frmUriSyohin)
+            u.cmbNen.Text = "2025" : u.cmbMonth.SelectedIndex = 10
+            Tool(u, "検索").PerformClick()
+            u.chkBun.Checked = True
+            Dim b = Pdfs()
+            Tool(u, "印刷").PerformClick()
+            Dump("syohin pdf", {NextPdf(b, "商品売上管理表")})
+            For tb = 1 To 2
+                u.uriSyPage.SelectedIndex = tb
+                Click(u.uriSyPage)
+                Tool(u, "検索").PerformClick()
+                DumpForm(u)
+            Next
+            u.Close()
+            Dim t = Open(App.Forms.frmUriTanto)
+            t.cmbNen.Text = "2025" : t.cmbMonth.SelectedIndex = 10
+            Tool(t, "検索").PerformClick()
+            b = Pdfs()
+            Tool(t, "印刷").PerformClick()
+            Dump("tanto pdf", {NextPdf(b, "担当者売上管理表")})
+            For tb = 1 To 2
+                t.tanPage.SelectedIndex = tb
+                Click(t.tanPage)
+                Tool(t, "検索").PerformClick()
+                DumpForm(t)
+            Next
+            t.Close()
+            Dim bn = Open(App.Forms.frmUriBunseki)
+            bn.cmbNen.Text = "2025" : bn.cmbMonth.SelectedIndex = 10
+            bn.uriBunPage.SelectedIndex = 1
+            Click(bn.uriBunPage)
+            Tool(bn, "検索").PerformClick()
+            DumpForm(bn)
+            b = Pdfs()
+            Tool(bn, "印刷").PerformClick()
+            Dump("bunseki pdf", {NextPdf(b, "得意先順位表")})
+            bn.Close()
+            Dim sb = Open(App.Forms.frmSonekiBunki)
+            sb.cmbNen.Text = "2025" : sb.cmbMonth.SelectedIndex = 10
+            Tool(sb, "検索").PerformClick()
+            sb.txt固定費入力.Text = "5000"
+            Tool(sb, "計算").PerformClick()
+            DumpForm(sb)
+            sb.Close()
+            Dump("dialogs", d.Shown)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ExploreOthers()
+        Seed()
+        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 40).ToArray())
+            For Each f As Form In {App.Forms.frmSokatu, App.Forms.frmUriSyohin, App.Forms.frmUriTanto, App.Forms.frmUriBunseki, App.Forms.frmSonekiBunki}
+                Open(f)
+                Dim nen = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Name = "cmbNen")
+                Dim mon = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Name = "cmbMonth")
+                nen.Text = "2025" : mon.SelectedIndex = 10
+                If TypeOf f Is frmSonekiBunki Then AllControls(f).First(Function(c) c.Name = "txt固定費入力").Text = "5000"
+                Tool(f, "検索").PerformClick()
+                Ui.Pump(100)
+                If TypeOf f Is frmSonekiBunki Then Tool(f, "計算").PerformClick()
+                DumpForm(f)
+                Try
+                    Tool(f, "エクセル").PerformClick()
+                    Ui.Pump(200)
+                    Dump("excel", {Newest("*.tsv")})
+                Catch ex As InvalidOperationException
+                End Try
+                Dump("dialogs", d.Shown)
+                f.Close()
+            Next
+        End Using
+    End Sub
 
     <Test>
     Public Sub ExploreSeikyu()
