@@ -85,25 +85,19 @@ Public Class SalesTests
         Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
     End Function
 
-    Private Shared Sub Dump(ByVal title As String, ByVal lines As IEnumerable(Of String))
-        IO.File.AppendAllText("/tmp/s/dump.txt", "=== " & title & vbLf & String.Join(vbLf, lines) & vbLf)
-        TestContext.Progress.WriteLine("=== " & title & vbLf & String.Join(vbLf, lines))
-    End Sub
-
+    ''' <summary>The newest file of the output folder matching the pattern, as text.</summary>
     Private Shared Function Newest(ByVal pattern As String) As String
         Dim fs = IO.Directory.GetFiles(OutputFolder.Folder, pattern).OrderBy(Function(x) IO.File.GetLastWriteTimeUtc(x)).ToArray()
-        If fs.Length = 0 Then Return "(none)"
-        Return fs.Last() & vbLf & IO.File.ReadAllText(fs.Last())
+        If fs.Length = 0 Then Return ""
+        Return IO.File.ReadAllText(fs.Last())
     End Function
 
-    Private Shared Sub DumpForm(ByVal f As Form)
-        For Each lv In AllControls(f).OfType(Of ListView)()
-            Dump(f.Name & "." & lv.Name, Rows(lv))
-        Next
-        Dump(f.Name & " texts", AllControls(f).OfType(Of TextBox)().Where(Function(t) t.Text <> "").Select(Function(t) t.Name & "=" & t.Text))
-    End Sub
+    Private Shared Function Pdfs() As String()
+        Dim dirs = {"/var/spool/cups-pdf/ANONYMOUS", IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")}.Where(Function(x) IO.Directory.Exists(x)).ToArray()
+        Return dirs.SelectMany(Function(x) IO.Directory.GetFiles(x, "*.pdf")).ToArray()
+    End Function
 
-    ''' <summary>Text of the PDF the printer writes next (cups-pdf), waited for.</summary>
+    ''' <summary>The text of the first PDF written since 'before' that holds the marker (cups-pdf is shared, so others may print too).</summary>
     Private Shared Function NextPdf(ByVal before As String(), ByVal marker As String) As String
         For n = 1 To 150
             For Each f In Pdfs().Except(before)
@@ -115,183 +109,276 @@ Public Class SalesTests
             Next
             Ui.Pump(100)
         Next
-        Return "(no pdf)"
+        Return ""
     End Function
 
-    Private Shared Function Pdfs() As String()
-        Dim dirs = {"/var/spool/cups-pdf/ANONYMOUS", IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")}.Where(Function(x) IO.Directory.Exists(x)).ToArray()
-        Return dirs.SelectMany(Function(x) IO.Directory.GetFiles(x, "*.pdf")).ToArray()
+    Private Shared Function YesToAll() As Dialogs
+        Return New Dialogs(Enumerable.Repeat(DialogResult.Yes, 20).ToArray())
     End Function
 
-    <Test>
-    Public Sub ExplorePrints()
-        Seed()
-        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 40).ToArray())
-            Dim u = Open(App.Forms.frmUriSyohin)
-            u.cmbNen.Text = "2025" : u.cmbMonth.SelectedIndex = 10
-            Tool(u, "検索").PerformClick()
-            u.chkBun.Checked = True
-            Dim b = Pdfs()
-            Tool(u, "印刷").PerformClick()
-            Dump("syohin pdf", {NextPdf(b, "商品売上管理表")})
-            For tb = 1 To 2
-                u.uriSyPage.SelectedIndex = tb
-                Click(u.uriSyPage)
-                Tool(u, "検索").PerformClick()
-                DumpForm(u)
-            Next
-            u.Close()
-            Dim t = Open(App.Forms.frmUriTanto)
-            t.cmbNen.Text = "2025" : t.cmbMonth.SelectedIndex = 10
-            Tool(t, "検索").PerformClick()
-            b = Pdfs()
-            Tool(t, "印刷").PerformClick()
-            Dump("tanto pdf", {NextPdf(b, "担当者売上管理表")})
-            For tb = 1 To 2
-                t.tanPage.SelectedIndex = tb
-                Click(t.tanPage)
-                Tool(t, "検索").PerformClick()
-                DumpForm(t)
-            Next
-            t.Close()
-            Dim bn = Open(App.Forms.frmUriBunseki)
-            bn.cmbNen.Text = "2025" : bn.cmbMonth.SelectedIndex = 10
-            bn.uriBunPage.SelectedIndex = 1
-            Click(bn.uriBunPage)
-            Tool(bn, "検索").PerformClick()
-            DumpForm(bn)
-            b = Pdfs()
-            Tool(bn, "印刷").PerformClick()
-            Dump("bunseki pdf", {NextPdf(b, "得意先順位表")})
-            bn.Close()
-            Dim sb = Open(App.Forms.frmSonekiBunki)
-            sb.cmbNen.Text = "2025" : sb.cmbMonth.SelectedIndex = 10
-            Tool(sb, "検索").PerformClick()
-            sb.txt固定費入力.Text = "5000"
-            Tool(sb, "計算").PerformClick()
-            DumpForm(sb)
-            sb.Close()
-            Dump("dialogs", d.Shown)
-        End Using
+    Private Shared Sub SetMonth(ByVal f As Form, ByVal m As Integer)
+        Dim cmb = AllControls(f).OfType(Of ComboBox)()
+        cmb.First(Function(c) c.Name = "cmbNen").Text = "2025"
+        cmb.First(Function(c) c.Name = "cmbMonth").SelectedIndex = m - 1
     End Sub
 
-    <Test>
-    Public Sub ExploreOthers()
-        Seed()
-        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 40).ToArray())
-            For Each f As Form In {App.Forms.frmSokatu, App.Forms.frmUriSyohin, App.Forms.frmUriTanto, App.Forms.frmUriBunseki, App.Forms.frmSonekiBunki}
-                Open(f)
-                Dim nen = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Name = "cmbNen")
-                Dim mon = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Name = "cmbMonth")
-                nen.Text = "2025" : mon.SelectedIndex = 10
-                If TypeOf f Is frmSonekiBunki Then AllControls(f).First(Function(c) c.Name = "txt固定費入力").Text = "5000"
-                Tool(f, "検索").PerformClick()
-                Ui.Pump(100)
-                If TypeOf f Is frmSonekiBunki Then Tool(f, "計算").PerformClick()
-                DumpForm(f)
-                Try
-                    Tool(f, "エクセル").PerformClick()
-                    Ui.Pump(200)
-                    Dump("excel", {Newest("*.tsv")})
-                Catch ex As InvalidOperationException
-                End Try
-                Dump("dialogs", d.Shown)
-                f.Close()
-            Next
-        End Using
-    End Sub
+    ' ---- 売掛管理表 ----
 
     <Test>
-    Public Sub ExploreSeikyu()
+    Public Sub Urikake_ListsEachCustomersMonth_PreviewsAndExports()
         Seed()
-        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 20).ToArray())
-            Dim f = Open(App.Forms.frmSeikyu)
-            f.cmbNen.Text = "2025" : f.cmbMonth.SelectedIndex = 10
-            Dump("days", f.cmbDay.Items.Cast(Of Object).Select(Function(x) CStr(x)))
-            For Each day In {"末", "20"}
-                f.cmbDay.Text = day
-                For tb = 0 To 2
-                    f.seiPage.SelectedIndex = tb
-                    Tool(f, "検索").PerformClick()
-                    Ui.Pump(100)
-                    Dump(day & " tab" & tb, Rows({f.seiView, f.seikyu_header, f.nyuView}(tb)))
-                Next
-            Next
-            f.seiPage.SelectedIndex = 1
-            f.cmbDay.Text = "末"
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmUrikake)
+            SetMonth(f, 11)
             Tool(f, "検索").PerformClick()
-            f.seikyu_header.Items(0).Selected = True
-            Click(f.seikyu_header)
-            Dump("meisai", Rows(f.seikyu_meisai))
+            ' 前月残 = 期首残 10,000 + 10月売上 10,000 + 税 800; 当月残 = 前月残 - 入金 + 売上 + 税
+            Assert.That(Rows(f.uriView), [Is].EqualTo({
+                "C001|青山商店|20,800|10,000|10,800|15,000|1,200|27,000|翌月末|請",
+                "C002|緑川商事|3,240|3,240|0|2,000|160|2,160|当月20|伝",
+                "|◆◇　合計　◇◆|24,040|13,240|10,800|17,000|1,360|29,160| |"}))
             Tool(f, "プレビュー").PerformClick()
-            Ui.Pump(200)
-            Dump("preview", {App.Forms.frmSeikyuPrint.請求AxFBRX.PreviewText})
-            App.Forms.frmSeikyuPrint.Close()
+            Ui.Pump(100)
+            Assert.That(App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText, Does.Contain("コード=C001" & vbTab & "得意先名=青山商店" & vbTab & "前月繰越額=20,800" & vbTab & "入金額=10,000"))
+            App.Forms.frmkanriPrint.Close()
             Tool(f, "エクセル").PerformClick()
-            Ui.Pump(200)
-            Dump("excel", {Newest("*.tsv")})
-            f.seiPage.SelectedIndex = 0
-            Tool(f, "検索").PerformClick()
-            Tool(f, "エクセル").PerformClick()
-            Ui.Pump(200)
-            Dump("excel", {Newest("*.tsv")})
-            Dump("dialogs", d.Shown)
+            Assert.That(Newest("Sheet1_*.tsv"), Does.Contain("C002" & vbTab & "緑川商事" & vbTab & "3,240" & vbTab & "3,240" & vbTab & "0" & vbTab & "2,000" & vbTab & "160" & vbTab & "2,160"))
             f.Close()
         End Using
     End Sub
 
+    ' ---- 得意先元帳 ----
+
     <Test>
-    Public Sub Explore()
+    Public Sub Ledger_ListsTheCustomersLinesWithBalance_PreviewsAndExports()
         Seed()
-        Using d As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 20).ToArray())
+        Using d = YesToAll()
             Dim f = Open(App.Forms.frmtkMoto)
-            f.cmbNen.Text = "2025" : f.cmbMonth.SelectedIndex = 9
+            SetMonth(f, 11)
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.uri_header)(0), [Is].EqualTo("C001|青山商店|20,800|10,000|10,800|15,000|1,200|27,000|翌月末|請"))
+            f.uri_header.Items(0).Selected = True
+            Click(f.uri_header)
+            Assert.That(Rows(f.uri_meisai), [Is].EqualTo({
+                "|||【前月繰越】|||||||20,800",
+                "2025/11/10|2|売上|みかん|20|個|500.00|10,000|外||30,800",
+                "||売上|りんご|5|個|1000.00|5,000|外||35,800",
+                "2025/11/15|1|現金　|  ||||||10,000|25,800",
+                "|||請求形式;8%(課税対象15,000)||||1,200|||27,000"}))
+            Tool(f, "プレビュー").PerformClick()
+            Ui.Pump(100)
+            Dim pv = App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText
+            Assert.That(pv, Does.Contain("得意先名: (C001         ) 青山商店"))
+            Assert.That(pv, Does.Contain("伝票日付=2025/11/15" & vbTab & "伝票番号=1" & vbTab & "取引=現金　" & vbTab & "商品名=  " & vbTab & "入出金=     10,000" & vbTab & "差引金額=     25,800"))
+            App.Forms.frmkanriPrint.Close()
+            Tool(f, "エクセル").PerformClick()
+            Assert.That(Newest("青山商店_*.tsv"), Does.Contain("2025/11/10" & vbTab & "2" & vbTab & "1" & vbTab & "売上" & vbTab & "A002" & vbTab & "みかん"))
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>Over a period (期間指定) each month ends with its own tax line (FS50Edit), which the balance takes in.</summary>
+    <Test>
+    Public Sub Ledger_OverAPeriod_AddsEachMonthsTaxLine()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmtkMoto)
+            SetMonth(f, 10)
             f.chkKikan.Checked = True
             f.cmbtoNen.Text = "2025" : f.cmbtoMonth.SelectedIndex = 10
             Tool(f, "検索").PerformClick()
-            Ui.Pump(100)
-            Dump("header", Rows(f.uri_header))
             f.uri_header.Items(0).Selected = True
             Click(f.uri_header)
-            Dump("meisai", Rows(f.uri_meisai))
-            Tool(f, "プレビュー").PerformClick()
-            Ui.Pump(200)
-            Dump("preview", {App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText})
-            Dump("dialogs", d.Shown)
-            Dump("out", IO.Directory.GetFiles(OutputFolder.Folder))
-            App.Forms.frmkanriPrint.Close()
-            Tool(f, "エクセル").PerformClick()
-            Ui.Pump(200)
-            Dump("excel", {Newest("*.tsv")})
+            Assert.That(Rows(f.uri_meisai).Select(Function(r) r.Split("|"c)(3) & "|" & r.Split("|"c)(7) & "|" & r.Split("|"c).Last()), [Is].EqualTo({
+                "【前月繰越】||10,000", "りんご|10,000|20,000", "請求形式;8%|800|20,800",
+                "みかん|10,000|30,800", "りんご|5,000|35,800", "  ||25,800", "請求形式;8%|1,200|27,000"}))
             f.Close()
+        End Using
+    End Sub
 
-            Dim u = Open(App.Forms.frmUrikake)
-            u.cmbNen.Text = "2025" : u.cmbMonth.SelectedIndex = 10
-            Tool(u, "検索").PerformClick()
-            Ui.Pump(100)
-            For Each lv In AllControls(u).OfType(Of ListView)()
-                Dump("urikake " & lv.Name, Rows(lv))
-            Next
-            Tool(u, "プレビュー").PerformClick()
-            Ui.Pump(200)
-            Dump("preview", {App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText})
-            App.Forms.frmkanriPrint.Close()
-            Tool(u, "エクセル").PerformClick()
-            Ui.Pump(200)
-            Dump("excel", {Newest("*.tsv")})
-            u.Close()
-            Dump("dialogs", d.Shown)
-            f = Open(App.Forms.frmtkMoto)
-            f.cmbNen.Text = "2025" : f.cmbMonth.SelectedIndex = 10
+    <Test>
+    Public Sub Ledger_DoubleClickOnALine_OpensTheSlip()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmtkMoto)
+            SetMonth(f, 11)
             Tool(f, "検索").PerformClick()
-            f.uri_header.Items(0).Selected = True
+            f.uri_header.Items(1).Selected = True
             Click(f.uri_header)
             f.uri_meisai.Items(1).Selected = True
             GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.uri_meisai, {EventArgs.Empty})
             Ui.Pump(200)
-            Dump("inpden", {App.Forms.frmInpDen.Visible & " " & App.Forms.frmInpDen.txtDenNo.Text & " " & App.Forms.frmInpDen.txtTrCode.Text})
-            App.Forms.frmInpDen.Close()
+            Dim den = App.Forms.frmInpDen
+            Assert.That(den.Visible, [Is].True)
+            Assert.That({den.txtDenNo.Text, den.txtTrCode.Text}, [Is].EqualTo({"4", "C002"}))
+            den.Close()
+            f.Close()
         End Using
+    End Sub
+
+    ' ---- 総括表 ----
+
+    <Test>
+    Public Sub Sokatu_SalesAndGrossAgainstTargets_Exports()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmSokatu)
+            SetMonth(f, 11)
+            Tool(f, "検索").PerformClick()
+            ' 期首4月から11月まで8ケ月: 目標 2人 x 100,000 x 8, 実績 10月 13,000 + 11月 17,000
+            Assert.That(Rows(f.soView)(7), [Is].EqualTo("2025/11|200,000|60,000|2025/11|17,000|9,200|-183,000|8.50%|-50,800|15.33%"))
+            Assert.That({f.txt売上目標.Text, f.txt売上.Text, f.txt粗利.Text, f.txt売上達成.Text, f.txt予想売上.Text},
+                        [Is].EqualTo({"1,600,000", "30,000", "14,400", "1.88%", "45,000"}))
+            Tool(f, "エクセル").PerformClick()
+            Dim xl = Newest("Sheet1_*.tsv")
+            Assert.That(xl, Does.Contain("実績" & vbTab & "200000" & vbTab & "200000").Or.Contain("目標" & vbTab & "200000"))
+            Assert.That(xl, Does.Contain(vbTab & "30,000" & vbTab).And.Contain(vbTab & "1.88%"))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 請求書 ----
+
+    ''' <summary>The closing day picks the customers and their period: 末 is the calendar month, 20 runs 10/21 to 11/20.</summary>
+    <Test>
+    Public Sub Seikyu_InvoicesPerClosingDay_PreviewsTheInvoice()
+        Seed()
+        TestDb.Exec("insert into FT10 values('C004','001','1','1','000','白石商店','ｼﾗｲｼ',' ',' ',' ',' ',' ',' ','31','131','2',0)")
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmSeikyu)
+            SetMonth(f, 11)
+            f.cmbDay.Text = "20"
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.seiView)(0), [Is].EqualTo("C002|緑川商事|0|3,240|-3,240|5,000|400|2,160|当月20|伝"))
+            f.cmbDay.Text = "末"
+            f.seiPage.SelectedIndex = 1
+            Tool(f, "検索").PerformClick()
+            ' C004 (no balance, no slips) is left out
+            Assert.That(Rows(f.seikyu_header), [Is].EqualTo({"C001|青山商店|20,800|10,000|10,800|15,000|1,200|27,000|翌月末|請"}))
+            Tool(f, "プレビュー").PerformClick()
+            Ui.Pump(100)
+            Dim pv = App.Forms.frmSeikyuPrint.請求AxFBRX.PreviewText
+            Assert.That(pv, Does.Contain("前回請求額: 20800" & vbCrLf & "ご入金額: 10000" & vbCrLf & "繰越額: 10800" & vbCrLf & "御買上額: 15000" & vbCrLf & "消費税額: 1200"))
+            Assert.That(pv, Does.Contain("今回請求額: 27000"))
+            App.Forms.frmSeikyuPrint.Close()
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>入金予定表: 入金予定日順 puts the customers in the order of their payment dates.</summary>
+    <Test>
+    Public Sub Seikyu_ReceiptSchedule_SortsByPaymentDate()
+        Seed()
+        TestDb.Exec("insert into FT10 values('C003','002','1','1','000','赤坂商会','ｱｶｻｶ',' ',' ',' ',' ',' ',' ','31','015','2',5000)")
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmSeikyu)
+            SetMonth(f, 11)
+            f.cmbDay.Text = "末"
+            f.seiPage.SelectedIndex = 2
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.nyuView).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(7)), [Is].EqualTo({"C001|2025/12/31", "C003|2025/11/15", "|"}))
+            Click(f.chkSort) ' 入金予定日順に並び替え (the click checks it)
+            Assert.That(Rows(f.nyuView).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(7)), [Is].EqualTo({"C003|2025/11/15", "C001|2025/12/31", "|"}))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 商品売上管理表 ----
+
+    <Test>
+    Public Sub UriSyohin_SalesPerProduct_PrintsWithTheCategorySheet()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmUriSyohin)
+            SetMonth(f, 11)
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.syView), [Is].EqualTo({
+                "A001|りんご|5|5,000|2,000|18|18,000|7,200",
+                "A002|みかん|24|12,000|7,200|24|12,000|7,200",
+                "|(01 食品)||17,000|9,200||30,000|14,400",
+                "|◆◇　合計　◇◆||17,000|9,200||30,000|14,400"}))
+            f.chkBun.Checked = True
+            Dim before = Pdfs()
+            Tool(f, "印刷").PerformClick()
+            Dim pdf = NextPdf(before, "商品売上管理表")
+            Assert.That(pdf, Does.Contain("24       12,000         7,200   60.00    24       12,000"))
+            Assert.That(pdf, Does.Contain("分類別売上管理表"))
+            Assert.That(pdf, Does.Match("01 +食品 +17,000 +9,200 +54.12"))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 担当者売上管理表 ----
+
+    <Test>
+    Public Sub UriTanto_StaffSalesAgainstTargets_Exports()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmUriTanto)
+            SetMonth(f, 11)
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.tanView).Take(2), [Is].EqualTo({
+                "001|山田|当月|15,000|8,000|53.33|100,000|30,000|30.00|-85,000|-22,000",
+                "||累計|25,000|12,000|48.00|800,000|240,000|30.00|-775,000|-228,000"}))
+            Tool(f, "エクセル").PerformClick()
+            Assert.That(Newest("Sheet1_*.tsv"), Does.Contain("山田").And.Contain("15,000").And.Contain("800,000"))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 売上分析表 ----
+
+    <Test>
+    Public Sub UriBunseki_RanksCustomersBySales()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmUriBunseki)
+            SetMonth(f, 11)
+            f.uriBunPage.SelectedIndex = 1
+            Click(f.uriBunPage)
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.jyuniView), [Is].EqualTo({
+                "1|青山商店|25,000|12,000|48.00%|83.33%|83.33%",
+                "2|緑川商事|5,000|2,400|48.00%|16.67%|16.67%",
+                "|(順位内)|30,000|14,400|48.00%|100.00%|100.00%",
+                "|◆◇　合計　◇◆|30,000|14,400|48.00%||"}))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 損益分岐点計算 ----
+
+    <Test>
+    Public Sub SonekiBunki_BreakEvenFromTheMonthsSalesAndCosts()
+        Seed()
+        ' 11月の仕入 8,500 (明細行と合計行99)
+        TestDb.Exec("insert into FS50 values('3','1','2025/11/02','2025/11/02',1,1,'S001','000','000','000',' ','A001','01','りんご',' ','個','1',17,500,8500,0,0,' ','  ','31','0','2025/11/02')")
+        TestDb.Exec("insert into FS50 values('3','1','2025/11/02','2025/11/02',1,99,'S001','000','000','000','000',' ','合計',' ',' ','0',' ',0,0,8500,0,8500,' ',' ',' ','0','2025/11/02')")
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmSonekiBunki)
+            SetMonth(f, 11)
+            Tool(f, "検索").PerformClick()
+            ' 売上は税行と伝票合計行(99)を除く
+            Assert.That({f.txt売上高.Text, f.txt変動費計算.Text}, [Is].EqualTo({"17,000", "8,500"}))
+            f.txt固定費入力.Text = "5000"
+            Tool(f, "計算").PerformClick()
+            Assert.That({f.txt限界利益.Text, f.txt限界利益率.Text, f.txt損益分岐点売上高.Text, f.txt経常利益.Text},
+                        [Is].EqualTo({"8,500", "50.00%", "10,000", "3,500"}))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 締日の期間 ----
+
+    ''' <summary>The closing period of a closing day: 末 is the whole month (February by the leap year), a day runs from the day after last month's.</summary>
+    <Test>
+    Public Sub ClosingPeriods_MonthEndAndDay()
+        Dim p As New fromToDate
+        fromToShime("2024/02/" & shimeInt("末"), p)
+        Assert.That({p.startDay, p.endDay}, [Is].EqualTo({"2024/02/01", "2024/02/29"}))
+        fromToShime("2025/02/31", p)
+        Assert.That({p.startDay, p.endDay}, [Is].EqualTo({"2025/02/01", "2025/02/28"}))
+        fromToShime("2025/11/20", p)
+        Assert.That({p.startDay, p.endDay}, [Is].EqualTo({"2025/10/21", "2025/11/20"}))
     End Sub
 
 End Class
