@@ -21,6 +21,19 @@ Public Class StartTests
             Assert.That(main.MdiChildren.Select(Function(f) f.GetType().Name), Does.Contain("frmProperty"))
             Assert.That(dlg.Shown, [Is].Empty)
         End Using
+        App.Forms.MellaVex = Nothing
+    End Sub
+
+    <Test>
+    Public Sub FirstStartWithoutSettingsOpensTheDatabaseCreationForm()
+        If File.Exists(TestDb.IniPath) Then File.Delete(TestDb.IniPath)
+        Dim main = App.Forms.MellaVex
+        main.Show()
+        Ui.Pump(300)
+        Assert.That(main.MdiChildren.Select(Function(f) f.GetType().Name), Does.Contain("frmMDBCr"))
+        Assert.That(main.MenuStrip.Items(1).Enabled, [Is].False, "no settings: the job menus stay disabled")
+        Assert.That(main.MenuStrip.Items(8).Enabled, [Is].True)
+        App.Forms.MellaVex = Nothing
     End Sub
 
 End Class

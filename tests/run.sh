@@ -5,4 +5,8 @@ set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Artemis.Tests.vbproj -nologo -v q
 cd bin/Debug
-MONO_IOMAP=all LANG=ja_JP.UTF-8 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@"
+rc=0
+MONO_IOMAP=all LANG=ja_JP.UTF-8 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
+# the plain closing line: N passed, N failed
+sed -n 's/^ *Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' console.log | tail -1
+exit $rc
