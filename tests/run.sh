@@ -9,4 +9,6 @@ rc=0
 MONO_IOMAP=all LANG=ja_JP.UTF-8 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
 # the plain closing line: N passed, N failed
 sed -n 's/^ *Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' console.log | tail -1
+# a run cut short (the program's End inside a test) prints no summary: that is a failure
+grep -q "Test Count:" console.log || { echo "test run ended early"; exit 1; }
 exit $rc
