@@ -265,7 +265,7 @@ Partial Public Class frmSeikyu
             ts1.Text = "検索"
             ' The icons are loaded from the icons folder under the application path. If a file is
             ' missing, an error is raised, and the items after it are neither added nor wired.
-            ts1.Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\page_find.gif")
+            ts1.Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/page_find.gif")
             ts1 = Nothing
 
             toolStripName.Items.Add(toolStripItemSearch)
@@ -275,7 +275,7 @@ Partial Public Class frmSeikyu
 
             Dim ts2 As ToolStripDropDownButton = toolStripDropDownPrint
             ts2.Text = "印刷"
-            ts2.Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_print.gif")
+            ts2.Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_print.gif")
             ts2.DropDownItems.Add(toolStripItemPrint)
             ts2.DropDownItems.Add(toolStripItemPrintPreView)
             ts2 = Nothing
@@ -284,7 +284,7 @@ Partial Public Class frmSeikyu
 
             Dim ts3 As ToolStripButton = toolStripItemExcel
             ts3.Text = "エクセル"
-            ts3.Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\table.gif")
+            ts3.Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/table.gif")
             ts3 = Nothing
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -292,7 +292,7 @@ Partial Public Class frmSeikyu
 
             Dim TS9 As ToolStripButton = toolStripItemEnd
             TS9.Text = "閉じる"
-            TS9.Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_stop.gif")
+            TS9.Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_stop.gif")
             TS9 = Nothing
             toolStripName.Items.Add(toolStripItemEnd)
 

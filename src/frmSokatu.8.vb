@@ -217,14 +217,14 @@ Partial Public Class frmSokatu
                 .Text = "検索"
                 ' A missing icon file throws here. The catch then reports through errProc, and the
                 ' later buttons and all three Click handlers are skipped.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif") 'アイコン定数の登録
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif") 'アイコン定数の登録
             End With
             toolStripName.Items.Add(Me.toolStripItemSearch)
 
             'エクセルアイコンを追加する
             With Me.toolStripItemExcel
                 .Text = "エクセル"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif") 'アイコン定数の登録
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif") 'アイコン定数の登録
             End With
             toolStripName.Items.Add(Me.toolStripItemExcel) 'エクセルアイコンをツールバーに追加する
             toolStripName.Items.Add(Me.toolStripSep) '区切り文字を追加する
@@ -232,7 +232,7 @@ Partial Public Class frmSokatu
             '閉じるアイコンを追加する
             With Me.toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif") 'アイコン定数の登録
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif") 'アイコン定数の登録
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
 

@@ -317,13 +317,13 @@ Public Class frmSonekiBunki
                 .Text = "検索"
                 ' Each icon is loaded from the application folder. If a file cannot be loaded, the
                 ' exception skips the remaining buttons and the handler wiring below.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
             With toolStripItemUpd
                 .Text = "計算"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -331,7 +331,7 @@ Public Class frmSonekiBunki
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

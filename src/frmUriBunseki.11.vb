@@ -357,7 +357,7 @@ Partial Public Class frmUriBunseki
             Me.toolStripItemSearch.Text = "検索"
             ' Icons are read from the icons folder under the application path when the toolbar is
             ' built.
-            Me.toolStripItemSearch.Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+            Me.toolStripItemSearch.Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             toolStripName.Items.Add(Me.toolStripItemSearch)
 
             Me.toolStripItemPrint.Text = "印刷"
@@ -365,19 +365,19 @@ Partial Public Class frmUriBunseki
 
             With Me.toolStripDropDownPrint
                 .Text = "印刷"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(Me.toolStripItemPrint)
                 .DropDownItems.Add(Me.toolStripItemPrintPreView)
             End With
             toolStripName.Items.Add(Me.toolStripDropDownPrint)
 
             Me.toolStripItemExcel.Text = "エクセル"
-            Me.toolStripItemExcel.Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+            Me.toolStripItemExcel.Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             toolStripName.Items.Add(Me.toolStripItemExcel)
             toolStripName.Items.Add(Me.toolStripSep)
 
             Me.toolStripItemEnd.Text = "閉じる"
-            Me.toolStripItemEnd.Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+            Me.toolStripItemEnd.Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             toolStripName.Items.Add(Me.toolStripItemEnd)
 
             ' Handlers are attached after the items are added; calling this twice would run each

@@ -538,7 +538,7 @@ Partial Public Class frmUriSyohin
                 .Text = "検索"
                 ' A missing icon file makes the Bitmap constructor throw. The rest of the items
                 ' and all the click handlers are then skipped, and the error goes to errProc.
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/page_find.gif")
             End With
             ' The order of the Items.Add calls sets the left-to-right order on the toolbar.
             toolStripName.Items.Add(toolStripItemSearch)
@@ -548,7 +548,7 @@ Partial Public Class frmUriSyohin
 
             With toolStripDropDownPrint
                 .Text = "印刷"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -556,7 +556,7 @@ Partial Public Class frmUriSyohin
 
             With toolStripItemExcel
                 .Text = "エクセル"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -564,7 +564,7 @@ Partial Public Class frmUriSyohin
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -333,14 +333,14 @@ Partial Public Class frmUriTanto
         Try
             With toolStripItemSearch
                 .Text = "検索"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
             toolStripItemPrint.Text = "印刷"
             toolStripItemPrintPreView.Text = "プレビュー"
             With toolStripDropDownPrint
                 .Text = "印刷"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -348,14 +348,14 @@ Partial Public Class frmUriTanto
 
             With toolStripItemExcel
                 .Text = "エクセル"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             toolStripName.Items.Add(toolStripSep)
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 
