@@ -921,7 +921,7 @@ Public Class frmUrikake
         Try
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -929,7 +929,7 @@ Public Class frmUrikake
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -938,14 +938,14 @@ Public Class frmUrikake
 
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             toolStripName.Items.Add(toolStripSep)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
             ''イベント定義

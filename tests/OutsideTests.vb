@@ -67,7 +67,7 @@ Public Class OutsideTests
         TestDb.Exec("insert into FT10 values('C001','001','0','000','','得意先Ａ','ﾄｸｲｻｷ','100-0001','東京都','','','','','31','131','3',50000)")
         TestDb.Exec("insert into FS50 values('1','1','" & today & "','" & today & "',1,1,'C001','001','000','000','','S01','','商品','','個','2',1,10000,10000,0,0,'','  ','31','0','" & today & "')")
         Dim since = DateTime.Now.AddSeconds(-1)
-        Using d As New Dialogs()
+        Using d As New Dialogs(DialogResult.Yes)
             Dim main = App.Forms.MellaVex
             main.Show()
             Ui.MenuItem(main.MenuStrip.Items, "販売管理", "売掛管理表").PerformClick()
@@ -90,7 +90,7 @@ Public Class OutsideTests
         TestDb.Fresh()
         Dim lnk = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "MellaVex.lnk")
         If File.Exists(lnk) Then File.Delete(lnk)
-        Using d As New Dialogs()
+        Using d As New Dialogs(DialogResult.Yes)
             Dim main = App.Forms.MellaVex
             main.Show()
             Ui.MenuItem(main.MenuStrip.Items, "ヘルプ", "ショートカット").PerformClick()
