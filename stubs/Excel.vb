@@ -27,7 +27,6 @@ End Namespace
 <ProgId("Excel.Application")>
 Public Class ExcelApplication
     Friend Sheets As New ExcelSheets(Me)
-    Private _visible As Object = False
 
     Public ReadOnly Property Workbooks As New ExcelWorkbooks(Me)
     Public Property ActiveSheet As ExcelWorksheet
@@ -45,12 +44,8 @@ Public Class ExcelApplication
         Return Sheets(index)
     End Function
 
-    Public Property Visible As Object
-        Get
-            Return _visible
-        End Get
+    Public WriteOnly Property Visible As Object
         Set(ByVal value As Object)
-            _visible = value
             If CBool(value) Then
                 For Each ws In Sheets
                     ws.WriteOut()
@@ -243,12 +238,7 @@ Public Class ExcelRange
     End Function
 
     ''' <summary>Setting a value writes it into every cell of the range.</summary>
-    Public Property Value As Object
-        Get
-            Dim v As Object = Nothing
-            Sheet.Values.TryGetValue(Key(Row1, Col1), v)
-            Return v
-        End Get
+    Public WriteOnly Property Value As Object
         Set(ByVal v As Object)
             For r = Row1 To Row2
                 For c = Col1 To Col2

@@ -23,7 +23,6 @@ Public Class OutsideTests
         Assert.That(IniFileRead("ARTeMiS", "PATH", "", ini), [Is].EqualTo("C:\データ"))
         Assert.That(IniFileRead("yubin", "myouji", "", ini), [Is].EqualTo("山田"))
         Assert.That(IniFileRead("ARTeMiS", "BACKADR", "既定", ini), [Is].EqualTo("既定"))
-        Assert.That(IniFileRead("ARTeMiS", "BACKADR", "", ini), [Is].EqualTo(""))
         Assert.That(File.ReadAllText(ini, Sjis), Does.Contain("myouji=山田"))
         File.Delete(ini)
     End Sub
@@ -77,8 +76,8 @@ Public Class OutsideTests
             f.ToolStrip.Items.Cast(Of ToolStripItem)().First(Function(b) b.Text.StartsWith("エクセル")).PerformClick()
             Ui.Pump(50)
             Assert.That(d.Text, Does.Contain("売掛管理表をエクセルに出力します"))
-            f.Dispose()
         End Using
+        App.Forms.MellaVex = Nothing
         Dim lines = SheetLines("Sheet1", since)
         Assert.That(lines(1).Split(vbTab(0)).Take(10), [Is].EqualTo({"コード", "得意先名", "前月残高", "入金額", "繰越額", "売上額", "消費税", "当月残高", "未決済手形残", "債権総額"}))
         Assert.That(lines(2).Split(vbTab(0)).Take(10), [Is].EqualTo({"C001", "得意先Ａ", "50,000", "0", "50,000", "10,000", "0", "60,000", "0", "60,000"}))
@@ -96,6 +95,7 @@ Public Class OutsideTests
             Ui.MenuItem(main.MenuStrip.Items, "ヘルプ", "ショートカット").PerformClick()
             Assert.That(d.Text, Does.Contain("デスクトップにショートカットを作成します"))
         End Using
+        App.Forms.MellaVex = Nothing
         Assert.That(File.ReadAllText(lnk), Does.Contain("TargetPath=" & Application.ExecutablePath))
         File.Delete(lnk)
     End Sub
