@@ -39,10 +39,10 @@ Namespace Scripting
             Return New TextStream(New StreamWriter(p, IOMode = IOMode.ForAppending, TextStream.Ansi))
         End Function
 
-        Public Function CreateTextFile(ByVal FileName As String, Optional ByVal Overwrite As Boolean = True, Optional ByVal Unicode As Boolean = False) As TextStream
+        Public Function CreateTextFile(ByVal FileName As String, Optional ByVal Overwrite As Boolean = True) As TextStream
             Dim p = LocalPath(FileName)
             If Not Overwrite AndAlso File.Exists(p) Then Throw New IOException("ファイルは既に存在します。")
-            Return New TextStream(New StreamWriter(p, False, If(Unicode, Encoding.Unicode, TextStream.Ansi)))
+            Return New TextStream(New StreamWriter(p, False, TextStream.Ansi))
         End Function
     End Class
 

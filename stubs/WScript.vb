@@ -13,18 +13,18 @@ Public Class WshShell
 End Class
 
 Public Class WshShortcut
-    Public ReadOnly Property FullName As String
+    Private ReadOnly fullName As String
     Public Property TargetPath As String
     Public Property Description As String
     Public Property IconLocation As String
     Public Property WorkingDirectory As String
 
     Public Sub New(ByVal pathLink As String)
-        FullName = pathLink
+        fullName = pathLink
     End Sub
 
     Public Sub Save()
-        Dim p = FullName
+        Dim p = fullName
         If Path.DirectorySeparatorChar <> "\"c Then p = p.Replace("\"c, Path.DirectorySeparatorChar)
         Directory.CreateDirectory(Path.GetDirectoryName(p))
         File.WriteAllText(p, "[Shortcut]" & vbCrLf &
