@@ -1,8 +1,10 @@
 Option Strict Off
 Option Explicit On
 
-' PLACEHOLDER: issue 7
 Partial Public Class frmSokatu
+    Inherits System.Windows.Forms.Form
+
+    ' 総括表の目標・実績（エクセル出力で参照）は集計結果sokatuRの値
     Private ReadOnly Property mkUri As Long
         Get
             Return sokatuR.mkUri

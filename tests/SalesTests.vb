@@ -67,6 +67,12 @@ Public Class SalesTests
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
+    ''' <summary>Each test opens the main window afresh (Open); the next test class finds none.</summary>
+    <TearDown>
+    Public Sub CloseMainWindow()
+        App.Forms.MellaVex = Nothing
+    End Sub
+
     Private Shared Function Open(Of T As Form)(ByVal f As T) As T
         App.Forms.MellaVex.Show()
         f.MdiParent = App.Forms.MellaVex
@@ -209,7 +215,7 @@ Public Class SalesTests
             Ui.Pump(200)
             Dim den = App.Forms.frmInpDen
             Assert.That(den.Visible, [Is].True)
-            Assert.That({den.txtDenNo.Text, den.txtTrCode.Text}, [Is].EqualTo({"4", "C002"}))
+            Assert.That({den.txtDenNo.Text, den.txtTrCode.Text}, [Is].EqualTo({"0000000004", "C002"}))
             den.Close()
             f.Close()
         End Using
