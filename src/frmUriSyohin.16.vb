@@ -122,7 +122,7 @@ Partial Public Class frmUriSyohin
                                     End If
                                     .Cells(iRow, 6).Value = Format(xlSyuu, "###0.00") & "%"
                                     If (FT47ArrayList.Count - 1 <> wkTempCnt) Then
-                                        .Cells(iRow, 7).Value = Format(FT47ArrayList(wkTempCnt).xyMsu, COMMONMDL.editSu(0))
+                                        .Cells(iRow, 7).Value = Format(FT47ArrayList(wkTempCnt).xyRsu, COMMONMDL.editSu(0))
                                     End If
                                     .Cells(iRow, 8).Value = Format(FT47ArrayList(wkTempCnt).xyRuri, "#,##0")
                                     .Cells(iRow, 9).Value = Format(FT47ArrayList(wkTempCnt).xyRara, "#,##0")

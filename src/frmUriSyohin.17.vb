@@ -132,7 +132,7 @@ Partial Public Class frmUriSyohin
                                     .Cells(lngLine, 6).Value = Format(sngMeter, "###0.00") & "%"
                                     ' 粗利率
                                     If (FT47ArrayList.Count - 1) <> FT47_idx1 Then
-                                        .Cells(lngLine, 7).Value = Format(FT47ArrayList(FT47_idx1).xyMsu, editSu(0))
+                                        .Cells(lngLine, 7).Value = Format(FT47ArrayList(FT47_idx1).xyRsu, editSu(0))
 
                                     End If
                                     .Cells(lngLine, 8).Value = Format(FT47ArrayList(FT47_idx1).xyRuri, "#,##0")

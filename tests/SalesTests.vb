@@ -31,6 +31,10 @@ Public Class SalesTests
         Sale(3, "2025/10/25", "C002", "002", "20", 240, {"A001", 3, 1000, 600})
         Sale(4, "2025/11/05", "C002", "002", "20", 160, {"A002", 4, 500, 200})
         Receipt(2, "2025/11/20", "C002", "002", "20", 3240)
+        ' 得意先別の最終単価 (FT47), as saving the sales slips writes it
+        For Each k In {"C001','A001','01',1000", "C001','A002','01',500", "C002','A001','01',1000", "C002','A002','01',500"}
+            TestDb.Exec("insert into FT47 values('" & k & ",'2025/11/10')")
+        Next
     End Sub
 
     Private Shared Sub Sale(ByVal no As Long, ByVal d As String, ByVal tk As String, ByVal tan As String, ByVal shime As String,
@@ -309,6 +313,23 @@ Public Class SalesTests
             Assert.That(pdf, Does.Contain("24       12,000         7,200   60.00    24       12,000"))
             Assert.That(pdf, Does.Contain("分類別売上管理表"))
             Assert.That(pdf, Does.Match("01 +食品 +17,000 +9,200 +54.12"))
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>得意先別商品台帳: per customer its products, month and year to date, one sheet per customer.</summary>
+    <Test>
+    Public Sub UriSyohin_CustomerProductLedger_Exports()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmUriSyohin)
+            SetMonth(f, 11)
+            f.uriSyPage.SelectedIndex = 1
+            Click(f.uriSyPage)
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.tk_header)(0), [Is].EqualTo("C001|青山商店|25|15,000|8,000|35|25,000|12,000"))
+            Tool(f, "エクセル").PerformClick()
+            Assert.That(Newest("C001_*.tsv"), Does.Contain("A001" & vbTab & "りんご" & vbTab & "5" & vbTab & "5,000" & vbTab & "2,000" & vbTab & "40.00%" & vbTab & "15" & vbTab & "15,000" & vbTab & "6,000"))
             f.Close()
         End Using
     End Sub
