@@ -383,7 +383,7 @@ Partial Public Class frmNpShiire
                 .Text = "検索(&S)"
                 ' A missing icon file makes the Bitmap constructor throw; the catch then skips
                 ' every item and handler added after this point.
-                .Image = New Bitmap(GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
             '印刷
@@ -397,7 +397,7 @@ Partial Public Class frmNpShiire
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -406,7 +406,7 @@ Partial Public Class frmNpShiire
             'エクセル
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
             '区切り
@@ -414,7 +414,7 @@ Partial Public Class frmNpShiire
             '終了
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -20,7 +20,7 @@ Partial Public Class frmNpUriage
             With Me.toolStripItemSearch
                 ' &S makes Alt+S the shortcut.
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemSearch)
 
@@ -30,7 +30,7 @@ Partial Public Class frmNpUriage
             ' of its own.
             With Me.toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/action_print.gif")
                 .DropDownItems.Add(Me.toolStripItemPrint)
                 .DropDownItems.Add(Me.toolStripItemPrintPreView)
             End With
@@ -38,7 +38,7 @@ Partial Public Class frmNpUriage
 
             With Me.toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/table.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemExcel)
 
@@ -47,7 +47,7 @@ Partial Public Class frmNpUriage
 
             With Me.toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
 

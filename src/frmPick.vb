@@ -939,7 +939,7 @@ Exit_Proc:
                 .Text = "検索(&S)"
                 ' The icons are loaded from the icons folder under GetAppPath(). A missing file
                 ' throws and ends the setup at that point.
-                .Image = New Bitmap(GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -949,7 +949,7 @@ Exit_Proc:
 
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -958,7 +958,7 @@ Exit_Proc:
             'エクセル
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -968,7 +968,7 @@ Exit_Proc:
             '閉じる
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

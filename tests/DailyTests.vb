@@ -1,0 +1,140 @@
+Option Strict Off
+
+Imports System.Diagnostics
+Imports System.Reflection
+
+''' <summary>
+''' 日報: 売上日報 (frmNpUriage), 仕入日報 (frmNpShiire) and 出荷指示書 (frmPick) on a database holding sales,
+''' receipt, purchase and payment slips over several days of March of this year.
+''' </summary>
+<TestFixture>
+Public Class DailyTests
+
+    Private Shared ReadOnly Y As String = CStr(Date.Today.Year)
+
+    Private Shared Function D(ByVal day As Integer) As String
+        Return Y & "/03/" & day.ToString("00")
+    End Function
+
+    ''' <summary>One FS50 row as frmInpDen's insSQL writes it (kind 1 売上, 2 入金, 3 仕入, 4 支払; line 99 = the slip's total row).</summary>
+    Private Shared Sub Row(ByVal kind As String, ByVal kub As String, ByVal day As Integer, ByVal den As Integer, ByVal line As Integer,
+                           ByVal tori As String, ByVal item As String, ByVal name As String, ByVal kin As Long,
+                           Optional ByVal su As Long = 0, Optional ByVal tanka As Single = 0, Optional ByVal ara As Long = 0,
+                           Optional ByVal tanto As String = "000", Optional ByVal cat As String = "000",
+                           Optional ByVal biko As String = " ", Optional ByVal tg As String = " ", Optional ByVal tana As String = "000")
+        TestDb.Exec(String.Format("insert into FS50 values('{0}','{1}','{2}','{2}',{3},{4},'{5}','{6}','000','000','{7}','{8}','{9}','{10}',' ','個','1',{11},{12},{13},0,{14},'{15}','{16}','31','0','{2}')",
+                                  kind, kub, D(day), den, line, tori, tanto, tana, item, cat, name, su, tanka, kin, ara, biko, tg))
+    End Sub
+
+    ''' <summary>Masters, and the slips of 10 to 12 March: 3 sales, 1 receipt, 2 purchases, 2 payments.</summary>
+    Private Shared Sub Seed()
+        TestDb.Fresh()
+        For Each c In {"C01|得意先A", "C02|得意先B"}
+            Dim p = c.Split("|"c)
+            TestDb.Exec("insert into FT10 values('" & p(0) & "','000','000','000','000','" & p(1) & "',' ',' ',' ',' ',' ',' ',' ',' ','0','1',0)")
+        Next
+        For Each c In {"S01|仕入先A", "S02|仕入先B"}
+            Dim p = c.Split("|"c)
+            TestDb.Exec("insert into FS10 values('" & p(0) & "','000','000','000','000','" & p(1) & "',' ',' ',' ',' ',' ',' ',' ',' ','0','1',0)")
+        Next
+        TestDb.Exec("insert into FS30 values('P01','001','商品1',' ',' ',' ',0,0,0,'1',' ',' ',' ')")
+        TestDb.Exec("insert into FS30 values('P02','002','商品2',' ',' ',' ',0,0,0,'1',' ',' ',' ')")
+        TestDb.Exec("insert into FS40 values('001','分類1')")
+        TestDb.Exec("insert into FS40 values('002','分類2')")
+        For Each t In {"001|担当A", "002|担当B"}
+            Dim p = t.Split("|"c)
+            TestDb.Exec("insert into FS41 values('" & p(0) & "','1','" & p(1) & "')")
+            For m = 1 To 12
+                TestDb.Exec("insert into FS411 values('" & p(0) & "','0','" & m.ToString("00") & "',10000,3000)")
+            Next
+        Next
+        ' 売上: No.1 (10日, 得意先A, 担当A) 2 lines + tax; No.2 (11日, 得意先B, 担当B) 返品; No.3 (12日, 得意先A, 担当A)
+        Row("1", "1", 10, 1, 1, "C01", "P01", "商品1", 1000, su:=2, tanka:=500, ara:=300, tanto:="001", cat:="001", biko:="午前着", tana:="A1")
+        Row("1", "1", 10, 1, 2, "C01", "P02", "商品2", 2000, su:=1, tanka:=2000, ara:=500, tanto:="001", cat:="002", tana:="B2")
+        Row("1", "1", 10, 1, 3, "C01", "zeicode", "消費税", 300, tanto:="001")
+        Row("1", "1", 10, 1, 99, "C01", " ", " ", 3300)
+        Row("1", "2", 11, 2, 1, "C02", "P01", "商品1", 500, su:=1, tanka:=500, ara:=150, tanto:="002", cat:="001")
+        Row("1", "2", 11, 2, 99, "C02", " ", " ", 500)
+        Row("1", "1", 12, 3, 1, "C01", "P01", "商品1", 2000, su:=4, tanka:=500, ara:=600, tanto:="001", cat:="001")
+        Row("1", "1", 12, 3, 99, "C01", " ", " ", 2000)
+        ' 入金: No.1 (11日, 得意先A) 現金 1000 + 振込 2000
+        Row("2", "1", 11, 1, 1, "C01", " ", " ", 1000)
+        Row("2", "3", 11, 1, 2, "C01", " ", " ", 2000)
+        Row("2", "1", 11, 1, 99, "C01", " ", " ", 3000)
+        ' 仕入: No.1 (10日, 仕入先A) 2 lines + tax; No.2 (12日, 仕入先B) 値引
+        Row("3", "1", 10, 1, 1, "S01", "P01", "商品1", 3000, su:=10, tanka:=300)
+        Row("3", "1", 10, 1, 2, "S01", "P02", "商品2", 2000, su:=2, tanka:=1000)
+        Row("3", "1", 10, 1, 3, "S01", "zeicode", "消費税", 500)
+        Row("3", "1", 10, 1, 99, "S01", " ", " ", 5500)
+        Row("3", "3", 12, 2, 1, "S02", "P01", "商品1", 400, su:=1, tanka:=400)
+        Row("3", "3", 12, 2, 99, "S02", " ", " ", 400)
+        ' 支払: No.1 (11日, 仕入先A) 現金 2500 + 手形 1000; No.2 (12日, 仕入先B) 振込 800
+        Row("4", "1", 11, 1, 1, "S01", " ", " ", 2500)
+        Row("4", "5", 11, 1, 2, "S01", "T001", "みずほ", 1000, tg:=Y & "/04/30")
+        Row("4", "1", 11, 1, 99, "S01", " ", " ", 3500)
+        Row("4", "3", 12, 2, 1, "S02", " ", " ", 800)
+        Row("4", "3", 12, 2, 99, "S02", " ", " ", 800)
+    End Sub
+
+    <Test>
+    Public Sub Explore()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = App.Forms.frmNpShiire
+            Open(f)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            For t = 0 To 4
+                ClickTab(f.NpPage, t)
+                If t = 1 Or t = 2 Then SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+                Tool(f.ToolStrip, "検索")
+                Console.WriteLine("TAB " & t)
+                For Each v In {f.shiView, f.harView, f.NpShiView, f.NpSyShiView}
+                    For Each r In Rows(v) : Console.WriteLine(v.Name & ": " & r) : Next
+                Next
+            Next
+            Console.WriteLine(f.txtNps1.Text & " " & f.txtNps8.Text & " " & f.txtMps8.Text & " " & f.txtNph9.Text & " " & f.txtMph9.Text)
+            Console.WriteLine("DLG " & dlg.Text)
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- helpers ----
+
+    Private Shared Function Open(ByVal f As Form) As Form
+        App.Forms.MellaVex.Show()
+        f.MdiParent = App.Forms.MellaVex
+        f.Show()
+        Ui.Pump(100)
+        Return f
+    End Function
+
+    Private Shared Sub SetDate(ByVal nen As ComboBox, ByVal mon As ComboBox, ByVal day As ComboBox, ByVal d As Integer)
+        nen.SelectedItem = Y
+        mon.SelectedItem = "03"
+        day.SelectedItem = d.ToString("00")
+    End Sub
+
+    ''' <summary>Chooses a tab as a click on it does (the TabControl's Click).</summary>
+    Private Shared Sub ClickTab(ByVal tabs As TabControl, ByVal index As Integer)
+        tabs.SelectedIndex = index
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tabs, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Clicks a toolbar button (検索, エクセル, 閉じる) or an item of the 印刷 drop-down (印刷, プレビュー).</summary>
+    Private Shared Sub Tool(ByVal bar As ToolStrip, ByVal text As String)
+        For Each it As ToolStripItem In bar.Items
+            If it.Text.StartsWith(text) AndAlso Not TypeOf it Is ToolStripDropDownButton Then it.PerformClick() : Ui.Pump(50) : Return
+            If TypeOf it Is ToolStripDropDownButton Then
+                For Each sub1 As ToolStripItem In CType(it, ToolStripDropDownButton).DropDownItems
+                    If sub1.Text.StartsWith(text) Then sub1.PerformClick() : Ui.Pump(50) : Return
+                Next
+            End If
+        Next
+        Assert.Fail("no tool " & text)
+    End Sub
+
+    Private Shared Function Rows(ByVal v As ListView) As String()
+        Return v.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToArray()
+    End Function
+
+End Class
