@@ -76,29 +76,73 @@ Public Class DailyTests
         Row("4", "3", 12, 2, 99, "S02", " ", " ", 800)
     End Sub
 
+    ' ---- 仕入日報 ----
+
     <Test>
-    Public Sub Explore()
+    Public Sub ShiireMonitorsListThePurchaseAndPaymentSlipsOfTheRange()
         Seed()
         Using dlg As New Dialogs()
-            Dim f = App.Forms.frmNpShiire
-            Open(f)
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
             SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
-            For t = 0 To 4
-                ClickTab(f.NpPage, t)
-                If t = 1 Or t = 2 Then SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
-                Tool(f.ToolStrip, "検索")
-                Console.WriteLine("TAB " & t)
-                For Each v In {f.shiView, f.harView, f.NpShiView, f.NpSyShiView}
-                    For Each r In Rows(v) : Console.WriteLine(v.Name & ": " & r) : Next
-                Next
-            Next
-            Console.WriteLine(f.txtNps1.Text & " " & f.txtNps8.Text & " " & f.txtMps8.Text & " " & f.txtNph9.Text & " " & f.txtMph9.Text)
-            Console.WriteLine("DLG " & dlg.Text)
+            ClickTab(f.NpPage, 1)
+            Assert.That(f.cmbtoDay.Enabled, [Is].True, "the monitors take a range")
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.shiView), [Is].EqualTo({
+                D(10) & "|仕入先A|伝|1|仕入|商品1|10|個|300.00|3,000|外|31",
+                "|||1|仕入|商品2|2|個|1000.00|2,000|外|31",
+                "|||||(伝票No.1計||税|500|5,500)",
+                D(12) & "|仕入先B|伝|2|値引|商品1|-1|個|400.00|-400|外|31",
+                "|||||(◆◇ 合計 ◇◆||税|500|5,100)"}))
+            ClickTab(f.NpPage, 2)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.harView), [Is].EqualTo({
+                D(11) & "|仕入先A|1|現金　| |2,500| | | ",
+                "||1|手形　| |1,000|" & Y & "/04/30|T001|みずほ",
+                D(12) & "|仕入先B|2|振込　| |800| | | ",
+                "|◆◇ 合計 ◇◆||||4,300"}))
+            Assert.That(dlg.Shown, [Is].Empty)
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ShiireTotalsAndPerSupplierAndPerProductReportsAddUpTheDayAndTheMonth()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            ClickTab(f.NpPage, 0)
+            Tool(f.ToolStrip, "検索")
+            ' 仕入: 日 = 値引 400; 月 = 仕入 5,000 - 値引 400 + 税 500
+            Assert.That({f.txtNps1.Text, f.txtNps3.Text, f.txtNps7.Text, f.txtNps8.Text, f.txtNps9.Text}, [Is].EqualTo({"0", "400", "0", "-400", "1"}))
+            Assert.That({f.txtMps1.Text, f.txtMps3.Text, f.txtMps7.Text, f.txtMps8.Text, f.txtMps9.Text}, [Is].EqualTo({"5,000", "400", "500", "5,100", "2"}))
+            ' 支払: 日 = 振込 800; 月 = 現金 2,500 + 振込 800 + 手形 1,000
+            Assert.That({f.txtNph1.Text, f.txtNph3.Text, f.txtNph5.Text, f.txtNph9.Text, f.txtNph10.Text}, [Is].EqualTo({"0", "800", "0", "800", "1"}))
+            Assert.That({f.txtMph1.Text, f.txtMph3.Text, f.txtMph5.Text, f.txtMph9.Text, f.txtMph10.Text}, [Is].EqualTo({"2,500", "800", "1,000", "4,300", "2"}))
+            Assert.That(f.cmbtoDay.Enabled, [Is].False, "the totals take one day")
+            ClickTab(f.NpPage, 3)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.NpShiView), [Is].EqualTo({"S01|仕入先A|0|5,000", "S02|仕入先B|-400|-400", "|◆◇　合計　◇◆|-400|4,600"}))
+            ClickTab(f.NpPage, 4)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.NpSyShiView), [Is].EqualTo({"P01|商品1|-400|2,600", "P02|商品2|0|2,000", "|◆◇　合計　◇◆|-400|4,600"}))
+            Assert.That(dlg.Shown, [Is].Empty)
             f.Close()
         End Using
     End Sub
 
     ' ---- helpers ----
+
+    ''' <summary>Opens a 日報 form from the main window's menu, as a user does.</summary>
+    Private Shared Function OpenFromMenu(Of T As Form)(ByVal item As String, ByVal form As Func(Of T)) As T
+        Dim main = App.Forms.MellaVex
+        main.Show()
+        Ui.MenuItem(main.MenuStrip.Items, "日報", item).PerformClick()
+        Ui.Pump(100)
+        Assert.That(form().Visible, [Is].True)
+        Return form()
+    End Function
 
     Private Shared Function Open(ByVal f As Form) As Form
         App.Forms.MellaVex.Show()
