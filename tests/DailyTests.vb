@@ -201,6 +201,49 @@ Public Class DailyTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub ShiireExcelWritesEachTabsFigures()
+        Seed()
+        Dim expected = {
+            {"【合計】" & vbTab & "-400" & vbTab & "5,100" & vbTab & vbTab & "800" & vbTab & "4,300", "(伝票枚数)" & vbTab & "1" & vbTab & "2" & vbTab & vbTab & "1" & vbTab & "2"},
+            {D(10) & vbTab & "S01" & vbTab & "仕入先A" & vbTab & "伝票" & vbTab & "1" & vbTab & "1" & vbTab & "仕入" & vbTab & "P01" & vbTab & "商品1" & vbTab & "10" & vbTab & "個" & vbTab & "300.00" & vbTab & "3,000", "(◆◇　合計　◇◆" & vbTab & vbTab & "税" & vbTab & "500" & vbTab & "5,100"},
+            {"手形　" & vbTab & " " & vbTab & "1,000" & vbTab & Y & "/04/30" & vbTab & "T001" & vbTab & "みずほ", D(12) & vbTab & "S02" & vbTab & "仕入先B" & vbTab & "2" & vbTab & "1" & vbTab & "振込　" & vbTab & " " & vbTab & "800"},
+            {"S02" & vbTab & "仕入先B" & vbTab & "-400" & vbTab & "-400", "◆◇　合計　◇◆" & vbTab & "-400" & vbTab & "4,600"},
+            {"P01" & vbTab & "商品1" & vbTab & "-400" & vbTab & "2,600", "◆◇　合計　◇◆" & vbTab & "-400" & vbTab & "4,600"}}
+        Using dlg As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 5).ToArray())
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            For t = 0 To 4
+                ClickTab(f.NpPage, t)
+                If t = 1 Then SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10) : SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+                If t = 3 Then SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+                Tool(f.ToolStrip, "検索")
+                Dim since = DateTime.Now
+                Tool(f.ToolStrip, "エクセル")
+                Dim tsv = Sheet(since)
+                Assert.That(tsv, Does.Contain(expected(t, 0)).And.Contain(expected(t, 1)), "tab " & t)
+            Next
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(5))
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ShiirePrintSendsTheTabToThePrinter()
+        Seed()
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            ClickTab(f.NpPage, 3)
+            Tool(f.ToolStrip, "検索")
+            Dim since = DateTime.Now
+            Tool(f.ToolStrip, "印刷")
+            Assert.That(dlg.Text, Does.Contain("仕入日報印刷を開始します"))
+            Assert.That(Pdf(since), Does.Match("Pages: +1\b").And.Match("Page size: +999 x 707 pts"), "one B4 landscape page")
+            f.Close()
+        End Using
+    End Sub
+
     ' ---- helpers ----
 
     ''' <summary>Opens a 日報 form from the main window's menu, as a user does.</summary>
@@ -245,6 +288,36 @@ Public Class DailyTests
         Next
         Assert.Fail("no tool " & text)
     End Sub
+
+    ''' <summary>The Excel sheet the program last made visible (the stand-in's TSV in output/), written since a time.</summary>
+    Private Shared Function Sheet(ByVal since As DateTime) As String
+        Dim f = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("Sheet1_*.tsv").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
+        Assert.That(f, [Is].Not.Null, "no sheet written")
+        Return File.ReadAllText(f.FullName)
+    End Function
+
+    ''' <summary>
+    ''' What pdfinfo says of the PDF that cups-pdf made of the printout sent since a time (in ~/PDF or its
+    ''' ANONYMOUS spool folder). The text of these PDFs cannot be read back reliably (some glyphs come out as
+    ''' Type 3 fonts without a Unicode map), so the figures are checked on screen and in the Excel sheet.
+    ''' </summary>
+    Private Shared Function Pdf(ByVal since As DateTime) As String
+        Dim dirs = {Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
+        Dim deadline = DateTime.Now.AddSeconds(30)
+        Do
+            For Each folder In dirs.Where(AddressOf Directory.Exists)
+                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1))
+                    Dim p = Process.Start(New ProcessStartInfo("pdfinfo", """" & f.FullName & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                    Dim info = p.StandardOutput.ReadToEnd()
+                    p.WaitForExit()
+                    If p.ExitCode = 0 Then Return info
+                Next
+            Next
+            Ui.Pump(300)
+        Loop While DateTime.Now < deadline
+        Assert.Fail("no PDF printed")
+        Return Nothing
+    End Function
 
     Private Shared Function Rows(ByVal v As ListView) As String()
         Return v.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToArray()
