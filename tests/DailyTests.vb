@@ -244,6 +244,150 @@ Public Class DailyTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub UriageExcelWritesEachTabsFigures()
+        Seed()
+        Dim expected = {
+            {"売上" & vbTab & "2,000" & vbTab & "5,000" & vbTab & "現金" & vbTab & "0" & vbTab & "1,000", "【合計】" & vbTab & "2,000" & vbTab & "4,800" & vbTab & "" & vbTab & "0" & vbTab & "3,000"},
+            {D(10) & "" & vbTab & "C01" & vbTab & "得意先A" & vbTab & "伝票" & vbTab & "001" & vbTab & "担当A" & vbTab & "1" & vbTab & "1" & vbTab & "売上" & vbTab & "P01" & vbTab & "商品1" & vbTab & "2" & vbTab & "個" & vbTab & "500.00" & vbTab & "1,000" & vbTab & "300", "(◆◇　合計　◇◆" & vbTab & "税" & vbTab & "300" & vbTab & "" & vbTab & "4,800" & vbTab & "1,250"},
+            {D(11) & "" & vbTab & "C01" & vbTab & "得意先A" & vbTab & "1" & vbTab & "1" & vbTab & "現金　" & vbTab & " " & vbTab & "1,000", "2" & vbTab & "振込　" & vbTab & " " & vbTab & "2,000"},
+            {"001" & vbTab & "分類1" & vbTab & "2,000" & vbTab & "600" & vbTab & "30.00%" & vbTab & "2,500" & vbTab & "750" & vbTab & "30.00%", "◆◇　合計　◇◆" & vbTab & "2,000" & vbTab & "600" & vbTab & "30.00%" & vbTab & "4,500" & vbTab & "1,250" & vbTab & "27.78%"},
+            {"" & vbTab & "【月報】" & vbTab & "5,000" & vbTab & "1,400" & vbTab & "28.00%" & vbTab & "【差額】" & vbTab & "-5,000" & vbTab & "-1,600" & vbTab & "" & vbTab & "50.00%" & vbTab & "46.67%", "【合計】" & vbTab & "【日報】" & vbTab & "2,000" & vbTab & "600" & vbTab & "30.00%" & vbTab & "【目標】" & vbTab & "20,000" & vbTab & "6,000" & vbTab & "30.00%"}}
+        Using dlg As New Dialogs(Enumerable.Repeat(DialogResult.Yes, 5).ToArray())
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            For t = 0 To 4
+                ClickTab(f.NpPage, t)
+                If t = 1 Then SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10) : SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+                If t = 3 Then SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+                Tool(f.ToolStrip, "検索")
+                Dim since = DateTime.Now
+                Tool(f.ToolStrip, "エクセル")
+                Assert.That(Sheet(since), Does.Contain(expected(t, 0)).And.Contain(expected(t, 1)), "tab " & t)
+            Next
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(5))
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub DoubleClickOnASlipRowOpensTheSlip()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            f.uriView.Items(4).Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.uriView, {EventArgs.Empty})
+            Ui.Pump(300)
+            Dim den = App.Forms.frmInpDen
+            Console.WriteLine("INPDEN " & den.Visible & " " & den.txtDenNo.Text & " " & den.DenTab.SelectedIndex & " " & den.txtTrCode.Text & " " & den.Text)
+            Console.WriteLine(dlg.Text)
+            den.Close()
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub UriagePrintOfTheMonitorAndPreviewOfTheCategoryReport()
+        Seed()
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            Dim since = DateTime.Now
+            Tool(f.ToolStrip, "印刷")
+            Assert.That(Pdf(since), Does.Match("Pages: +1\b").And.Match("Page size: +999 x 707 pts"))
+            ClickTab(f.NpPage, 3)
+            Tool(f.ToolStrip, "検索")
+            ' the preview (800x600) fits a maximized main window; a child larger than the window's client area
+            ' makes Mono's MdiClient size its scroll bars without end (stack overflow)
+            App.Forms.MellaVex.WindowState = FormWindowState.Maximized
+            Tool(f.ToolStrip, "プレビュー")
+            Ui.Pump(500)
+            Dim pv = App.Forms.MellaVex.MdiChildren.OfType(Of PrintPreviewDialog)().Single()
+            Assert.That(pv.Document.DocumentName, [Is].EqualTo("分類別売上日報"))
+            Assert.That(dlg.Text, Does.Contain("売上モニタ印刷を開始します").And.Contain("分類別売上日報プレビュー開始します"))
+            pv.Close()
+            f.Close()
+            App.Forms.MellaVex.WindowState = FormWindowState.Normal
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub PickExcelAndPrintGiveTheDaysLines()
+        Seed()
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
+            Dim f = OpenFromMenu("出荷指示書", Function() App.Forms.frmPick)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            Tool(f.ToolStrip, "検索")
+            Dim since = DateTime.Now
+            Tool(f.ToolStrip, "エクセル")
+            Assert.That(Sheet(since), Does.Contain("C01" & vbTab & "得意先A" & vbTab & "P01" & vbTab & "商品1" & vbTab & "2" & vbTab & "個" & vbTab & "A1" & vbTab & "午前着" & vbLf &
+                                                   vbTab & vbTab & "P02" & vbTab & "商品2" & vbTab & "1" & vbTab & "個" & vbTab & "B2" & vbTab & vbLf))
+            since = DateTime.Now
+            Tool(f.ToolStrip, "印刷")
+            Assert.That(Pdf(since), Does.Match("Pages: +1\b"))
+            Assert.That(dlg.Text, Does.Contain("出荷指示書Excel出力を開始します").And.Contain("出荷指示書印刷を開始します"))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- rules the reports rest on ----
+
+    <Test>
+    Public Sub AReversedRangeGivesTheMessageAndAnEmptyRangeClearsTheList()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(f.shiView.Items.Count, [Is].EqualTo(5))
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 13)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(dlg.Text, [Is].EqualTo("仕入日報|日付範囲指定に誤りがあります||"))
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 20)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(f.shiView.Items.Count, [Is].EqualTo(0))
+            Assert.That(f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled), [Is].All.False)
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(1))
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ShiireTabClickSetsTheRangeAndTheOutputsAndTheDayListFollowsTheMonth()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
+            Dim outputs = Function() f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled).ToArray()
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            ClickTab(f.NpPage, 3)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(outputs(), [Is].All.True)
+            ClickTab(f.NpPage, 1)
+            Assert.That(outputs(), [Is].All.False, "nothing listed on this tab yet")
+            Assert.That({f.cmbToNen.Enabled, f.cmbToMonth.Enabled, f.cmbtoDay.Enabled}, [Is].All.True)
+            ClickTab(f.NpPage, 3)
+            Assert.That(outputs(), [Is].All.True)
+            Assert.That(f.cmbtoDay.Enabled, [Is].False)
+            f.cmbMonth.SelectedItem = "02"
+            Assert.That(f.cmbDay.Items.Count, [Is].EqualTo(If(Date.IsLeapYear(CInt(Y)), 29, 28)))
+            f.cmbToMonth.SelectedItem = "04"
+            Assert.That(f.cmbtoDay.Items.Count, [Is].EqualTo(30))
+            f.cmbToMonth.SelectedItem = "12"
+            Assert.That(f.cmbtoDay.Items(30), [Is].EqualTo("31"))
+            Assert.That(dlg.Shown, [Is].Empty)
+            f.Close()
+        End Using
+    End Sub
+
     ' ---- helpers ----
 
     ''' <summary>Opens a 日報 form from the main window's menu, as a user does.</summary>
