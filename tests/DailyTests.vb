@@ -132,75 +132,6 @@ Public Class DailyTests
         End Using
     End Sub
 
-    ' ---- 売上日報 ----
-
-    <Test>
-    Public Sub UriageMonitorsListTheSalesAndReceiptSlipsOfTheRange()
-        Seed()
-        Using dlg As New Dialogs()
-            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
-            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
-            ClickTab(f.NpPage, 1)
-            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(Rows(f.uriView), [Is].EqualTo({
-                D(10) & "|得意先A|伝|担当A|1|売上|商品1|2|個|500.00|1,000|300|外|31",
-                "||||1|売上|商品2|1|個|2000.00|2,000|500|外|31",
-                "||||||(伝票No.1計||税|300|3,300|800)",
-                D(11) & "|得意先B|伝|担当B|2|返品|商品1|-1|個|500.00|-500|-150|外|31",
-                D(12) & "|得意先A|伝|担当A|3|売上|商品1|4|個|500.00|2,000|600|外|31",
-                "||||||(◆◇ 合計 ◇◆||税|300|4,800|1,250)"}))
-            ClickTab(f.NpPage, 2)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(Rows(f.nyuView), [Is].EqualTo({D(11) & "|得意先A|1|現金　| |1,000| | | ", "||1|振込　| |2,000| | | ", "|◆◇ 合計 ◇◆||||3,000"}))
-            Assert.That(dlg.Shown, [Is].Empty)
-            f.Close()
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub UriageTotalsAndPerCategoryAndPerStaffReportsAddUpTheDayAndTheMonth()
-        Seed()
-        Using dlg As New Dialogs()
-            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
-            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
-            ClickTab(f.NpPage, 0)
-            Tool(f.ToolStrip, "検索")
-            Assert.That({f.txtNps1.Text, f.txtNps2.Text, f.txtNps7.Text, f.txtNps8.Text, f.txtNps9.Text}, [Is].EqualTo({"2,000", "0", "0", "2,000", "1"}))
-            Assert.That({f.txtMps1.Text, f.txtMps2.Text, f.txtMps7.Text, f.txtMps8.Text, f.txtMps9.Text}, [Is].EqualTo({"5,000", "500", "300", "4,800", "3"}))
-            Assert.That({f.txtNph1.Text, f.txtNph3.Text, f.txtNph9.Text, f.txtNph10.Text}, [Is].EqualTo({"0", "0", "0", "0"}))
-            Assert.That({f.txtMph1.Text, f.txtMph3.Text, f.txtMph9.Text, f.txtMph10.Text}, [Is].EqualTo({"1,000", "2,000", "3,000", "1"}))
-            ClickTab(f.NpPage, 3)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(Rows(f.bunView), [Is].EqualTo({"001|分類1|2,000|600|30.00|2,500|750|30.00", "002|分類2|0|0|0.00|2,000|500|25.00", "|◆◇　合計　◇◆|2,000|600|30.00|4,500|1,250|27.78"}))
-            ClickTab(f.NpPage, 4)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(Rows(f.tanView), [Is].EqualTo({
-                "001|担当A|日報|2,000|600|30.00%|目標|10,000|3,000|30.00%", "||月報|5,000|1,400|28.00%|差額|-5,000|-1,600||50.00%|46.67%",
-                "002|担当B|日報|0|0|0.00%|目標|10,000|3,000|30.00%", "||月報|-500|-150|30.00%|差額|-10,500|-3,150||-5.00%|-5.00%",
-                "|◆合計◆|日報|2,000|600|30.00%|目標|20,000|6,000|30.00%", "||月報|4,500|1,250|27.78%|差額|-15,500|-4,750||22.50%|20.83%"}))
-            Assert.That(dlg.Shown, [Is].Empty)
-            f.Close()
-        End Using
-    End Sub
-
-    ' ---- 出荷指示書 ----
-
-    <Test>
-    Public Sub PickListsTheSalesLinesOfOneDayByCustomer()
-        Seed()
-        Row("1", "1", 10, 4, 1, "C02", "P02", "商品2", 6000, su:=3, tanka:=2000, tana:="B2")
-        Row("1", "1", 10, 4, 99, "C02", " ", " ", 6000)
-        Using dlg As New Dialogs()
-            Dim f = OpenFromMenu("出荷指示書", Function() App.Forms.frmPick)
-            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(Rows(f.pickView), [Is].EqualTo({"C01|得意先A|P01|商品1|2|個|A1|午前着", "||P02|商品2|1|個|B2", "C02|得意先B|P02|商品2|3|個|B2| "}))
-            Assert.That(dlg.Shown, [Is].Empty)
-            f.Close()
-        End Using
-    End Sub
-
     <Test>
     Public Sub ShiireExcelWritesEachTabsFigures()
         Seed()
@@ -244,6 +175,60 @@ Public Class DailyTests
         End Using
     End Sub
 
+    ' ---- 売上日報 ----
+
+    <Test>
+    Public Sub UriageMonitorsListTheSalesAndReceiptSlipsOfTheRange()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.uriView), [Is].EqualTo({
+                D(10) & "|得意先A|伝|担当A|1|売上|商品1|2|個|500.00|1,000|300|外|31",
+                "||||1|売上|商品2|1|個|2000.00|2,000|500|外|31",
+                "||||||(伝票No.1計||税|300|3,300|800)",
+                D(11) & "|得意先B|伝|担当B|2|返品|商品1|-1|個|500.00|-500|-150|外|31",
+                D(12) & "|得意先A|伝|担当A|3|売上|商品1|4|個|500.00|2,000|600|外|31",
+                "||||||(◆◇ 合計 ◇◆||税|300|4,800|1,250)"}))
+            ClickTab(f.NpPage, 2)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.nyuView), [Is].EqualTo({D(11) & "|得意先A|1|現金　| |1,000| | | ", "||1|振込　| |2,000| | | ", "|◆◇ 合計 ◇◆||||3,000"}))
+            Assert.That(dlg.Shown, [Is].Empty)
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub UriageTotalsAndPerCategoryAndPerStaffReportsAddUpTheDayAndTheMonth()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
+            ClickTab(f.NpPage, 0)
+            Tool(f.ToolStrip, "検索")
+            ' 売上: 日 = 売上 2,000; 月 = 売上 5,000 - 返品 500 + 税 300
+            Assert.That({f.txtNps1.Text, f.txtNps2.Text, f.txtNps7.Text, f.txtNps8.Text, f.txtNps9.Text}, [Is].EqualTo({"2,000", "0", "0", "2,000", "1"}))
+            Assert.That({f.txtMps1.Text, f.txtMps2.Text, f.txtMps7.Text, f.txtMps8.Text, f.txtMps9.Text}, [Is].EqualTo({"5,000", "500", "300", "4,800", "3"}))
+            ' 入金: 日 = なし; 月 = 現金 1,000 + 振込 2,000
+            Assert.That({f.txtNph1.Text, f.txtNph3.Text, f.txtNph9.Text, f.txtNph10.Text}, [Is].EqualTo({"0", "0", "0", "0"}))
+            Assert.That({f.txtMph1.Text, f.txtMph3.Text, f.txtMph9.Text, f.txtMph10.Text}, [Is].EqualTo({"1,000", "2,000", "3,000", "1"}))
+            ClickTab(f.NpPage, 3)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.bunView), [Is].EqualTo({"001|分類1|2,000|600|30.00|2,500|750|30.00", "002|分類2|0|0|0.00|2,000|500|25.00", "|◆◇　合計　◇◆|2,000|600|30.00|4,500|1,250|27.78"}))
+            ClickTab(f.NpPage, 4)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.tanView), [Is].EqualTo({
+                "001|担当A|日報|2,000|600|30.00%|目標|10,000|3,000|30.00%", "||月報|5,000|1,400|28.00%|差額|-5,000|-1,600||50.00%|46.67%",
+                "002|担当B|日報|0|0|0.00%|目標|10,000|3,000|30.00%", "||月報|-500|-150|30.00%|差額|-10,500|-3,150||-5.00%|-5.00%",
+                "|◆合計◆|日報|2,000|600|30.00%|目標|20,000|6,000|30.00%", "||月報|4,500|1,250|27.78%|差額|-15,500|-4,750||22.50%|20.83%"}))
+            Assert.That(dlg.Shown, [Is].Empty)
+            f.Close()
+        End Using
+    End Sub
+
     <Test>
     Public Sub UriageExcelWritesEachTabsFigures()
         Seed()
@@ -271,26 +256,6 @@ Public Class DailyTests
     End Sub
 
     <Test>
-    Public Sub DoubleClickOnASlipRowOpensTheSlip()
-        Seed()
-        Using dlg As New Dialogs()
-            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
-            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
-            ClickTab(f.NpPage, 1)
-            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
-            Tool(f.ToolStrip, "検索")
-            f.uriView.Items(4).Selected = True
-            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.uriView, {EventArgs.Empty})
-            Ui.Pump(300)
-            Dim den = App.Forms.frmInpDen
-            Console.WriteLine("INPDEN " & den.Visible & " " & den.txtDenNo.Text & " " & den.DenTab.SelectedIndex & " " & den.txtTrCode.Text & " " & den.Text)
-            Console.WriteLine(dlg.Text)
-            den.Close()
-            f.Close()
-        End Using
-    End Sub
-
-    <Test>
     Public Sub UriagePrintOfTheMonitorAndPreviewOfTheCategoryReport()
         Seed()
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
@@ -304,8 +269,8 @@ Public Class DailyTests
             Assert.That(Pdf(since), Does.Match("Pages: +1\b").And.Match("Page size: +999 x 707 pts"))
             ClickTab(f.NpPage, 3)
             Tool(f.ToolStrip, "検索")
-            ' the preview (800x600) fits a maximized main window; a child larger than the window's client area
-            ' makes Mono's MdiClient size its scroll bars without end (stack overflow)
+            ' the preview (800x600) is shown in a maximized main window: with a child larger than the window's
+            ' client area, Mono's MdiClient can size its scroll bars without end (stack overflow)
             App.Forms.MellaVex.WindowState = FormWindowState.Maximized
             Tool(f.ToolStrip, "プレビュー")
             Ui.Pump(500)
@@ -315,6 +280,43 @@ Public Class DailyTests
             pv.Close()
             f.Close()
             App.Forms.MellaVex.WindowState = FormWindowState.Normal
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub DoubleClickOnASlipRowOpensTheSlip()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            f.uriView.Items(4).Selected = True      ' the line of slip No.3
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.uriView, {EventArgs.Empty})
+            Ui.Pump(300)
+            Dim den = App.Forms.frmInpDen
+            Assert.That({den.Visible, CLng(den.txtDenNo.Text), den.DenTab.SelectedIndex, den.txtTrCode.Text}, [Is].EqualTo({True, 3L, 0, "C01"}), "sales slip No.3 of 得意先A")
+            Assert.That(dlg.Shown, [Is].Empty)
+            den.Close()
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- 出荷指示書 ----
+
+    <Test>
+    Public Sub PickListsTheSalesLinesOfOneDayByCustomer()
+        Seed()
+        Row("1", "1", 10, 4, 1, "C02", "P02", "商品2", 6000, su:=3, tanka:=2000, tana:="B2")
+        Row("1", "1", 10, 4, 99, "C02", " ", " ", 6000)
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("出荷指示書", Function() App.Forms.frmPick)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(Rows(f.pickView), [Is].EqualTo({"C01|得意先A|P01|商品1|2|個|A1|午前着", "||P02|商品2|1|個|B2", "C02|得意先B|P02|商品2|3|個|B2| "}))
+            Assert.That(dlg.Shown, [Is].Empty)
+            f.Close()
         End Using
     End Sub
 
