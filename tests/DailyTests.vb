@@ -437,7 +437,7 @@ Public Class DailyTests
 
     ''' <summary>The Excel sheet the program last made visible (the stand-in's TSV in output/), written since a time.</summary>
     Private Shared Function Sheet(ByVal since As DateTime) As String
-        Dim f = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("Sheet1_*.tsv").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
+        Dim f = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("Sheet1_*.tsv").Where(Function(x) x.LastWriteTime >= since).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
         Assert.That(f, [Is].Not.Null, "no sheet written")
         Return File.ReadAllText(f.FullName)
     End Function
@@ -452,7 +452,7 @@ Public Class DailyTests
         Dim deadline = DateTime.Now.AddSeconds(30)
         Do
             For Each folder In dirs.Where(AddressOf Directory.Exists)
-                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1))
+                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since)
                     Dim p = Process.Start(New ProcessStartInfo("pdfinfo", """" & f.FullName & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
                     Dim info = p.StandardOutput.ReadToEnd()
                     p.WaitForExit()
