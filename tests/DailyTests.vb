@@ -160,18 +160,25 @@ Public Class DailyTests
     End Sub
 
     <Test>
-    Public Sub ShiirePrintSendsTheTabToThePrinter()
+    Public Sub ShiirePrintAndPreviewOfThePerSupplierReport()
         Seed()
-        Using dlg As New Dialogs(DialogResult.Yes)
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
             Dim f = OpenFromMenu("仕入日報", Function() App.Forms.frmNpShiire)
             SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 12)
             ClickTab(f.NpPage, 3)
             Tool(f.ToolStrip, "検索")
             Dim since = DateTime.Now
             Tool(f.ToolStrip, "印刷")
-            Assert.That(dlg.Text, Does.Contain("仕入日報印刷を開始します"))
             Assert.That(Pdf(since), Does.Match("Pages: +1\b").And.Match("Page size: +999 x 707 pts"), "one B4 landscape page")
+            App.Forms.MellaVex.WindowState = FormWindowState.Maximized     ' see UriagePrintOfTheMonitorAndPreviewOfTheCategoryReport
+            Tool(f.ToolStrip, "プレビュー")
+            Ui.Pump(500)
+            Dim pv = App.Forms.MellaVex.MdiChildren.OfType(Of PrintPreviewDialog)().Single()
+            Assert.That(pv.Document.DocumentName, [Is].EqualTo("仕入日報"))
+            Assert.That(dlg.Text, Does.Contain("仕入日報印刷を開始します").And.Contain("仕入日報プレビュー開始します"))
+            pv.Close()
             f.Close()
+            App.Forms.MellaVex.WindowState = FormWindowState.Normal
         End Using
     End Sub
 
