@@ -407,20 +407,20 @@ Public Class frmTegINP
                 ' The icons are read from files under the application path. If a file is missing,
                 ' an exception is raised, the error is reported, and the remaining buttons and
                 ' handlers are never added.
-                .Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\page_find.gif")
+                .Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)                            '検索開始
 
             With toolStripItemUpd
                 .Text = "更新"
-                .Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
             toolStripName.Items.Add(toolStripSep)
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New System.Drawing.Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)                               '閉じる
 

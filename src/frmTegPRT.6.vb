@@ -548,7 +548,7 @@ Partial Public Class frmTegPRT
                 .Text = "検索"
                 ' A missing icon file makes Bitmap throw. Every item and Click handler after that
                 ' point is then skipped.
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
 
             '追加
@@ -560,7 +560,7 @@ Partial Public Class frmTegPRT
 
             With toolStripDropDownPrint
                 .Text = "印刷"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -570,7 +570,7 @@ Partial Public Class frmTegPRT
 
             With toolStripItemExcel
                 .Text = "エクセル"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemExcel)
@@ -579,7 +579,7 @@ Partial Public Class frmTegPRT
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemEnd)

@@ -188,7 +188,7 @@ Partial Public Class frmshMoto
                 .Text = "検索(&S)"
                 ' A missing icon file makes the Bitmap constructor throw, so none of the later
                 ' buttons are added.
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/page_find.gif")
             End With
             ' Items appear on the toolbar in the order they are added here.
             toolStripName.Items.Add(toolStripItemSearch)
@@ -198,7 +198,7 @@ Partial Public Class frmshMoto
             '印刷
             With toolStripDropDownPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/action_print.gif")
                 ' The print and preview captions are set before both entries are placed in the
                 ' drop-down.
                 .DropDownItems.Add(toolStripItemPrint)
@@ -209,7 +209,7 @@ Partial Public Class frmshMoto
             'エクセル
             With toolStripItemExcel
                 .Text = "エクセル(&X)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -219,7 +219,7 @@ Partial Public Class frmshMoto
             '閉じる
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath + "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath + "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -1,0 +1,128 @@
+Option Strict Off
+
+''' <summary>
+''' Purchasing jobs (買掛管理表, 仕入先元帳, 支払予定表, 商品仕入管理表, 手形期日入力, 手形一覧表) on one database:
+''' two suppliers, two products and two months (2026/10, 2026/11) of purchase and payment slips, one paid by a note.
+''' </summary>
+<TestFixture>
+Public Class PurchaseTests
+
+    ''' <summary>
+    ''' S001 山田商事: opening balance 100,000; 10/05 purchase 10,000 + tax 1,000; 10/25 cash payment 50,000;
+    ''' 11/10 purchase 10,000 + tax 1,000; 11/20 note payment 30,000 due 2026/12/25.
+    ''' S002 鈴木工業: 11/15 purchase 3,000 + tax 300.
+    ''' </summary>
+    Private Shared Sub Seed()
+        TestDb.Fresh()
+        Supplier("S001", "山田商事", 100000)
+        Supplier("S002", "鈴木工業", 0)
+        Product("P001", "ボルト", 1000)
+        Product("P002", "ナット", 2000)
+        Purchase(1, "2026/10/05", "S001", "P001", "ボルト", 10, 1000, 1000)
+        Payment(2, "2026/10/25", "S001", "1", 50000, " ", " ")
+        Purchase(3, "2026/11/10", "S001", "P002", "ナット", 5, 2000, 1000)
+        Purchase(5, "2026/11/15", "S002", "P001", "ボルト", 3, 1000, 300)
+        Payment(4, "2026/11/20", "S001", "5", 30000, "T001", "2026/12/25")
+    End Sub
+
+    Private Shared Sub Supplier(ByVal code As String, ByVal name As String, ByVal zan As Long)
+        ' 140 closing day 末, 150 terms 翌月末 (131), 160 tax 伝票 ('1'), 170 opening balance
+        TestDb.Exec("insert into FS10 values('" & code & "','001','000','000','000','" & name & "','ｶﾅ','100-0001'," &
+                    "'東京都','千代田区',' ',' ',' ','31','131','1'," & zan & ")")
+    End Sub
+
+    Private Shared Sub Product(ByVal code As String, ByVal name As String, ByVal price As Single)
+        TestDb.Exec("insert into FS30 values('" & code & "','001','" & name & "','ｶﾅ',' ','個'," & price * 2 & "," & price & ",0,'1',' ','1',' ')")
+    End Sub
+
+    Private Shared Function Row(ByVal kind As String, ByVal sub_ As String, ByVal d As String, ByVal no As Long, ByVal line As Integer,
+                                ByVal tr As String, ByVal c120 As String, ByVal c140 As String, ByVal c170 As String,
+                                ByVal qty As Long, ByVal price As Single, ByVal amount As Long, ByVal c230 As String, ByVal c240 As String) As String
+        Return "insert into FS50 values('" & kind & "','" & sub_ & "','" & d & "','" & d & "'," & no & "," & line & ",'" & tr &
+               "','000','000','000','000','" & c120 & "','001','" & c140 & "',' ','個','" & c170 & "'," & qty & "," & price & "," &
+               amount & ",0,0,'" & c230 & "','" & c240 & "','31','0','2026/12/01')"
+    End Function
+
+    ''' <summary>A purchase slip as insSQL writes it for a supplier with slip tax: the line, the tax line, the total row 99.</summary>
+    Private Shared Sub Purchase(ByVal no As Long, ByVal d As String, ByVal tr As String, ByVal sy As String, ByVal name As String,
+                                ByVal qty As Long, ByVal price As Long, ByVal tax As Long)
+        TestDb.Exec(Row("3", "1", d, no, 1, tr, sy, name, "1", qty, price, qty * price, " ", "  "))
+        TestDb.Exec(Row("3", "1", d, no, 2, tr, "zeicode", "消費税", "1", 0, 0, tax, " ", "  "))
+        TestDb.Exec(Row("3", "1", d, no, 99, tr, "合計", " ", "1", 0, 0, qty * price + tax, " ", " "))
+    End Sub
+
+    ''' <summary>A payment slip: one line of the given kind (5 = note, with its number and due date), then the total row.</summary>
+    Private Shared Sub Payment(ByVal no As Long, ByVal d As String, ByVal tr As String, ByVal kind As String, ByVal amount As Long,
+                               ByVal tgNo As String, ByVal tgDate As String)
+        TestDb.Exec(Row("4", kind, d, no, 1, tr, tgNo, "みずほ銀行", "0", 0, 0, amount, " ", tgDate))
+        TestDb.Exec(Row("4", kind, d, no, 99, tr, " ", " ", "0", 0, 0, amount, " ", " "))
+    End Sub
+
+    ''' <summary>Opens a form as the menu does: a child of the main window.</summary>
+    Private Shared Function Open(Of T As Form)(ByVal f As T) As T
+        App.Forms.MellaVex.Show()
+        f.MdiParent = App.Forms.MellaVex
+        f.Show()
+        Ui.Pump(100)
+        Return f
+    End Function
+
+    Private Shared Sub Pick(ByVal cmb As ComboBox, ByVal text As String)
+        cmb.SelectedIndex = cmb.Items.IndexOf(text)
+        Assert.That(cmb.Text, [Is].EqualTo(text))
+    End Sub
+
+    Private Shared Function Tool(ByVal bar As ToolStrip, ByVal text As String) As ToolStripItem
+        For Each it As ToolStripItem In bar.Items
+            If it.Text.StartsWith(text) Then Return it
+            If TypeOf it Is ToolStripDropDownItem Then
+                For Each d As ToolStripItem In CType(it, ToolStripDropDownItem).DropDownItems
+                    If d.Text.StartsWith(text) Then Return d
+                Next
+            End If
+        Next
+        Throw New ArgumentException(text)
+    End Function
+
+    Private Shared Function Rows(ByVal lv As ListView) As String()
+        Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+    End Function
+
+    Private Shared Function Preview() As String
+        Return App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText
+    End Function
+
+    <TearDown>
+    Public Sub CloseForms()
+        For Each f In App.Forms.MellaVex.MdiChildren
+            f.Dispose()
+        Next
+        For Each f In App.Forms.MellaVex.Controls.OfType(Of Form)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+
+    <Test>
+    Public Sub KaikakeListsEachSupplierBalanceAndPreviewsThem()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = Open(App.Forms.frmKaikake)
+            Pick(f.cmbNen, "2026")
+            Pick(f.cmbMonth, "11")
+            Tool(f.ToolStrip, "検索").PerformClick()
+            ' previous balance, payments, carried, purchases, tax, month-end balance, terms, tax kind
+            Assert.That(Rows(f.kaiView), [Is].EqualTo(New String() {
+                "S001|山田商事|61,000|30,000|31,000|10,000|1,000|42,000|翌月末|伝",
+                "S002|鈴木工業|0|0|0|3,000|300|3,300|翌月末|伝",
+                "|◆◇　合計　◇◆|61,000|30,000|31,000|13,000|1,300|45,300| |"}))
+            Tool(f.ToolStrip, "プレビュー").PerformClick()
+            Ui.Pump(100)
+            Assert.That(Preview(), Does.Contain("KAIKAKE.fbd"))
+            Assert.That(Preview(), Does.Contain("仕入先名=山田商事" & vbTab & "前月繰越額=61,000" & vbTab & "支払額=30,000"))
+            Assert.That(Preview(), Does.Contain("当月残高=42,000" & vbTab & "手形残=30,000" & vbTab & "債務総額=72,000"))
+            Assert.That(App.Forms.frmkanriPrint.Text, [Is].EqualTo("買掛管理表"))
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(1))
+        End Using
+    End Sub
+
+End Class
