@@ -92,6 +92,13 @@ Public Class PurchaseTests
         Return App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText
     End Function
 
+    ''' <summary>The text of the files of this kind that a stand-in wrote into output/ since the given time, joined.</summary>
+    Private Shared Function Output(ByVal ext As String, ByVal since As DateTime) As String
+        Dim fs = New DirectoryInfo(OutputFolder.Folder).GetFiles("*" & ext).Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).OrderBy(Function(x) x.Name).ToArray()
+        Assert.That(fs, [Is].Not.Empty, "no " & ext & " in output/")
+        Return String.Join(vbLf, fs.Select(Function(x) File.ReadAllText(x.FullName)))
+    End Function
+
     <TearDown>
     Public Sub CloseForms()
         For Each f In App.Forms.MellaVex.MdiChildren
@@ -105,7 +112,7 @@ Public Class PurchaseTests
     <Test>
     Public Sub KaikakeListsEachSupplierBalanceAndPreviewsThem()
         Seed()
-        Using dlg As New Dialogs()
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
             Dim f = Open(App.Forms.frmKaikake)
             Pick(f.cmbNen, "2026")
             Pick(f.cmbMonth, "11")
@@ -121,7 +128,12 @@ Public Class PurchaseTests
             Assert.That(Preview(), Does.Contain("仕入先名=山田商事" & vbTab & "前月繰越額=61,000" & vbTab & "支払額=30,000"))
             Assert.That(Preview(), Does.Contain("当月残高=42,000" & vbTab & "手形残=30,000" & vbTab & "債務総額=72,000"))
             Assert.That(App.Forms.frmkanriPrint.Text, [Is].EqualTo("買掛管理表"))
-            Assert.That(dlg.Shown.Count, [Is].EqualTo(1))
+            Dim t = DateTime.Now
+            Tool(f.ToolStrip, "エクセル").PerformClick()
+            Dim xl = Output(".tsv", t)
+            Assert.That(xl, Does.Contain("コード" & vbTab & "仕入先名" & vbTab & "前月残高"))
+            Assert.That(xl, Does.Contain("S001" & vbTab & "山田商事" & vbTab & "61,000" & vbTab & "30,000" & vbTab & "31,000" & vbTab & "10,000" & vbTab & "1,000" & vbTab & "42,000" & vbTab & "30,000" & vbTab & "72,000"))
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(2))
         End Using
     End Sub
 
