@@ -137,4 +137,30 @@ Public Class PurchaseTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub ShMotoListsTheLedgerWithEachMonthsTaxOverAPeriod()
+        Seed()
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
+            Dim f = Open(App.Forms.frmshMoto)
+            f.chkKikan.Checked = True
+            Pick(f.cmbNen, "2026")
+            Pick(f.cmbMonth, "10")
+            Pick(f.cmbtoNen, "2026")
+            Pick(f.cmbtoMonth, "11")
+            Tool(f.ToolStrip, "検索").PerformClick()
+            Assert.That(Rows(f.shi_header)(0), [Is].EqualTo("S001|山田商事|100,000|80,000|20,000|20,000|2,000|42,000|翌月末|伝"))
+            f.shi_header.Items(0).Selected = True
+            f.shi_header.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.shi_header, New Object() {EventArgs.Empty})
+            ' each month's slip tax closes that month, and the running balance carries through both
+            Assert.That(Rows(f.shi_meisai).Select(Function(r) r.Substring(r.LastIndexOf("|"c) + 1)),
+                        [Is].EqualTo(New String() {"100,000", "110,000", "60,000", "61,000", "71,000", "41,000", "42,000"}))
+            Assert.That(Rows(f.shi_meisai)(3), Does.EndWith("|1,000|||61,000"))
+            Tool(f.ToolStrip, "プレビュー").PerformClick()
+            Ui.Pump(100)
+            Assert.That(Preview(), Does.Contain("KAIMOTO.fbd"))
+            Assert.That(Preview(), Does.Contain("金額=      1,000" & vbTab & "差引金額=     61,000"))
+            Assert.That(Preview(), Does.Contain("金額=        300" & vbTab & "差引金額=      3,300"))
+        End Using
+    End Sub
+
 End Class
