@@ -163,4 +163,25 @@ Public Class PurchaseTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub ShiharaiListsWhatIsDueForTheClosingDay()
+        Seed()
+        TestDb.Exec("insert into FS42 values('31')")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = Open(App.Forms.frmShiharai)
+            Pick(f.cmbNen, "2026")
+            Pick(f.cmbMonth, "11")
+            Pick(f.cmbDay, "末")
+            Tool(f.ToolStrip, "検索").PerformClick()
+            ' terms, carried, purchases, tax, to pay, pay date (翌月末), balance
+            Assert.That(Rows(f.shiView), [Is].EqualTo(New String() {
+                "S001|山田商事|翌月末|31,000|10,000|1,000|11,000|2026/12/31|42,000",
+                "S002|鈴木工業|翌月末|0|3,000|300|3,300|2026/12/31|3,300",
+                "|◆◇　合計　◇◆||31,000|13,000|1,300|14,300||45,300"}))
+            Dim t = DateTime.Now
+            Tool(f.ToolStrip, "エクセル").PerformClick()
+            Assert.That(Output(".tsv", t), Does.Contain("S001" & vbTab & "山田商事" & vbTab & "翌月末" & vbTab & "31,000" & vbTab & "10,000" & vbTab & "1,000" & vbTab & "11,000" & vbTab & "2026/12/31" & vbTab & "42,000"))
+        End Using
+    End Sub
+
 End Class
