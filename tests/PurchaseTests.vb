@@ -72,16 +72,11 @@ Public Class PurchaseTests
         Assert.That(cmb.Text, [Is].EqualTo(text))
     End Sub
 
+    ''' <summary>A toolbar button or, before it, an item of a toolbar drop-down (印刷 > 印刷 / プレビュー).</summary>
     Private Shared Function Tool(ByVal bar As ToolStrip, ByVal text As String) As ToolStripItem
-        For Each it As ToolStripItem In bar.Items
-            If it.Text.StartsWith(text) Then Return it
-            If TypeOf it Is ToolStripDropDownItem Then
-                For Each d As ToolStripItem In CType(it, ToolStripDropDownItem).DropDownItems
-                    If d.Text.StartsWith(text) Then Return d
-                Next
-            End If
-        Next
-        Throw New ArgumentException(text)
+        Dim items = bar.Items.OfType(Of ToolStripDropDownItem)().SelectMany(Function(d) d.DropDownItems.Cast(Of ToolStripItem)()).
+                    Concat(bar.Items.Cast(Of ToolStripItem)().Where(Function(i) Not TypeOf i Is ToolStripDropDownItem))
+        Return items.First(Function(i) i.Text.StartsWith(text))
     End Function
 
     Private Shared Function Rows(ByVal lv As ListView) As String()
@@ -97,6 +92,24 @@ Public Class PurchaseTests
         Dim fs = New DirectoryInfo(OutputFolder.Folder).GetFiles("*" & ext).Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).OrderBy(Function(x) x.Name).ToArray()
         Assert.That(fs, [Is].Not.Empty, "no " & ext & " in output/")
         Return String.Join(vbLf, fs.Select(Function(x) File.ReadAllText(x.FullName)))
+    End Function
+
+    ''' <summary>The text of the PDF (cups-pdf) printed since the given time that holds the marker, waiting for it a little.</summary>
+    Private Shared Function Pdf(ByVal since As DateTime, ByVal marker As String) As String
+        Dim dirs = {"/var/spool/cups-pdf/ANONYMOUS", Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")}
+        For n = 1 To 150
+            For Each d In dirs.Where(Function(x) Directory.Exists(x))
+                For Each f In New DirectoryInfo(d).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso x.Length > 0)
+                    Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & f.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                    Dim text = p.StandardOutput.ReadToEnd()
+                    p.WaitForExit()
+                    If text.Contains(marker) Then Return text
+                Next
+            Next
+            Ui.Pump(100)
+        Next
+        Assert.Fail("no PDF printed with " & marker)
+        Return Nothing
     End Function
 
     <TearDown>
@@ -181,6 +194,37 @@ Public Class PurchaseTests
             Dim t = DateTime.Now
             Tool(f.ToolStrip, "エクセル").PerformClick()
             Assert.That(Output(".tsv", t), Does.Contain("S001" & vbTab & "山田商事" & vbTab & "翌月末" & vbTab & "31,000" & vbTab & "10,000" & vbTab & "1,000" & vbTab & "11,000" & vbTab & "2026/12/31" & vbTab & "42,000"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SettlingANoteInTegINPMovesItToTheSettledTabOfTegPRT()
+        Seed()
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
+            Dim inp = Open(App.Forms.frmTegINP)
+            inp.opShi.Checked = True
+            Pick(inp.cmbNen, "2026")
+            Pick(inp.cmbMonth, "12")
+            Pick(inp.cmbDay, "25")
+            Tool(inp.ToolStrip, "検索").PerformClick()
+            ' due date, note no, supplier, amount, bank
+            Assert.That(Rows(inp.tegView), [Is].EqualTo(New String() {"2026/12/25|T001|山田商事|30,000|みずほ銀行| "}))
+            Tool(inp.ToolStrip, "更新").PerformClick()
+            Assert.That(inp.tegView.Items.Count, [Is].EqualTo(0))
+
+            Dim prt = Open(App.Forms.frmTegPRT)
+            Pick(prt.cmbTeg, "支払手形")
+            Tool(prt.ToolStrip, "検索").PerformClick()
+            Assert.That(prt.mkView.Items.Count, [Is].EqualTo(0), "nothing left unsettled")
+            prt.tgTab.SelectedIndex = 1
+            Tool(prt.ToolStrip, "検索").PerformClick()
+            ' due date, slip date, slip no, supplier, note no, amount, bank
+            Assert.That(Rows(prt.ksView), [Is].EqualTo(New String() {"2026/12/25|2026/11/20|4|山田商事|T001|30,000|みずほ銀行| "}))
+            Dim t = DateTime.Now
+            Tool(prt.ToolStrip, "印刷").PerformClick()
+            Dim printed = Pdf(t, "T001")
+            Assert.That(printed, Does.Contain("期日別決済手形一覧表"))
+            Assert.That(printed, Does.Match("山田商事\s+T001\s+30,000\s+みずほ銀行"))
         End Using
     End Sub
 
