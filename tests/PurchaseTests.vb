@@ -126,7 +126,11 @@ Public Class PurchaseTests
     Public Sub KaikakeListsEachSupplierBalanceAndPreviewsThem()
         Seed()
         Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
-            Dim f = Open(App.Forms.frmKaikake)
+            App.Forms.MellaVex.Show()
+            Ui.MenuItem(App.Forms.MellaVex.MenuStrip.Items, "仕入管理", "買掛管理表").PerformClick()
+            Ui.Pump(100)
+            Dim f = App.Forms.frmKaikake
+            Assert.That(f.MdiParent, [Is].SameAs(App.Forms.MellaVex))
             Pick(f.cmbNen, "2026")
             Pick(f.cmbMonth, "11")
             Tool(f.ToolStrip, "検索").PerformClick()
@@ -225,6 +229,27 @@ Public Class PurchaseTests
             Dim printed = Pdf(t, "T001")
             Assert.That(printed, Does.Contain("期日別決済手形一覧表"))
             Assert.That(printed, Does.Match("山田商事\s+T001\s+30,000\s+みずほ銀行"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ShSyohinTotalsPurchasesPerProductForTheMonthAndTheYear()
+        Seed()
+        TestDb.Exec("insert into FS40 values('001','ネジ類')")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = Open(App.Forms.frmshSyohin)
+            Pick(f.cmbNen, "2026")
+            Pick(f.cmbMonth, "11")
+            Tool(f.ToolStrip, "検索").PerformClick()
+            ' month qty/amount, cumulated from the fiscal year's start (April) qty/amount; category and grand totals
+            Assert.That(Rows(f.syView), [Is].EqualTo(New String() {
+                "P001|ボルト|3|3,000|13|13,000",
+                "P002|ナット|5|10,000|5|10,000",
+                "|(001ネジ類)||13,000||23,000",
+                "|◆◇　合計　◇◆||13,000||23,000"}))
+            Dim t = DateTime.Now
+            Tool(f.ToolStrip, "印刷").PerformClick()
+            Assert.That(Pdf(t, "商品仕入管理表"), Does.Match("P002\s+ナット\s+5\s+10,000\s+5\s+10,000"))
         End Using
     End Sub
 
