@@ -381,7 +381,7 @@ Partial Public Class frmTegPRT
             End If
 
         Catch ex As Exception
-            Call errProc("frmShiharai-toolstripPrintPreView_Click", ex.ToString())
+            Call errProc("frmTegPRT-toolstripPrintPreView_Click", ex.ToString())
         End Try
     End Sub
 

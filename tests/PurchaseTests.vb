@@ -253,4 +253,48 @@ Public Class PurchaseTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub PayableBalanceNetsReturnsAndDropsSettledNotes()
+        Seed()
+        ' S002 returns one bolt (kind 2, with its slip tax), and the note of S001 is settled
+        TestDb.Exec(Row("3", "2", "2026/11/16", 6, 1, "S002", "P001", "ボルト", "1", 1, 1000, 1000, " ", "  "))
+        TestDb.Exec(Row("3", "2", "2026/11/16", 6, 2, "S002", "zeicode", "消費税", "1", 0, 0, 100, " ", "  "))
+        TestDb.Exec("update FS50 set FS50260 = '1' where FS50010 = '4' and FS50020 = '5'")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = Open(App.Forms.frmKaikake)
+            Pick(f.cmbNen, "2026")
+            Pick(f.cmbMonth, "11")
+            Tool(f.ToolStrip, "検索").PerformClick()
+            Assert.That(Rows(f.kaiView)(1), [Is].EqualTo("S002|鈴木工業|0|0|0|2,000|200|2,200|翌月末|伝"))
+            Tool(f.ToolStrip, "プレビュー").PerformClick()
+            ' a settled note is still a payment but no longer an open note
+            Assert.That(Preview(), Does.Contain("当月残高=42,000" & vbTab & "手形残=0" & vbTab & "債務総額=42,000"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub DueDatesFollowTheTermsAndTheNoteDueDay()
+        ' terms: first digit months ahead, then the day (31 = month end, February of a leap year too)
+        Assert.That(dateNyu("2026", "11", "131"), [Is].EqualTo("2026/12/31"))
+        Assert.That(dateNyu("2026", "11", "020"), [Is].EqualTo("2026/11/20"))
+        Assert.That(dateNyu("2027", "12", "210"), [Is].EqualTo("2028/02/10"))
+        Assert.That(dateNyu("2028", "01", "131"), [Is].EqualTo("2028/02/29"))
+        ' only the notes due on the chosen day are settled
+        Seed()
+        Payment(7, "2026/11/21", "S002", "5", 5000, "T002", "2026/12/26")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim inp = Open(App.Forms.frmTegINP)
+            inp.opShi.Checked = True
+            Pick(inp.cmbNen, "2026")
+            Pick(inp.cmbMonth, "12")
+            Pick(inp.cmbDay, "25")
+            Tool(inp.ToolStrip, "検索").PerformClick()
+            Tool(inp.ToolStrip, "更新").PerformClick()
+            Dim prt = Open(App.Forms.frmTegPRT)
+            Pick(prt.cmbTeg, "支払手形")
+            Tool(prt.ToolStrip, "検索").PerformClick()
+            Assert.That(Rows(prt.mkView), [Is].EqualTo(New String() {"2026/12/26|2026/11/21|7|鈴木工業|T002|5,000|みずほ銀行| "}))
+        End Using
+    End Sub
+
 End Class
