@@ -122,6 +122,12 @@ Public Class PurchaseTests
         Next
     End Sub
 
+    ''' <summary>Later fixtures start the main window afresh.</summary>
+    <OneTimeTearDown>
+    Public Sub CloseMainWindow()
+        App.Forms.MellaVex = Nothing
+    End Sub
+
     <Test>
     Public Sub KaikakeListsEachSupplierBalanceAndPreviewsThem()
         Seed()
@@ -177,6 +183,9 @@ Public Class PurchaseTests
             Assert.That(Preview(), Does.Contain("KAIMOTO.fbd"))
             Assert.That(Preview(), Does.Contain("金額=      1,000" & vbTab & "差引金額=     61,000"))
             Assert.That(Preview(), Does.Contain("金額=        300" & vbTab & "差引金額=      3,300"))
+            Dim t = DateTime.Now
+            Tool(f.ToolStrip, "エクセル").PerformClick()
+            Assert.That(Output(".tsv", t), Does.Contain("1,000" & vbTab & vbTab & vbTab & "61,000"))
         End Using
     End Sub
 
