@@ -197,9 +197,9 @@ Public Class frmSonekiBunki
                 strSql = strSql & " where FS50010 = '1'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
-                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
+                        If arylst.Item(ll).FS50060R = 99 Or arylst.Item(ll).FS50120R = "zeicode" Then Continue For
                         ' Only FS50020R = "1" adds the amount, and every other value subtracts it.
                         If arylst.Item(ll).FS50020R = "1" Then
                             l売上高 = l売上高 + arylst.Item(ll).FS50200R
@@ -242,9 +242,9 @@ Public Class frmSonekiBunki
                 strSql = strSql & " where FS50010 = '3'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
-                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
+                        If arylst.Item(ll).FS50060R = 99 Or arylst.Item(ll).FS50120R = "zeicode" Then Continue For
                         If arylst.Item(ll).FS50020R = "1" Then
                             l変動費 = l変動費 + arylst.Item(ll).FS50200R
                         Else
