@@ -196,7 +196,7 @@ Partial Module COMMONMDL
 
                 strSQL = Nothing
                 ' Quotes in inpDate are doubled so the value cannot end the SQL literal.
-                strSQL = "select * from FZ60 where FZ60010 <'" & Replace(inpDate, "'", "''") & " '"
+                strSQL = "select * from FZ60 where FZ60010 <'" & Replace(inpDate, "'", "''") & "'"
                 ' Sorted by item and then by date, newest first, so the latest stocktake before
                 ' inpDate comes first for each item.
                 strSQL += " order by FZ60020,FZ60010 DESC"

@@ -5,7 +5,7 @@ Partial Module COMMONMDL
 	
 	' Purpose   : 原価（単価）の端数処理
 	' Return    : 原価
-	Private Function cmp売上原価(ByVal sng仕入金額 As Single, ByVal sng売上原価合計 As Single, ByVal sng仕入数量 As Single, ByVal sng売上数量 As Single, Optional ByVal cmpSw As Boolean = True) As Single
+	Public Function cmp売上原価(ByVal sng仕入金額 As Single, ByVal sng売上原価合計 As Single, ByVal sng仕入数量 As Single, ByVal sng売上数量 As Single, Optional ByVal cmpSw As Boolean = True) As Single
 		' The unit cost is rounded to two decimals. Example with cmpSw True: amount 1000, booked
 		' cost 400, quantity 10, sold 4 gives (1000 - 400) / (10 - 4) = 100. With cmpSw False it
 		' is the plain amount / quantity.

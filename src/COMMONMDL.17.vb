@@ -92,7 +92,7 @@ Partial Module COMMONMDL
     '返り値:計算結果
     '機能説明:Arg1(伝票日付)とArg2(税区分)とArg3(計算する金額)
     '備考:
-    Private Function 税抜金額計算(ByVal strDenDate As String, ByVal str税区分 As String, ByVal 仕入金額 As Long) As Long
+    Public Function 税抜金額計算(ByVal strDenDate As String, ByVal str税区分 As String, ByVal 仕入金額 As Long) As Long
 
         Dim sng消費税 As Single
         Dim dblRate(1) As Double    '税率を保持

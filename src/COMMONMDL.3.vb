@@ -132,7 +132,7 @@ Partial Module COMMONMDL
                 strSql = Nothing
                 strSql = strSql & "select * from FZ60"
                 strSql = strSql & " where FZ60010 ='"
-                strSql = strSql & Replace(tanaDate, "'", "''") & " '"
+                strSql = strSql & Replace(tanaDate, "'", "''") & "'"
 
                 blnRet = FETCHCLS.fetchFZ60(strSql, arrFZ60)
                 'FZ60を全取得
@@ -145,7 +145,7 @@ Partial Module COMMONMDL
                 strSql = Nothing
                 strSql = strSql & "select * from FZ60"
                 strSql = strSql & " where FZ60010 <'"
-                strSql = strSql & Replace(tanaDate, "'", "''") & " '"
+                strSql = strSql & Replace(tanaDate, "'", "''") & "'"
                 ' Rows come grouped by product with the newest month first. The IndexOf and
                 ' LastIndexOf lookups below depend on this, since they take one product's rows as
                 ' a single unbroken block.
@@ -356,7 +356,7 @@ Partial Module COMMONMDL
 
             cmpZaiko = True
 
-            OrderBy = {"FS30100", "FS30020", "FS30010"}
+            OrderBy = {"FS30110", "FS30020", "FS30010"}
             ' February is "29" here. Month end is used only as an upper bound in a string
             ' comparison.
             lastDay = {"31", "29", "31", "30", "31", "30", "31", "31", "30", "31", "30", "31"}
@@ -375,7 +375,7 @@ Partial Module COMMONMDL
                 '選択位置設定
                 If selOrder = "1" Then
 
-                    strSql = strSql & " where FS30100" _
+                    strSql = strSql & " where FS30110" _
                             & " between"
 
                 ElseIf selOrder = "2" Then

@@ -76,8 +76,8 @@ Partial Public Class FETCHCLS
                         Next
                         ' A date is accepted only when its rows sum to a positive quantity; a zero
                         ' or negative total falls through to the next earlier date.
-                        If num > 0& And cnvSeireki(FZ60ArrayList(minusIndex).FZ60010R) < inpDate Then
-                            tanaDate = FZ60ArrayList(minusIndex).FZ60010R
+                        If num > 0& And cnvSeireki(FZ60ArrayList(0).FZ60010R) < inpDate Then
+                            tanaDate = FZ60ArrayList(0).FZ60010R
                             blnReturn = True
                             Exit For
                         End If

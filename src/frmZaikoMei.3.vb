@@ -40,7 +40,7 @@ Partial Public Class frmZaikoMei
                     EndCode = Trim(Microsoft.VisualBasic.Left(cmbEnd.Text, 13))
                 End If
             Else
-                sortKey = "FS30100"
+                sortKey = "FS30110"
                 If chkAll.Checked = True Then
                     StartCode = " "
                     EndCode = "FFFFFFFFFFFFF"
