@@ -337,21 +337,21 @@ Public Class frmTana
             '作成
             With toolStripItemCreate
                 .Text = "作成"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh.gif")
             End With
             toolStripName.Items.Add(toolStripItemCreate)
 
             '検索
             With toolStripItemSearch
                 .Text = "検索"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
             '更新
             With toolStripItemUpdate
                 .Text = "更新"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_save.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_save.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpdate)
 
@@ -360,7 +360,7 @@ Public Class frmTana
             ' 閉じる
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

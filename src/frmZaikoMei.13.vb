@@ -18,7 +18,7 @@ Partial Public Class frmZaikoMei
                 .Text = "検索"
                 ' A missing icon file throws here, which skips every later item and all click
                 ' handlers.
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
@@ -28,7 +28,7 @@ Partial Public Class frmZaikoMei
 
             With toolStripDropDownPrint
                 .Text = "印刷"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
                 ' Print and preview are menu items under this drop-down, so their handlers attach
                 ' to those items, not to the drop-down button.
                 .DropDownItems.Add(toolStripItemPrint)
@@ -39,7 +39,7 @@ Partial Public Class frmZaikoMei
             'エクセル
             With toolStripItemExcel
                 .Text = "エクセル"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
             End With
             toolStripName.Items.Add(toolStripItemExcel)
 
@@ -48,7 +48,7 @@ Partial Public Class frmZaikoMei
             ' 閉じる
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 
