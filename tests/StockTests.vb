@@ -76,6 +76,19 @@ Public Class StockTests
         TestDb.Exec("update FZ60 set FZ60050 = 14 where FZ60010 = '2024/04' and FZ60020 = 'A001'")
     End Sub
 
+    ''' <summary>The 在庫月報 rows of a month, after an optional setting of the form.</summary>
+    Private Shared Function ZaikoRows(ByVal y As String, ByVal m As String, Optional ByVal setup As Action(Of frmZaiko) = Nothing) As String()
+        Dim f = Open(App.Forms.frmZaiko)
+        Try
+            SetMonth(f.cmbNen, f.cmbMonth, y, m)
+            If setup IsNot Nothing Then setup(f)
+            Tool(f, "検索").PerformClick()
+            Return Rows(f.zaiView)
+        Finally
+            f.Close()
+        End Try
+    End Function
+
     <Test>
     Public Sub TanaCreatesTheMonthsStocktakeShowsBookStockAndRecordsTheCount()
         Seed()
@@ -166,6 +179,94 @@ Public Class StockTests
             Assert.That(mei(3), Does.Contain("【次月繰越】").And.Contain("|16|"))
             Assert.That(dlg.Shown, [Is].Empty, dlg.Text)
             f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub CarriedStockIsTheLatestCountedStocktakePlusTheMonthsAfterIt()
+        Seed()
+        AprilCounted()
+        ' May's stocktake is made but not counted: June carries April's count 14 and May's +10 -8
+        Assert.That(FZ60INS("2024/05"), [Is].Null)
+        Using dlg As New Dialogs()
+            Assert.That(ZaikoRows("2024", "06"), [Is].EqualTo(New String() {"A001|商品A|16|1,600|0|0|16|100.00|1,600"}))
+            ' with no stocktake at all every slip before June is carried, at the purchase price
+            TestDb.Exec("delete from FZ60")
+            Assert.That(ZaikoRows("2024", "06"), [Is].EqualTo(New String() {"A001|商品A|17|1,700|0|0|17|100.00|1,700"}))
+            Assert.That(dlg.Shown, [Is].Empty, dlg.Text)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ANewStocktakeIsPricedFromTheLastCountedOneElseFromThePurchasePrice()
+        Seed()
+        AprilCounted()
+        TestDb.Exec("update FZ60 set FZ60060 = 120 where FZ60020 = 'A001';update FS30 set FS30080 = 60 where FS30010 = 'B002'")
+        Assert.That(FZ60INS("2024/05"), [Is].Null)
+        Assert.That(FZ60("2024/05"), [Is].EqualTo(New String() {"A001|0|120", "B002|0|60"}))
+    End Sub
+
+    <Test>
+    Public Sub MovingAverageCostsIssuesAtTheAverageBeforeThemAndValuesTheCloseAlike()
+        Seed()
+        AprilCounted()
+        TestDb.Exec("update FC00 set FC00310 = '2'")
+        FETCHCLS.initDataSet()
+        Dim since = DateTime.Now.AddSeconds(-1)
+        Try
+            Using dlg As New Dialogs(DialogResult.Yes)
+                ' 14 at 100 and 10 for 1,100: the sale of 8 costs 2,500 / 24 = 104.17; the 16 left 1,667 / 16 = 104.19
+                Assert.That(ZaikoRows("2024", "05"), [Is].EqualTo(New String() {"A001|商品A|14|1,400|10|8|16|104.19|1,667"}))
+                Dim f = Open(App.Forms.frmZaikoMei)
+                SetMonth(f.cmbNen, f.cmbMonth, "2024", "05")
+                Tool(f, "検索").PerformClick()
+                Tool(f, "印刷").PerformClick()
+                f.Close()
+                Dim printed = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("入出庫台帳プリンタ出力_*.txt") _
+                              .Where(Function(x) x.LastWriteTime >= since).Single()
+                Dim text = File.ReadAllText(printed.FullName, Encoding.UTF8)
+                Assert.That(text, Does.Contain("出庫数量=8" & vbTab & "出庫単価=104.17" & vbTab & "出庫金額=833"))
+                Assert.That(text, Does.Contain("104.19)" & vbTab & "差引数量=16" & vbTab & "備考=(在庫金額1,667)"))
+            End Using
+        Finally
+            TestDb.Exec("update FC00 set FC00310 = '1'")
+            FETCHCLS.initDataSet()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub ShelfOrderSelectsProductsByTheirShelf()
+        Seed()
+        TestDb.Exec("insert into FS49 values('T1');insert into FS49 values('T2')")
+        Using dlg As New Dialogs()
+            Dim rows = ZaikoRows("2024", "05", Sub(f)
+                                                 f.opTana.PerformClick()
+                                                 f.chkAll.Checked = False
+                                                 f.cmbStart.SelectedItem = "T2"
+                                                 f.cmbEnd.SelectedItem = "T2"
+                                                 f.chkAllData.Checked = True
+                                             End Sub)
+            Assert.That(rows.Select(Function(r) r.Split("|"c)(0)), [Is].EqualTo(New String() {"B002"}))
+            Assert.That(dlg.Shown, [Is].Empty, dlg.Text)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub TanaAsksForAStocktakeAndARowAndZaikoRefusesAReversedRange()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim t = Open(App.Forms.frmTana)
+            SetMonth(t.cmbNen, t.cmbMonth, "2024", "05")
+            Tool(t, "検索").PerformClick()
+            Tool(t, "更新").PerformClick()
+            t.Close()
+            Assert.That(ZaikoRows("2024", "05", Sub(f)
+                                                    f.chkAll.Checked = False
+                                                    f.cmbStart.SelectedIndex = 1
+                                                    f.cmbEnd.SelectedIndex = 0
+                                                End Sub), [Is].Empty)
+            Assert.That(dlg.Shown.Select(Function(x) x.Split("|"c)(1)),
+                        [Is].EqualTo(New String() {"棚卸データがありません。作成してください", "商品を選択してください", "範囲指定に誤りがあります"}))
         End Using
     End Sub
 
