@@ -191,12 +191,13 @@ Public Class frmSonekiBunki
             ' Both totals use the same range, built from the year and month chosen in the combo
             ' boxes.
             If fromToSet(selDate, sDate) = True Then
-                ' Rows with FS50010 = '1' are totalled as sales. BETWEEN includes both ends of the
-                ' range.
+                ' Rows with FS50010 = '1' are totalled as sales, leaving out tax rows and the slip
+                ' total rows (99). BETWEEN includes both ends of the range.
                 strSql = "select * from FS50"
                 strSql = strSql & " where FS50010 = '1'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
+                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
                         ' Only FS50020R = "1" adds the amount, and every other value subtracts it.
@@ -237,10 +238,11 @@ Public Class frmSonekiBunki
             If fromToSet(selDate, sDate) = True Then
                 strSql = "select * from FS50"
                 ' Rows with FS50010 = '3' are totalled as recorded variable costs, with the same
-                ' sign rule as sales.
+                ' sign rule and the same rows left out as sales.
                 strSql = strSql & " where FS50010 = '3'"
                 strSql = strSql & " and FS50040 between '" & sDate.startDay & "'"
                 strSql = strSql & " and '" & sDate.endDay & "'"
+                strSql = strSql & " and FS50120 <> 'zeicode' and FS50060 <> 99"
                 If FETCHCLS.fetchMei(strSql, arylst) = True Then
                     For ll = 0 To arylst.Count - 1
                         If arylst.Item(ll).FS50020R = "1" Then
@@ -317,13 +319,13 @@ Public Class frmSonekiBunki
                 .Text = "検索"
                 ' Each icon is loaded from the application folder. If a file cannot be loaded, the
                 ' exception skips the remaining buttons and the handler wiring below.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
             With toolStripItemUpd
                 .Text = "計算"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -331,7 +333,7 @@ Public Class frmSonekiBunki
 
             With toolStripItemEnd
                 .Text = "閉じる"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 
