@@ -32,6 +32,12 @@ Public Class StockTests
                     "'合計',' ',' ','0',' ',0,0," & qty * price & ",0," & qty * price & ",' ',' ',' ','0','" & day & "');")
     End Sub
 
+    ''' <summary>Each test opens the main window afresh (Open); the next test class finds none.</summary>
+    <TearDown>
+    Public Sub CloseMainWindow()
+        App.Forms.MellaVex = Nothing
+    End Sub
+
     ''' <summary>Opens a form inside the main window as the menu does.</summary>
     Private Shared Function Open(Of T As Form)(ByVal f As T) As T
         App.Forms.MellaVex.Show()
