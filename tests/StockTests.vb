@@ -170,7 +170,8 @@ Public Class StockTests
     Public Sub ZaikoMeiListsOneProductsMovementsWithARunningBalance()
         Seed()
         AprilCounted()
-        Using dlg As New Dialogs()
+        Dim since = DateTime.Now.AddSeconds(-1)
+        Using dlg As New Dialogs(DialogResult.Yes)
             Dim f = Open(App.Forms.frmZaikoMei)
             SetMonth(f.cmbNen, f.cmbMonth, "2024", "05")
             Tool(f, "検索").PerformClick()
@@ -183,7 +184,15 @@ Public Class StockTests
             Assert.That(mei(1), [Is].EqualTo("2024/05/08|3|仕入||10||24|備考3"))
             Assert.That(mei(2), [Is].EqualTo("2024/05/15|4|売上|||8|16|備考4"))
             Assert.That(mei(3), Does.Contain("【次月繰越】").And.Contain("|16|"))
-            Assert.That(dlg.Shown, [Is].Empty, dlg.Text)
+            ' a name that cannot name a sheet: the sheet takes the product code
+            TestDb.Exec("update FS30 set FS30030 = '商品/A' where FS30010 = 'A001'")
+            Tool(f, "エクセル").PerformClick()
+            Dim sheet = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("A001_*.tsv") _
+                        .Where(Function(x) x.LastWriteTime >= since).Single()
+            Dim lines = File.ReadAllLines(sheet.FullName, Encoding.UTF8)
+            Assert.That(lines(4), [Is].EqualTo("2024/05/08" & vbTab & "3" & vbTab & "仕入" & vbTab & vbTab & "10" & vbTab & vbTab & "24" & vbTab & "備考3"))
+            Assert.That(lines(6), Does.Contain("【次月繰越】").And.Contain(vbTab & "16" & vbTab).And.Contain("1,600)"))
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(1), dlg.Text)
             f.Close()
         End Using
     End Sub
