@@ -98,7 +98,7 @@ Public Class StockTests
     <Test>
     Public Sub TanaCreatesTheMonthsStocktakeShowsBookStockAndRecordsTheCount()
         Seed()
-        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
             Dim f = Open(App.Forms.frmTana)
             SetMonth(f.cmbNen, f.cmbMonth, "2024", "04")
             Tool(f, "作成").PerformClick()
@@ -120,7 +120,11 @@ Public Class StockTests
             Tool(f, "作成").PerformClick()
             Ui.Pump(100)
             Assert.That(FZ60("2024/04"), [Is].EqualTo(New String() {"A001|14|100", "B002|0|50"}))
-            Assert.That(dlg.Shown.Count, [Is].EqualTo(2), dlg.Text)
+            ' June's book stock starts from April's count: 14 + 10 - 8
+            SetMonth(f.cmbNen, f.cmbMonth, "2024", "06")
+            Tool(f, "作成").PerformClick()
+            Assert.That(Rows(f.tanaView)(0), [Is].EqualTo("A001|商品A|T1|16|0|100.00"))
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(3), dlg.Text)
             f.Close()
         End Using
     End Sub
