@@ -563,8 +563,9 @@ Partial Module COMMONMDL
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            ' The mailto link opens the system's default mail handler with the address filled in.
-            System.Diagnostics.Process.Start("mailto:" & strMailAdr)
+            ' xdg-open hands the mailto link to the desktop's mail program with the address filled
+            ' in (Mono cannot open a URL by itself).
+            System.Diagnostics.Process.Start("xdg-open", "mailto:" & strMailAdr)
 
             Cursor.Current = Cursors.Default
 

@@ -363,18 +363,18 @@ Public Class frmImportFS30
         Try
             With toolStripItemUpd
                 .Text = "インポート(&I)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
             With toolStripItemDel
                 .Text = "削除(&D)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table_delete.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table_delete.gif")
             End With
             toolStripName.Items.Add(toolStripItemDel)
             toolStripName.Items.Add(toolStripSep)
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
             ' イベントリスナーの生成
