@@ -49,12 +49,13 @@ Public Class MellaVex
         Dim defnavi As String = IniFileRead("ARTeMiS", "NAVI", "", filePathName(FETCHCLS.GetAppPath, "artemis_sys.ini"))
 
         Try
-            ' Show plus Refresh paints the splash at once. The message loop does not pump while
-            ' Sleep blocks the UI thread for 2000 ms, so without Refresh the splash could stay
-            ' blank.
+            ' Show plus Refresh paints the splash at once, and DoEvents lets Mono put the window on
+            ' screen. The message loop does not pump while Sleep blocks the UI thread for 2000 ms,
+            ' so without them the splash could stay blank.
             Dim Tmp As New frmStart
             Tmp.Show()
             Tmp.Refresh()
+            Application.DoEvents()
             System.Threading.Thread.Sleep(2000)
             Tmp.Close()
             Tmp.Dispose()
