@@ -346,18 +346,18 @@ Public Class frmLabel
                 .Text = "検索(&S)"
                 ' If an icon file is missing, New Bitmap throws. The catch below reports it, and
                 ' the items and click handlers after that point are not added.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemSearch)
             With Me.toolStripItemPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemPrint)
             toolStripName.Items.Add(Me.toolStripSep)
             With Me.toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
             AddHandler toolStripItemSearch.Click, AddressOf toolstripSearch_Click

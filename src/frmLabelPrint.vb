@@ -507,7 +507,7 @@ Public Class frmLabelPrint
                 .Text = "印刷(&P)"
                 ' If either icon fails to load, the rest of this method, including both AddHandler
                 ' calls, is skipped.
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
             End With
             toolStripName.Items.Add(toolStripItemPrint)
 
@@ -517,7 +517,7 @@ Public Class frmLabelPrint
             '終了クリックとアイコンのセット
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -24,7 +24,7 @@ Partial Public Class frmMT10
                 .Text = "更新(&U)"
                 ' If an icon file is missing, the Bitmap constructor throws. The remaining items
                 ' and all click handlers are then skipped, and errProc reports the error.
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
             '印刷
@@ -32,7 +32,7 @@ Partial Public Class frmMT10
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint
                 .Text = "印刷(&I)"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -40,7 +40,7 @@ Partial Public Class frmMT10
             '閉じる
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New System.Drawing.Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -1431,7 +1431,7 @@ Public Class frmMT30
             '修正削除プルダウン
             With toolStripItemUpd  'ﾒﾆｭｰｱｲﾃﾑの設定
                 .Text = "更新(&U)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemUpd)
@@ -1441,7 +1441,7 @@ Public Class frmMT30
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint  'ﾒﾆｭｰｱｲﾃﾑの設定
                 .Text = "印刷(&I)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/table.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -1450,7 +1450,7 @@ Public Class frmMT30
             '閉じる
             With toolStripItemEnd  'ﾒﾆｭｰｱｲﾃﾑの設定
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
 
             toolStripName.Items.Add(toolStripItemEnd)

@@ -431,13 +431,13 @@ Public Class frmMT40
                 ' Each icon is loaded from the icons folder under the application path. If a file
                 ' cannot be loaded, the catch skips every later step, so later buttons are not
                 ' added and neither click handler is attached.
-                .Image = New Bitmap(GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -1354,7 +1354,7 @@ Public Class frmMT41
                 .Text = "更新(&U)"
                 ' New Bitmap throws when the icon file is missing. The catch below reports it, and
                 ' the items and Click handlers after that point are not added.
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\" & "icons" & "\" & "action_refresh_blue.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/" & "icons" & "/" & "action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
 
@@ -1363,7 +1363,7 @@ Public Class frmMT41
             toolStripItemPrintPreView.Text = "プレビュー(&V)"
             With toolStripDropDownPrint
                 .Text = "印刷(&I)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\" & "icons" & "\" & "table.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/" & "icons" & "/" & "table.gif")
                 .DropDownItems.Add(toolStripItemPrint)
                 .DropDownItems.Add(toolStripItemPrintPreView)
             End With
@@ -1372,7 +1372,7 @@ Public Class frmMT41
             '終了処理
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\" & "icons" & "\" & "action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath & "/" & "icons" & "/" & "action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

@@ -956,12 +956,12 @@ Public Class frmMT48
             ' ツールバーボタンをツールバーに追加
             With toolStripItemUpd
                 .Text = "更新(&U)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_refresh_blue.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_refresh_blue.gif")
             End With
             toolStripName.Items.Add(toolStripItemUpd)
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

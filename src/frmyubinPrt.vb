@@ -676,14 +676,14 @@ Public Class frmyubinPrt
 
             With Me.toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\page_find.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/page_find.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemSearch)
 
             '印刷ボタン設定
             With Me.toolStripItemPrint
                 .Text = "印刷(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_print.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_print.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemPrint)
 
@@ -691,7 +691,7 @@ Public Class frmyubinPrt
             '終了ボタン設定
             With Me.toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath() & "\icons\action_stop.gif")
+                .Image = New Bitmap(FETCHCLS.GetAppPath() & "/icons/action_stop.gif")
             End With
             toolStripName.Items.Add(Me.toolStripItemEnd)
 
