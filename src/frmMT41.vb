@@ -209,6 +209,15 @@ Public Class frmMT41
     Private Sub printView_DoubleClick(sender As Object, e As EventArgs) Handles printView.DoubleClick
         Dim lstVwIte As New ListViewItem
         Try
+            '選択した担当者(合計行以外)の目標を表示
+            If printView.SelectedItems.Count > 0 Then
+                lstVwIte = printView.SelectedItems(0)
+                If lstVwIte.Text <> "" Then
+                    If frmMokuDisp(lstVwIte.Text) Then
+                        frmMT41Moku.ShowDialog()
+                    End If
+                End If
+            End If
         Catch ex As Exception
             Call COMMONMDL.errProc("frmMT41-printView_DoubleClick", ex.ToString)
         End Try

@@ -20,10 +20,11 @@ Public Class MasterTests
         Ui.Pump(50)
     End Sub
 
-    Private Shared Function Count(ByVal sql As String) As Integer
-        Dim list As New ArrayList
-        Return If(FETCHCLS.existCheck(sql), 1, 0)
-    End Function
+    ''' <summary>Raises a control's Click or DoubleClick as a mouse click on it does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal what As String)
+        GetType(Control).GetMethod("On" & what, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        Ui.Pump(50)
+    End Sub
 
     <TearDown>
     Public Sub CloseForms()
@@ -131,6 +132,89 @@ Public Class MasterTests
         Assert.That(COMMONMDL.FC00260Z, [Is].EqualTo(10))
         Assert.That(COMMONMDL.FC00280Z, [Is].EqualTo("20"))
         Assert.That(COMMONMDL.FC00240K, [Is].EqualTo("12"))
+    End Sub
+
+    <Test>
+    Public Sub CategoryIsAddedChangedAndDeletedButKeptWhileAProductUsesIt()
+        TestDb.Fresh()
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes)
+            Dim f = Open(Of frmMT40)("台帳管理", "分類設定")
+            f.buncode.Text = "A1" : Tool(f, "更新")
+            f.bunname.Text = "食品" : Tool(f, "更新")
+            f.buncode.Text = "B2" : f.bunname.Text = "雑貨" : Tool(f, "更新")
+            f.opsyu.PerformClick()
+            f.kenlist.SelectedIndex = 0
+            f.bunname.Text = "食料品" : Tool(f, "更新")
+            Assert.That(FETCHCLS.NameSet("select FS40020 as itemName from FS40 where FS40010 = 'A1'"), [Is].EqualTo("食料品"))
+            TestDb.Exec("insert into FS30(FS30010,FS30020,FS30030,FS30040,FS30050,FS30060,FS30070,FS30080,FS30090,FS30100,FS30110,FS30120,FS30130) values('S1','A1','品',' ',' ',' ',0,0,0,' ',' ','1',' ')")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("分類名が入力されていません"))
+            Assert.That(dlg.Text, Does.Contain("商品に登録済の為削除不可です"))
+            f.kenlist.SelectedIndex = 1 : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS40 where FS40010 = 'B2'"), [Is].False)
+            Assert.That(FETCHCLS.existCheck("select * from FS40 where FS40010 = 'A1'"), [Is].True)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub RemarkIsAddedChangedAndDeletedPerSlipKind()
+        TestDb.Fresh()
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.Yes)
+            Dim f = Open(Of frmMT48)("台帳管理", "備考設定")
+            f.selTab.SelectedIndex = 2
+            Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("備考が入力されていません"))
+            f.shibikoh.Text = "月末払い" : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS48 where FS48010 = '3' and FS48020 = '月末払い'"), [Is].True)
+            f.opsyu.PerformClick()
+            f.shilist.SelectedIndex = 0
+            f.shibikoh.Text = "翌月払い" : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS48 where FS48010 = '3' and FS48020 = '翌月払い'"), [Is].True)
+            f.opdel.PerformClick()
+            f.shilist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS48"), [Is].False)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub StaffWithTargetsIsSavedListedShownAndKeptWhileACustomerUsesIt()
+        TestDb.Fresh()
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes)
+            Dim f = Open(Of frmMT41)("台帳管理", "担当者設定")
+            f.tancode.Text = "01" : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("担当者名が入力されていません"))
+            f.tanname.Text = "佐藤" : f.muri1.Text = "1000" : f.mara1.Text = "300" : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS411 where FS411010 = '01' and FS411040 = 1000"), [Is].True)
+            f.opsyu.PerformClick()
+            f.kenlist.SelectedIndex = 0
+            f.muri2.Text = "500" : Tool(f, "更新")
+            f.Page.SelectedIndex = 1 : Raise(f.Page, "Click")
+            Assert.That(f.printView.Items(0).SubItems(2).Text, [Is].EqualTo("1,500"))
+            ' a double click on a staff row shows the targets in frmMT41Moku
+            Dim shown As String = Nothing
+            Dim t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   If App.Forms.frmMT41Moku.Visible Then
+                                       t.Stop()
+                                       shown = App.Forms.frmMT41Moku.tanaName.Text & "/" & App.Forms.frmMT41Moku.mokGp.Controls("uriKei").Text
+                                       App.Forms.frmMT41Moku.cmdEnd.PerformClick()
+                                   End If
+                               End Sub
+            t.Start()
+            f.printView.Items(0).Selected = True
+            Raise(f.printView, "DoubleClick")
+            Assert.That(shown, [Is].EqualTo("01 佐藤/1,500"))
+            f.Page.SelectedIndex = 0 : Raise(f.Page, "Click")
+            TestDb.Exec("insert into FT10(FT10010,FT10020,FT10030,FT10040,FT10050,FT10060,FT10070,FT10080,FT10090,FT10100,FT10110,FT10120,FT10130,FT10140,FT10150,FT10160,FT10170) values('001','01',' ',' ',' ','得意先',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',0)")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("設定済みの為削除不可です"))
+            TestDb.Exec("delete from FT10")
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS41"), [Is].False)
+            Assert.That(FETCHCLS.existCheck("select * from FS411"), [Is].False)
+        End Using
     End Sub
 
 End Class
