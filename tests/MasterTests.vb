@@ -217,4 +217,41 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ''' <summary>A sales slip line of product sy (FS50120), the way frmInpDen stores one.</summary>
+    Private Shared Sub SlipLine(ByVal sy As String)
+        TestDb.Exec("insert into FS50 values('1','1',' ','2024/04/01',1,1,'001',' ',' ',' ',' ','" & sy & "',' ',' ',' ',' ',' ',1,100,100,0,0,' ',' ','31',' ',' ')")
+    End Sub
+
+    <Test>
+    Public Sub ProductIsAddedChangedListedAndKeptWhileASlipUsesIt()
+        TestDb.Fresh()
+        TestDb.Exec("insert into FS40 values('A1','食品')")
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.Yes)
+            Dim f = Open(Of frmMT30)("台帳管理", "商品設定")
+            f.sycode.Text = "S1" : f.cmbbuncode.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("商品名が入力されていません"))
+            f.syname.Text = "りんご" : f.furigana.Text = "リンゴ" : f.uritan.Text = "150" : f.shitan.Text = "100"
+            Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS30 where FS30010 = 'S1' and FS30020 = 'A1' and FS30070 = 150"), [Is].True)
+            f.opsyu.PerformClick()
+            f.kenlist.SelectedIndex = 0
+            f.syname.Text = "青りんご" : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS30 where FS30030 = '青りんご'"), [Is].True)
+            SlipLine("S1")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("伝票が入力済みの為、削除できません"))
+            f.page.SelectedIndex = 1 : Raise(f.page, "Click")
+            f.ToolStrip.Items.OfType(Of ToolStripDropDownButton)().First().DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("プレビュー")).PerformClick()
+            Ui.Pump(100)
+            Dim sheet = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("*.tsv").OrderBy(Function(x) x.LastWriteTime).Last()
+            Assert.That(File.ReadAllText(sheet.FullName), Does.Contain("青りんご"))
+            f.page.SelectedIndex = 0 : Raise(f.page, "Click")
+            TestDb.Exec("delete from FS50")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS30"), [Is].False)
+        End Using
+    End Sub
+
 End Class
