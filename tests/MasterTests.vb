@@ -254,4 +254,38 @@ Public Class MasterTests
         End Using
     End Sub
 
+
+    <Test>
+    Public Sub CustomerIsAddedWithAClosingDayChangedListedAndKeptWhileASlipUsesIt()
+        TestDb.Fresh()
+        TestDb.Exec("insert into FS41 values('01',' ','佐藤')")
+        TestDb.Exec("insert into FS42 values('20')")
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.Yes)
+            Dim f = Open(Of frmMT10)("台帳管理", "取引先設定")
+            f.tkCode.Text = "001" : f.cmbTanto.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("得意先名が入力されていません"))
+            f.tkName.Text = "山田商店" : f.tkFuri.Text = "ヤマダ"
+            Assert.That(f.cmbtkShime.Items.Cast(Of String)(), Does.Contain("20"))
+            f.cmbtkShime.Text = "20"
+            Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FT10 where FT10010 = '001' and FT10020 = '01' and FT10140 = '20'"), [Is].True)
+            f.opsyu.PerformClick()
+            f.kenlist.SelectedIndex = 0
+            f.tkName.Text = "山田商会" : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FT10 where FT10060 = '山田商会'"), [Is].True)
+            SlipLine("S1")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("売掛データに登録済みの為、削除不可です。"))
+            f.ToolStrip.Items.OfType(Of ToolStripDropDownButton)().First().DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("プレビュー")).PerformClick()
+            Ui.Pump(100)
+            Dim sheet = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("*.tsv").OrderBy(Function(x) x.LastWriteTime).Last()
+            Assert.That(File.ReadAllText(sheet.FullName), Does.Contain("山田商会"))
+            TestDb.Exec("delete from FS50")
+            f.opdel.PerformClick()
+            f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FT10"), [Is].False)
+        End Using
+    End Sub
+
 End Class
