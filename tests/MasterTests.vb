@@ -288,4 +288,49 @@ Public Class MasterTests
         End Using
     End Sub
 
+
+    ''' <summary>What pdfinfo says of a PDF that cups-pdf made since a time (in ~/PDF or its spool folder).</summary>
+    Private Shared Function Pdf(ByVal since As DateTime) As String
+        Dim dirs = {Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
+        Dim deadline = DateTime.Now.AddSeconds(30)
+        Do
+            For Each folder In dirs.Where(AddressOf Directory.Exists)
+                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1))
+                    Dim p = Process.Start(New ProcessStartInfo("pdfinfo", """" & f.FullName & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                    Dim info = p.StandardOutput.ReadToEnd()
+                    p.WaitForExit()
+                    If p.ExitCode = 0 Then Return info
+                Next
+            Next
+            Ui.Pump(300)
+        Loop While DateTime.Now < deadline
+        Assert.Fail("no PDF printed")
+        Return Nothing
+    End Function
+
+    Private Const Customer As String = "insert into FT10 values('001','01',' ',' ',' ','山田商店','ﾔﾏﾀﾞ','100-0001','東京都千代田区','千代田1-1',' ',' ',' ','31',' ',' ',0)"
+
+    <Test>
+    Public Sub TransferSlipsOfTheDaysSalesPrintToPdf()
+        TestDb.Fresh()
+        TestDb.Exec(Customer)
+        Dim today = Date.Today.ToString("yyyy/MM/dd")
+        TestDb.Exec("insert into FS50 values('1','1',' ','" & today & "',7,99,'001',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',0,12345,0,0,0,' ',' ','31',' ',' ')")
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.OK, DialogResult.Yes)
+            Dim f = Open(Of frmyubinPrt)("台帳管理", "印刷", "払込取扱票印刷")
+            f.yubinTab.SelectedIndex = 1 : Raise(f.yubinTab, "Click")
+            f.myouji.Text = "山田" : f.kozakigou.Text = "00120" : f.kozano.Text = "1234567"
+            f.btnUpd.PerformClick()
+            Assert.That(IniFileRead("yubin", "kozano", "", TestDb.IniPath), [Is].EqualTo("1234567"))
+            f.yubinTab.SelectedIndex = 0 : Raise(f.yubinTab, "Click")
+            Tool(f, "検索")
+            Assert.That(f.yubinView.Items.Count, [Is].EqualTo(1))
+            Assert.That(f.yubinView.Items(0).SubItems(2).Text, [Is].EqualTo("山田商店"))
+            Dim since = DateTime.Now
+            Tool(f, "印刷")
+            Assert.That(dlg.Shown.Last(), Does.Contain("1件のデータを選択中です"))
+            Assert.That(Pdf(since), Does.Match("Pages:\s+1\b"))
+        End Using
+    End Sub
+
 End Class
