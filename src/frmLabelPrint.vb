@@ -85,6 +85,7 @@ Public Class frmLabelPrint
             End With
 
             '差出人情報が設定されていない場合
+            FETCHCLS.fetchFC00(FC00)
             If FC00.FC00070R = " " Or _
                FC00.FC00080R = " " Or _
                FC00.FC00090R = " " Or _
@@ -146,6 +147,8 @@ Public Class frmLabelPrint
     ''' <remarks></remarks>
     Private Sub toolstripEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
+            'ShowDialogを終了してから破棄する(破棄だけでは呼び出し元が無効のまま残る)
+            Me.Close()
             Me.Dispose()
         Catch ex As Exception
             errProc("frmLabelPrint-toolstripEnd_Click", ex.ToString)

@@ -2,7 +2,8 @@ Public Class frmMT41Moku
 
     Private Sub cmdEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEnd.Click
         Try
-            ' Disposing the form also closes its window.
+            'ShowDialogを終了してから破棄する(破棄だけでは呼び出し元が無効のまま残る)
+            Me.Close()
             Me.Dispose()
         Catch ex As Exception
             errProc("frmMT41_cmdEnd_Click", ex.ToString)

@@ -22,6 +22,7 @@ Public Class frmZipIns
                     MsgBox("郵便番号データインポートが完了しました。", MsgBoxStyle.Information, "郵便番号インポート")
                     ' The form closes only after a successful import. On failure it stays open so
                     ' the user can retry.
+                    Me.Close()
                     Me.Dispose()
                 Else
                     ' A False result raises no exception, so it is reported here separately.
@@ -36,6 +37,7 @@ Public Class frmZipIns
     End Sub
     Private Sub cmdEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEnd.Click
         Try
+            Me.Close()
             Me.Dispose()
         Catch ex As Exception
             errProc("frmZipIns-cmdEnd_Click", ex.ToString)

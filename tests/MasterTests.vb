@@ -14,9 +14,14 @@ Public Class MasterTests
         Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 
+    ''' <summary>The form's toolbar button whose text starts with text.</summary>
+    Private Shared Function ToolItem(ByVal f As Form, ByVal text As String) As ToolStripItem
+        Return f.Controls.OfType(Of ToolStrip)().First(Function(t) Not TypeOf t Is StatusStrip).Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith(text))
+    End Function
+
     ''' <summary>Clicks the form's toolbar button whose text starts with text.</summary>
     Private Shared Sub Tool(ByVal f As Form, ByVal text As String)
-        f.Controls.OfType(Of ToolStrip)().First().Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith(text)).PerformClick()
+        ToolItem(f, text).PerformClick()
         Ui.Pump(50)
     End Sub
 
@@ -205,6 +210,7 @@ Public Class MasterTests
             f.printView.Items(0).Selected = True
             Raise(f.printView, "DoubleClick")
             Assert.That(shown, [Is].EqualTo("01 佐藤/1,500"))
+            Assert.That(App.Forms.MellaVex.Enabled, [Is].True, "main window usable again")
             f.Page.SelectedIndex = 0 : Raise(f.Page, "Click")
             TestDb.Exec("insert into FT10(FT10010,FT10020,FT10030,FT10040,FT10050,FT10060,FT10070,FT10080,FT10090,FT10100,FT10110,FT10120,FT10130,FT10140,FT10150,FT10160,FT10170) values('001','01',' ',' ',' ','得意先',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',0)")
             f.opdel.PerformClick()
@@ -331,6 +337,61 @@ Public Class MasterTests
             Assert.That(dlg.Shown.Last(), Does.Contain("1件のデータを選択中です"))
             Assert.That(Pdf(since), Does.Match("Pages:\s+1\b"))
         End Using
+    End Sub
+
+
+    ''' <summary>Runs action on a modal form once it shows (from inside its modal loop).</summary>
+    Private Shared Sub WhenShown(ByVal f As Form, ByVal action As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If f.Visible Then
+                                   t.Stop()
+                                   action()
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Test>
+    Public Sub AddressLabelsWithTheSenderPrintToPdf()
+        TestDb.Fresh()
+        TestDb.Exec(Customer)
+        TestDb.Exec("update FC00 set FC00070 = '100-0002', FC00080 = '鈴木商事', FC00090 = '東京都', FC00100 = '千代田2-2'")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = Open(Of frmLabel)("台帳管理", "印刷", "宛名ラベル印刷")
+            Tool(f, "検索")
+            Assert.That(f.tkView.Items.Count, [Is].EqualTo(1))
+            Dim since = DateTime.Now
+            Dim senderEnabled As Boolean
+            Dim p = App.Forms.frmLabelPrint
+            WhenShown(p, Sub()
+                             senderEnabled = p.chk差出人.Enabled
+                             p.chk差出人.Checked = True
+                             ToolItem(p, "印刷").PerformClick()
+                             ToolItem(p, "閉じる").PerformClick()
+                         End Sub)
+            Tool(f, "印刷")
+            Assert.That(f.Enabled And App.Forms.MellaVex.Enabled, [Is].True, "main window usable again")
+            Assert.That(senderEnabled, [Is].True)
+            Assert.That(dlg.Text, Does.Contain("宛名ラベル印刷（差出人付）を開始します"))
+            Assert.That(Pdf(since), Does.Match("Pages:\s+1\b"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SenderCannotBePrintedWhileTheCompanyAddressIsBlank()
+        TestDb.Fresh()
+        TestDb.Exec(Customer)
+        Dim f = Open(Of frmLabel)("台帳管理", "印刷", "宛名ラベル印刷")
+        Tool(f, "検索")
+        Dim senderEnabled As Boolean = True
+        Dim p = App.Forms.frmLabelPrint
+        WhenShown(p, Sub()
+                         senderEnabled = p.chk差出人.Enabled
+                         ToolItem(p, "閉じる").PerformClick()
+                     End Sub)
+        Tool(f, "印刷")
+        Assert.That(senderEnabled, [Is].False)
     End Sub
 
 End Class
