@@ -394,4 +394,38 @@ Public Class MasterTests
         Assert.That(senderEnabled, [Is].False)
     End Sub
 
+
+    <Test>
+    Public Sub PostalCodesAreBuiltFromKenAllAndFoundByTheAddressSearch()
+        TestDb.Fresh()
+        TestDb.Exec("insert into FS41 values('01',' ','佐藤')")
+        Dim csv = Path.Combine(FETCHCLS.GetAppPath(), "KEN_ALL.CSV")
+        File.WriteAllLines(csv, {
+            """13101"",""100  "",""1000001"",""ﾄｳｷｮｳﾄ"",""ﾁﾖﾀﾞｸ"",""ﾁﾖﾀﾞ"",""東京都"",""千代田区"",""千代田"",0,0,0,0,0,0",
+            """13101"",""100  "",""1000002"",""ﾄｳｷｮｳﾄ"",""ﾁﾖﾀﾞｸ"",""ｺｳｷｮｶﾞｲｴﾝ"",""東京都"",""千代田区"",""皇居外苑"",0,0,0,0,0,0"},
+            Text.Encoding.GetEncoding(932))
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.OK)
+            Dim m = Open(Of frmMT00)("台帳管理", "基本設定")
+            Assert.That(m.cmdZip.Enabled, [Is].True)
+            Dim z = App.Forms.frmZipIns
+            WhenShown(z, Sub() z.cmdOk.PerformClick())
+            m.cmdZip.PerformClick()
+            Assert.That(dlg.Text, Does.Contain("郵便番号データインポートが完了しました。"))
+            Assert.That(m.cmdZip.Enabled, [Is].False)
+            Assert.That(File.Exists(csv), [Is].False, "KEN_ALL.CSV removed as the box was ticked")
+            Assert.That(App.Forms.MellaVex.Enabled, [Is].True)
+        End Using
+        Dim f = Open(Of frmMT10)("台帳管理", "取引先設定")
+        f.tkzipNo.Text = "100-0002" : f.cmdtkZip.PerformClick()
+        Assert.That(f.tkAdr1.Text & "|" & f.tkAdr2.Text, [Is].EqualTo("東京都千代田区|皇居外苑"))
+        ' a short code opens the search by prefecture, city and town
+        f.tkzipNo.Text = "" : f.cmdtkZip.PerformClick()
+        Ui.Pump(200)
+        Dim s = App.Forms.frmZipSearch
+        Assert.That(s.cmbKen.Text & s.cmbShi.Text, [Is].EqualTo("東京都千代田区"))
+        s.listCho.SelectedIndex = s.listCho.Items.IndexOf("千代田") : Raise(s.listCho, "Click")
+        s.cmdOk.PerformClick()
+        Assert.That(f.tkzipNo.Text & "|" & f.tkAdr1.Text & "|" & f.tkAdr2.Text, [Is].EqualTo("1000001|東京都千代田区|千代田"))
+    End Sub
+
 End Class
