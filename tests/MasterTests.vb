@@ -38,6 +38,11 @@ Public Class MasterTests
         Next
     End Sub
 
+    <OneTimeTearDown>
+    Public Sub CloseMainWindow()
+        App.Forms.MellaVex = Nothing
+    End Sub
+
     <Test>
     Public Sub ClosingDayIsAddedOfferedToPartnersAndKeptWhileUsed()
         TestDb.Fresh()
