@@ -111,7 +111,7 @@ Partial Class frmMT00
         Me.txtName.MaxLength = 50
         Me.txtName.Location = New System.Drawing.Point(100, 45)
         Me.txtName.Name = "txtName"
-        Me.txtName.Size = New System.Drawing.Size(200, 19)
+        Me.txtName.Size = New System.Drawing.Size(185, 19)
         Me.txtName.TabIndex = 1
         '
         'Label3
@@ -129,7 +129,7 @@ Partial Class frmMT00
         Me.txtAdr1.MaxLength = 50
         Me.txtAdr1.Location = New System.Drawing.Point(100, 70)
         Me.txtAdr1.Name = "txtAdr1"
-        Me.txtAdr1.Size = New System.Drawing.Size(200, 19)
+        Me.txtAdr1.Size = New System.Drawing.Size(185, 19)
         Me.txtAdr1.TabIndex = 2
         '
         'Label4
@@ -147,7 +147,7 @@ Partial Class frmMT00
         Me.txtAdr2.MaxLength = 50
         Me.txtAdr2.Location = New System.Drawing.Point(100, 95)
         Me.txtAdr2.Name = "txtAdr2"
-        Me.txtAdr2.Size = New System.Drawing.Size(200, 19)
+        Me.txtAdr2.Size = New System.Drawing.Size(185, 19)
         Me.txtAdr2.TabIndex = 3
         '
         'Label5
@@ -182,7 +182,7 @@ Partial Class frmMT00
         Me.txtBank.MaxLength = 50
         Me.txtBank.Location = New System.Drawing.Point(100, 145)
         Me.txtBank.Name = "txtBank"
-        Me.txtBank.Size = New System.Drawing.Size(200, 19)
+        Me.txtBank.Size = New System.Drawing.Size(185, 19)
         Me.txtBank.TabIndex = 5
         '
         'Label7
@@ -200,7 +200,7 @@ Partial Class frmMT00
         Me.txtShiten.MaxLength = 50
         Me.txtShiten.Location = New System.Drawing.Point(100, 170)
         Me.txtShiten.Name = "txtShiten"
-        Me.txtShiten.Size = New System.Drawing.Size(200, 19)
+        Me.txtShiten.Size = New System.Drawing.Size(185, 19)
         Me.txtShiten.TabIndex = 6
         '
         'Label8
@@ -217,7 +217,7 @@ Partial Class frmMT00
         Me.txtKoza.MaxLength = 50
         Me.txtKoza.Location = New System.Drawing.Point(100, 195)
         Me.txtKoza.Name = "txtKoza"
-        Me.txtKoza.Size = New System.Drawing.Size(200, 19)
+        Me.txtKoza.Size = New System.Drawing.Size(185, 19)
         Me.txtKoza.TabIndex = 7
         '
         'gbKaisya
