@@ -31,6 +31,17 @@ Public Class MasterTests
         Ui.Pump(50)
     End Sub
 
+    ''' <summary>Clicks the toolbar's 印刷 &gt; プレビュー (the list through Excel).</summary>
+    Private Shared Sub Preview(ByVal f As Form)
+        f.Controls.OfType(Of ToolStrip)().First().Items.OfType(Of ToolStripDropDownButton)().First().DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("プレビュー")).PerformClick()
+        Ui.Pump(100)
+    End Sub
+
+    ''' <summary>The text of the sheet the Excel stand-in wrote last into output/.</summary>
+    Private Shared Function LastSheet() As String
+        Return File.ReadAllText(New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("*.tsv").OrderBy(Function(x) x.LastWriteTime).Last().FullName)
+    End Function
+
     <TearDown>
     Public Sub CloseForms()
         For Each f In App.Forms.MellaVex.MdiChildren
@@ -190,7 +201,7 @@ Public Class MasterTests
     <Test>
     Public Sub StaffWithTargetsIsSavedListedShownAndKeptWhileACustomerUsesIt()
         TestDb.Fresh()
-        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes)
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes)
             Dim f = Open(Of frmMT41)("台帳管理", "担当者設定")
             f.tancode.Text = "01" : Tool(f, "更新")
             Assert.That(dlg.Text, Does.Contain("担当者名が入力されていません"))
@@ -216,6 +227,8 @@ Public Class MasterTests
             Raise(f.printView, "DoubleClick")
             Assert.That(shown, [Is].EqualTo("01 佐藤/1,500"))
             Assert.That(App.Forms.MellaVex.Enabled, [Is].True, "main window usable again")
+            Preview(f)
+            Assert.That(LastSheet(), Does.Contain("佐藤"))
             f.Page.SelectedIndex = 0 : Raise(f.Page, "Click")
             TestDb.Exec("insert into FT10(FT10010,FT10020,FT10030,FT10040,FT10050,FT10060,FT10070,FT10080,FT10090,FT10100,FT10110,FT10120,FT10130,FT10140,FT10150,FT10160,FT10170) values('001','01',' ',' ',' ','得意先',' ',' ',' ',' ',' ',' ',' ',' ',' ',' ',0)")
             f.opdel.PerformClick()
@@ -253,10 +266,8 @@ Public Class MasterTests
             f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
             Assert.That(dlg.Text, Does.Contain("伝票が入力済みの為、削除できません"))
             f.page.SelectedIndex = 1 : Raise(f.page, "Click")
-            f.ToolStrip.Items.OfType(Of ToolStripDropDownButton)().First().DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("プレビュー")).PerformClick()
-            Ui.Pump(100)
-            Dim sheet = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("*.tsv").OrderBy(Function(x) x.LastWriteTime).Last()
-            Assert.That(File.ReadAllText(sheet.FullName), Does.Contain("青りんご"))
+            Preview(f)
+            Assert.That(LastSheet(), Does.Contain("青りんご"))
             f.page.SelectedIndex = 0 : Raise(f.page, "Click")
             TestDb.Exec("delete from FS50")
             f.opdel.PerformClick()
@@ -288,10 +299,8 @@ Public Class MasterTests
             f.opdel.PerformClick()
             f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
             Assert.That(dlg.Text, Does.Contain("売掛データに登録済みの為、削除不可です。"))
-            f.ToolStrip.Items.OfType(Of ToolStripDropDownButton)().First().DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith("プレビュー")).PerformClick()
-            Ui.Pump(100)
-            Dim sheet = New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("*.tsv").OrderBy(Function(x) x.LastWriteTime).Last()
-            Assert.That(File.ReadAllText(sheet.FullName), Does.Contain("山田商会"))
+            Preview(f)
+            Assert.That(LastSheet(), Does.Contain("山田商会"))
             TestDb.Exec("delete from FS50")
             f.opdel.PerformClick()
             f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
