@@ -135,11 +135,13 @@ Public Class MasterTests
     <Test>
     Public Sub CompanySettingsAreSavedAndLoadedOnTheNextStart()
         TestDb.Fresh()
-        Using dlg As New Dialogs(DialogResult.OK, DialogResult.Yes)
+        Using dlg As New Dialogs(DialogResult.OK, DialogResult.OK, DialogResult.Yes)
             Dim f = Open(Of frmMT00)("台帳管理", "基本設定")
             Tool(f, "更新")
             Assert.That(dlg.Text, Does.Contain("会社名が入力されていません"))
             f.txtName.Text = "山田商店" : f.txtZip.Text = "100-0001"
+            f.txtNewDate.Text = "2019/10/32" : Tool(f, "更新")
+            Assert.That(dlg.Text, Does.Contain("適用日は年/月/日で入力してください"))
             f.txtNewDate.Text = "2019/10/01" : f.txtNewRate.Text = "10" : f.txtNewRate2.Text = "8"
             f.cmbShime.Text = "20" : f.cmbKessan.Text = "12"
             Tool(f, "更新")
