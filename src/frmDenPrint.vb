@@ -1,8 +1,26 @@
-Option Strict Off
-Option Explicit On
+Partial Public Class frmDenPrint
 
-' PLACEHOLDER: to be written (see issues)
-Public Class frmDenPrint
-    Inherits System.Windows.Forms.Form
-    Friend WithEvents 納品AxFBRX As New AxFBR.AxFBRX
+
+    Private Sub frmDenPrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+
+        Catch ex As System.Exception
+            errProc("frmDenPrint-Load", ex.ToString)
+
+        End Try
+
+    End Sub
+
+    Private Sub frmDenPrint_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Try
+            Me.Dispose()
+            ' 納品書を閉じたら伝票入力へ戻る
+            frmInpDen.Activate()
+
+        Catch ex As Exception
+            errProc("frmDenPrint-FormClosed", ex.ToString)
+        End Try
+    End Sub
+
 End Class

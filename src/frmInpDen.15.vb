@@ -8,7 +8,8 @@ Partial Public Class frmInpDen
 
     'クイックアクセスメニュー用設定<2009.02.07>
     Private Sub toolStripMenuSet(ByVal toolStripName As System.Windows.Forms.ToolStrip)
-        ' Every button field must already be created. If any icon file is missing, New Bitmap
+        ' The icons are read through IO.File so that the backslash paths resolve under Mono as well
+        ' (GDI+ opens a file name as given). Every button field must already be created. If any icon file is missing, New Bitmap
         ' throws, errProc reports it, and the buttons after that point and all click handlers are
         ' left off.
         Try
@@ -16,7 +17,7 @@ Partial Public Class frmInpDen
                 ' The & before P makes Alt+P the access key. Keep the letters distinct so each key
                 ' reaches one button.
                 .Text = "先頭(&P)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_back.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\action_back.gif"))
             End With
             ' Items show left to right in the order they are added, so reordering these blocks
             ' reorders the toolbar.
@@ -24,37 +25,37 @@ Partial Public Class frmInpDen
 
             With toolStripItemBack
                 .Text = "前(&B)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\arrow_left.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\arrow_left.gif"))
             End With
             toolStripName.Items.Add(toolStripItemBack)
 
             With toolStripItemNext
                 .Text = "次(&N)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\arrow_right.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\arrow_right.gif"))
             End With
             toolStripName.Items.Add(toolStripItemNext)
 
             With toolStripItemNextAll
                 .Text = "最後(&L)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_forward.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\action_forward.gif"))
             End With
             toolStripName.Items.Add(toolStripItemNextAll)
 
             With toolStripItemSearch
                 .Text = "検索(&S)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\page_find.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\page_find.gif"))
             End With
             toolStripName.Items.Add(toolStripItemSearch)
 
             With toolStripItemDel
                 .Text = "削除(&D)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\page_delete.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\page_delete.gif"))
             End With
             toolStripName.Items.Add(toolStripItemDel)
 
             With toolStripItemWr
                 .Text = "保存(&W)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_save.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\action_save.gif"))
             End With
             toolStripName.Items.Add(toolStripItemWr)
 
@@ -63,7 +64,7 @@ Partial Public Class frmInpDen
 
             With toolStripItemCal
                 .Text = "カレンダー(&C)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\calendar.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\calendar.gif"))
             End With
             toolStripName.Items.Add(toolStripItemCal)
 
@@ -71,7 +72,7 @@ Partial Public Class frmInpDen
 
             With toolStripItemEnd
                 .Text = "閉じる(&E)"
-                .Image = New Bitmap(FETCHCLS.GetAppPath & "\icons\action_stop.gif")
+                .Image = New Bitmap(IO.File.OpenRead(FETCHCLS.GetAppPath & "\icons\action_stop.gif"))
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 

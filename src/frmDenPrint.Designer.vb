@@ -1,0 +1,54 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmDenPrint
+    Inherits System.Windows.Forms.Form
+
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.納品AxFBRX = New AxFBR.AxFBRX
+        CType(Me.納品AxFBRX, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        '納品AxFBRX
+        '
+        Me.納品AxFBRX.Location = New System.Drawing.Point(-1, 0)
+        Me.納品AxFBRX.Name = "納品AxFBRX"
+        Me.納品AxFBRX.Size = New System.Drawing.Size(785, 561)
+        Me.納品AxFBRX.TabIndex = 1
+        '
+        'frmDenPrint
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(784, 562)
+        Me.Controls.Add(Me.納品AxFBRX)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmDenPrint"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        CType(Me.納品AxFBRX, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents 納品AxFBRX As AxFBR.AxFBRX
+
+End Class
