@@ -476,7 +476,8 @@ Partial Public Class frmInpDen
                 .TopLevel = False
                 ' Once the form is hosted, this position is relative to the parent's client area.
                 .Location = New Point(500, 120)
-                My.Forms.MellaVex.Controls.Add(My.Forms.frmDenSearch)
+                ' MdiParent alone hosts it in the main window's MDI area (Mono refuses a child form
+                ' that was first added to the main window's own Controls).
                 .MdiParent = My.Forms.MellaVex
                 .Show()
                 .BringToFront()

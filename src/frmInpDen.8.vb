@@ -216,16 +216,15 @@ Partial Public Class frmInpDen
     End Sub
 
     ''' <summary>
-    ''' TopLevel must be False before the form is added to MellaVex.Controls, because Windows
-    ''' Forms rejects a top-level form as a child control. Location is in the parent's client
-    ''' coordinates.
+    ''' TopLevel is set False and MdiParent hosts the form in the main window's MDI area (Mono
+    ''' refuses a child form that was first added to MellaVex.Controls). Location is in the
+    ''' parent's client coordinates.
     ''' </summary>
     Private Sub toolBtnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             With frmDenSearch
                 .TopLevel = False
                 .Location = New Point(500, 120)
-                MellaVex.Controls.Add(frmDenSearch)
                 .MdiParent = MellaVex
                 .Show()
                 .BringToFront()

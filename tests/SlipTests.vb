@@ -118,6 +118,101 @@ Public Class SlipTests
         End Using
     End Sub
 
+
+    <Test>
+    Public Sub PurchaseSlipFromThePickersIsSaved()
+        TestDb.Fresh()
+        Masters()
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            Tab(f, 2)
+            Key(f.txtTrCode, Keys.F1)
+            App.Forms.frmTkSelect.kenlist.SelectedIndex = 0
+            App.Forms.frmTkSelect.btnOk.PerformClick()
+            Ui.Pump(50)
+            Key(f.shiPage.Controls("shiSyCode1"), Keys.F1)
+            App.Forms.frmSySelect.kenlist.SelectedIndex = 1
+            App.Forms.frmSySelect.btnOk.PerformClick()
+            Ui.Pump(50)
+            Enter(f, f.shiPage, "shiSu1", "20")
+            Enter(f, f.shiPage, "shiTanka1", "150")
+            f.btnSave.PerformClick()
+            Ui.Pump(100)
+            Console.WriteLine(dlg.Text)
+            For Each r In Rows("select * from FS50 order by FS50060") : Console.WriteLine(r) : Next
+            For Each r In Rows("select * from FS47") : Console.WriteLine(r) : Next
+            For Each r In Rows("select * from FT47") : Console.WriteLine(r) : Next
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub PaymentSlipIsSaved()
+        TestDb.Fresh()
+        Masters()
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            Tab(f, 3)
+            f.txtTrCode.Text = "S001"
+            Key(f.txtTrCode, Keys.Enter)
+            Enter(f, f.harPage, "harKin2", "30000")
+            f.btnSave.PerformClick()
+            Ui.Pump(100)
+            Console.WriteLine(dlg.Text)
+            For Each r In Rows("select * from FS50 order by FS50060") : Console.WriteLine(r) : Next
+        End Using
+    End Sub
+
+
+    ''' <summary>Enters and saves a sales slip of one product line.</summary>
+    Private Shared Sub SaveSale(ByVal f As frmInpDen, ByVal product As String, ByVal qty As String)
+        f.txtTrCode.Text = "T001"
+        Key(f.txtTrCode, Keys.Enter)
+        Enter(f, f.uriPage, "uriSyCode1", product)
+        Enter(f, f.uriPage, "uriSu1", qty)
+        Key(f.uriPage.Controls("uriTanka1"), Keys.Enter)
+        f.btnSave.PerformClick()
+        Ui.Pump(50)
+    End Sub
+
+    Private Shared Function Tool(ByVal f As frmInpDen, ByVal text As String) As ToolStripItem
+        Return f.ToolStrip.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith(text))
+    End Function
+
+    <Test>
+    Public Sub NavigationSearchAndCopy()
+        TestDb.Fresh()
+        Masters()
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            SaveSale(f, "P001", "1")
+            SaveSale(f, "P002", "2")
+            SaveSale(f, "P001", "3")
+            Console.WriteLine("new: " & f.txtDenNo.Text)
+            Tool(f, "前").PerformClick() : Ui.Pump(50)
+            Console.WriteLine("prev: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            Tool(f, "先頭").PerformClick() : Ui.Pump(50)
+            Console.WriteLine("first: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            Tool(f, "次").PerformClick() : Ui.Pump(50)
+            Console.WriteLine("next: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            Tool(f, "最後").PerformClick() : Ui.Pump(50)
+            Console.WriteLine("last: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            Tool(f, "次").PerformClick() : Ui.Pump(50)
+            Console.WriteLine(dlg.Text)
+            Tool(f, "検索").PerformClick() : Ui.Pump(100)
+            Dim s = App.Forms.frmDenSearch
+            For Each i In s.dlist.Items : Console.WriteLine(i) : Next
+            s.dlist.SelectedIndex = 1 : Ui.Pump(50)
+            Console.WriteLine("search: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(s.chkCopy, New Object() {EventArgs.Empty})
+            Ui.Pump(50)
+            Console.WriteLine("copy: " & f.txtDenNo.Text & " " & f.uriPage.Controls("uriSu1").Text)
+            Key(s.dlist, Keys.Enter)
+            f.btnSave.PerformClick() : Ui.Pump(50)
+            Console.WriteLine(dlg.Text)
+            For Each r In Rows("select FS50050,FS50060,FS50120,FS50180 from FS50 order by FS50050,FS50060") : Console.WriteLine(r) : Next
+        End Using
+    End Sub
+
     <Test>
     Public Sub SalesSlipWithTwoLinesIsSaved()
         TestDb.Fresh()
