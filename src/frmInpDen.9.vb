@@ -370,8 +370,8 @@ Partial Public Class frmInpDen
                     End If
                     denNo = Nothing
                     ' The delete and a select of this slip kind's FD00 column go in one batch
-                    ' (sales FD00020, receipts 30, purchases 40, payments 50). gepCode is then
-                    ' passed to clrProc.
+                    ' (sales FD00020, receipts 30, purchases 40, payments 50). The column holds
+                    ' the last number used, so the next one (gepCode + 1) is shown by clrProc.
                     denNo = "delete from FS50 where FS50010 = '" & syo(DenTab.SelectedIndex) & "'"
                     denNo = denNo & " and FS50050 =" & CLng(txtDenNo.Text) & ";"
                     If DenTab.SelectedIndex = 0 Then
@@ -386,7 +386,7 @@ Partial Public Class frmInpDen
                     If 伝票削除SQL(denNo, gepCode) = False Then
                         errProc("frmInpDen-btnDel_Click", "伝票削除に失敗しました。")
                     Else
-                        If clrProc(gepCode, True) Then
+                        If clrProc(gepCode + 1, True) Then
                             ''検索一覧表から該当項目を削除（経理時）
                             If Not frmDenSearch.Visible Then
                             Else
