@@ -43,7 +43,7 @@ Public Class frmCalend
                 End If
             End With
 
-            Me.Dispose()
+            Me.Close()
 
         Catch ex As Exception
             errProc("frmCalend-btnOk_Click", ex.ToString)
@@ -55,7 +55,7 @@ Public Class frmCalend
         '[閉じる]押下時処理
 
         Try
-            Me.Dispose()
+            Me.Close()
 
         Catch ex As Exception
             errProc("frmCalend-btnCan_Click", ex.ToString)
