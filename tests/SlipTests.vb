@@ -352,10 +352,7 @@ Public Class SlipTests
         Masters()
         Using dlg As New Dialogs(Yes)
             Dim f = OpenSlips()
-            f.chkPrint.Checked = True
             Raise(f.chkPrint, "OnClick", EventArgs.Empty)
-            f.chkPrint.Checked = True
-            f.chkPreview.Enabled = True
             f.chkPreview.Checked = True
             Partner(f, "T001")
             SaleLine(f, 1, "P001", "10")
@@ -369,6 +366,26 @@ Public Class SlipTests
             Assert.That(text, Does.Contain("商品名2: ノート"))
             Assert.That(text, Does.Contain("合計: 2106"))
         End Using
+    End Sub
+
+
+    <Test>
+    Public Sub DeliveryNoteAndReceiptArePrinted()
+        TestDb.Fresh()
+        Masters()
+        Dim before = Directory.GetFiles(OutputFolder.Folder)
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            Raise(f.chkPrint, "OnClick", EventArgs.Empty)
+            f.chkJyuryo.Checked = True
+            Partner(f, "T001")
+            SaleLine(f, 1, "P001", "10")
+            Save(f)
+        End Using
+        Dim printed = Directory.GetFiles(OutputFolder.Folder).Except(before).Select(Function(p) File.ReadAllText(p)).ToList()
+        Assert.That(printed.Count, [Is].EqualTo(2))
+        Assert.That(printed.Single(Function(t) t.StartsWith("納品書プリンタ出力")), Does.Contain("商品名1: ボールペン"))
+        Assert.That(printed.Single(Function(t) t.StartsWith("物品受領書プリンタ出力")), Does.Contain("得意先名: 山田商店"))
     End Sub
 
     ' ---- the rules the slips rest on ----
