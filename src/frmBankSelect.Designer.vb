@@ -67,7 +67,7 @@ Partial Class frmBankSelect
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmBankSelect"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "銀行選択"
         Me.ResumeLayout(False)
 

@@ -22,21 +22,22 @@ Partial Class frmCalend
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.denCalendar = New System.Windows.Forms.MonthCalendar
+        Me.dtpDenDate = New System.Windows.Forms.DateTimePicker
         Me.btnOk = New System.Windows.Forms.Button
         Me.btnCan = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
-        'denCalendar
+        'dtpDenDate
         '
-        Me.denCalendar.Location = New System.Drawing.Point(8, 9)
-        Me.denCalendar.MaxSelectionCount = 1
-        Me.denCalendar.Name = "denCalendar"
-        Me.denCalendar.TabIndex = 1
+        Me.dtpDenDate.Format = System.Windows.Forms.DateTimePickerFormat.Short
+        Me.dtpDenDate.Location = New System.Drawing.Point(12, 12)
+        Me.dtpDenDate.Name = "dtpDenDate"
+        Me.dtpDenDate.Size = New System.Drawing.Size(186, 19)
+        Me.dtpDenDate.TabIndex = 1
         '
         'btnOk
         '
-        Me.btnOk.Location = New System.Drawing.Point(12, 175)
+        Me.btnOk.Location = New System.Drawing.Point(12, 43)
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Size = New System.Drawing.Size(84, 25)
         Me.btnOk.TabIndex = 4
@@ -45,7 +46,7 @@ Partial Class frmCalend
         '
         'btnCan
         '
-        Me.btnCan.Location = New System.Drawing.Point(114, 175)
+        Me.btnCan.Location = New System.Drawing.Point(114, 43)
         Me.btnCan.Name = "btnCan"
         Me.btnCan.Size = New System.Drawing.Size(84, 25)
         Me.btnCan.TabIndex = 5
@@ -56,10 +57,10 @@ Partial Class frmCalend
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(244, 206)
+        Me.ClientSize = New System.Drawing.Size(210, 75)
         Me.Controls.Add(Me.btnCan)
         Me.Controls.Add(Me.btnOk)
-        Me.Controls.Add(Me.denCalendar)
+        Me.Controls.Add(Me.dtpDenDate)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCalend"
@@ -68,7 +69,7 @@ Partial Class frmCalend
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents denCalendar As System.Windows.Forms.MonthCalendar
+    Friend WithEvents dtpDenDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents btnCan As System.Windows.Forms.Button
 End Class

@@ -11,7 +11,7 @@ Public Class frmCalend
 
             With frmInpDen
                 If IsDate(.cmbNen.Text & sMark & .cmbMonth.Text & sMark & .cmbDay.Text) Then
-                    denCalendar.SetDate(CDate(.cmbNen.Text & sMark & .cmbMonth.Text & sMark & .cmbDay.Text))
+                    dtpDenDate.Value = CDate(.cmbNen.Text & sMark & .cmbMonth.Text & sMark & .cmbDay.Text)
                 End If
             End With
 
@@ -27,7 +27,7 @@ Public Class frmCalend
         Dim strDate As String = Nothing
 
         Try
-            strDate = Format(denCalendar.SelectionStart, "yyyy/MM/dd")
+            strDate = Format(dtpDenDate.Value, "yyyy/MM/dd")
 
             With frmInpDen
                 If setNen(.cmbNen, strDate, True, False) Then

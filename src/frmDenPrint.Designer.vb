@@ -43,7 +43,7 @@ Partial Public Class frmDenPrint
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDenPrint"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         CType(Me.納品AxFBRX, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 

@@ -222,7 +222,7 @@ Partial Class frmSySelect
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSySelect"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "商品検索"
         Me.syTab.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)

@@ -22,21 +22,22 @@ Partial Class frmTgDate
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tgCalendar = New System.Windows.Forms.MonthCalendar
+        Me.dtpTgDate = New System.Windows.Forms.DateTimePicker
         Me.btnOk = New System.Windows.Forms.Button
         Me.btnCan = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
-        'tgCalendar
+        'dtpTgDate
         '
-        Me.tgCalendar.Location = New System.Drawing.Point(8, 9)
-        Me.tgCalendar.MaxSelectionCount = 1
-        Me.tgCalendar.Name = "tgCalendar"
-        Me.tgCalendar.TabIndex = 1
+        Me.dtpTgDate.Format = System.Windows.Forms.DateTimePickerFormat.Short
+        Me.dtpTgDate.Location = New System.Drawing.Point(12, 12)
+        Me.dtpTgDate.Name = "dtpTgDate"
+        Me.dtpTgDate.Size = New System.Drawing.Size(186, 19)
+        Me.dtpTgDate.TabIndex = 1
         '
         'btnOk
         '
-        Me.btnOk.Location = New System.Drawing.Point(12, 175)
+        Me.btnOk.Location = New System.Drawing.Point(12, 43)
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Size = New System.Drawing.Size(84, 25)
         Me.btnOk.TabIndex = 4
@@ -45,7 +46,7 @@ Partial Class frmTgDate
         '
         'btnCan
         '
-        Me.btnCan.Location = New System.Drawing.Point(114, 175)
+        Me.btnCan.Location = New System.Drawing.Point(114, 43)
         Me.btnCan.Name = "btnCan"
         Me.btnCan.Size = New System.Drawing.Size(84, 25)
         Me.btnCan.TabIndex = 5
@@ -56,19 +57,19 @@ Partial Class frmTgDate
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(244, 206)
+        Me.ClientSize = New System.Drawing.Size(210, 75)
         Me.Controls.Add(Me.btnCan)
         Me.Controls.Add(Me.btnOk)
-        Me.Controls.Add(Me.tgCalendar)
+        Me.Controls.Add(Me.dtpTgDate)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTgDate"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "手形期日"
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents tgCalendar As System.Windows.Forms.MonthCalendar
+    Friend WithEvents dtpTgDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents btnCan As System.Windows.Forms.Button
 End Class

@@ -11,9 +11,9 @@ Public Class frmTgDate
 
             ' 入力済みの期日があればその日を表示する
             If IsDate(TgDateText().Text) Then
-                tgCalendar.SetDate(CDate(TgDateText().Text))
+                dtpTgDate.Value = CDate(TgDateText().Text)
             End If
-            tgCalendar.Focus()
+            dtpTgDate.Focus()
 
         Catch ex As Exception
             errProc("frmTgDate_Load", ex.ToString)
@@ -50,7 +50,7 @@ Public Class frmTgDate
 
     End Sub
 
-    Private Sub tgCalendar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tgCalendar.KeyDown
+    Private Sub dtpTgDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dtpTgDate.KeyDown
         'Enterで選択、Escで閉じる
 
         Try
@@ -61,7 +61,7 @@ Public Class frmTgDate
             End If
 
         Catch ex As Exception
-            errProc("frmTgDate-tgCalendar_KeyDown", ex.ToString)
+            errProc("frmTgDate-dtpTgDate_KeyDown", ex.ToString)
         End Try
 
     End Sub
@@ -70,7 +70,7 @@ Public Class frmTgDate
         '選択された日付を呼び出し元の手形期日へセットし、手形番号へフォーカスを移す
 
         Try
-            TgDateText().Text = Format(tgCalendar.SelectionStart, "yyyy/MM/dd")
+            TgDateText().Text = Format(dtpTgDate.Value, "yyyy/MM/dd")
 
             With frmInpDen
                 If .DenTab.SelectedIndex = 1 Then

@@ -167,7 +167,7 @@ Public Class SlipTests
             Enter(f.nyuPage, "nyuKin1", "10000")
             f.nyuPage.Controls("nyuKin5").Text = "50,000"
             Raise(f.nyuTgDate, "OnDoubleClick", EventArgs.Empty)
-            App.Forms.frmTgDate.tgCalendar.SetDate(New Date(2027, 3, 31))
+            App.Forms.frmTgDate.dtpTgDate.Value = New Date(2027, 3, 31)
             App.Forms.frmTgDate.btnOk.PerformClick()
             Assert.That(f.nyuTgDate.Text, [Is].EqualTo("2027/03/31"))
             f.nyuTgNo.Text = "A-123"
@@ -336,7 +336,7 @@ Public Class SlipTests
         Using dlg As New Dialogs(Yes)
             Dim f = OpenSlips()
             Using m As New Modal("frmCalend", Sub(c)
-                                                  CType(c, frmCalend).denCalendar.SetDate(New Date(2026, 2, 14))
+                                                  CType(c, frmCalend).dtpDenDate.Value = New Date(2026, 2, 14)
                                                   CType(c, frmCalend).btnOk.PerformClick()
                                               End Sub)
                 Tool(f, "カレンダー").PerformClick()
