@@ -24,6 +24,7 @@ Partial Public Class frmDenPrint
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.納品AxFBRX = New AxFBR.AxFBRX
+        Me.btnCan = New System.Windows.Forms.Button
         CType(Me.納品AxFBRX, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -31,14 +32,24 @@ Partial Public Class frmDenPrint
         '
         Me.納品AxFBRX.Location = New System.Drawing.Point(-1, 0)
         Me.納品AxFBRX.Name = "納品AxFBRX"
-        Me.納品AxFBRX.Size = New System.Drawing.Size(785, 561)
+        Me.納品AxFBRX.Size = New System.Drawing.Size(785, 530)
         Me.納品AxFBRX.TabIndex = 1
+        '
+        'btnCan
+        '
+        Me.btnCan.Location = New System.Drawing.Point(690, 533)
+        Me.btnCan.Name = "btnCan"
+        Me.btnCan.Size = New System.Drawing.Size(84, 25)
+        Me.btnCan.TabIndex = 2
+        Me.btnCan.Text = "閉じる(&C)"
+        Me.btnCan.UseVisualStyleBackColor = True
         '
         'frmDenPrint
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(784, 562)
+        Me.Controls.Add(Me.btnCan)
         Me.Controls.Add(Me.納品AxFBRX)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -50,5 +61,6 @@ Partial Public Class frmDenPrint
     End Sub
 
     Friend WithEvents 納品AxFBRX As AxFBR.AxFBRX
+    Friend WithEvents btnCan As System.Windows.Forms.Button
 
 End Class

@@ -12,6 +12,16 @@ Partial Public Class frmDenPrint
 
     End Sub
 
+    Private Sub btnCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCan.Click
+        '[閉じる]押下時処理：伝票入力の中に表示されているので、ボタンで閉じる
+        Try
+            Me.Close()
+
+        Catch ex As Exception
+            errProc("frmDenPrint-btnCan_Click", ex.ToString)
+        End Try
+    End Sub
+
     Private Sub frmDenPrint_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             Me.Dispose()

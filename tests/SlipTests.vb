@@ -365,6 +365,8 @@ Public Class SlipTests
             Assert.That(text, Does.Contain("商品名1: ボールペン"))
             Assert.That(text, Does.Contain("商品名2: ノート"))
             Assert.That(text, Does.Contain("合計: 2106"))
+            p.btnCan.PerformClick()
+            Assert.That(p.IsDisposed, [Is].True)
         End Using
     End Sub
 
