@@ -30,14 +30,14 @@ Partial Public Class frmDenPrint
         '
         '納品AxFBRX
         '
-        Me.納品AxFBRX.Location = New System.Drawing.Point(-1, 0)
+        Me.納品AxFBRX.Location = New System.Drawing.Point(-1, 32)
         Me.納品AxFBRX.Name = "納品AxFBRX"
         Me.納品AxFBRX.Size = New System.Drawing.Size(785, 530)
         Me.納品AxFBRX.TabIndex = 1
         '
         'btnCan
         '
-        Me.btnCan.Location = New System.Drawing.Point(690, 533)
+        Me.btnCan.Location = New System.Drawing.Point(690, 3)
         Me.btnCan.Name = "btnCan"
         Me.btnCan.Size = New System.Drawing.Size(84, 25)
         Me.btnCan.TabIndex = 2
