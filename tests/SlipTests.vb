@@ -127,6 +127,10 @@ Public Class SlipTests
         For Each f In App.Forms.MellaVex.MdiChildren
             f.Dispose()
         Next
+        ' finalize the disposed forms' GDI+ objects now, while this thread waits (libgdiplus is not safe
+        ' against a finalizer freeing fonts while the UI thread uses them)
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     ' ---- one test per job ----
