@@ -50,6 +50,8 @@ Partial Public Class frmInpDen
                     ' client area.
                     .TopLevel = False
 
+                    ' frmCalc centres itself as a dialog elsewhere; here it stays where it is put.
+                    .StartPosition = FormStartPosition.Manual
                     .Location = New System.Drawing.Point(250, 150)
 
                     Me.Controls.Add(frmCalc)
