@@ -7,6 +7,7 @@ Public Class StartTests
     <Test>
     Public Sub MainWindowBuildsItsMenusAndJoinsTheirHandlers()
         TestDb.Fresh()
+        App.Forms.MellaVex = Nothing
         Using dlg As New Dialogs()
             Dim main = App.Forms.MellaVex
             main.Show()
@@ -27,6 +28,7 @@ Public Class StartTests
     <Test>
     Public Sub FirstStartWithoutSettingsOpensTheDatabaseCreationForm()
         If File.Exists(TestDb.IniPath) Then File.Delete(TestDb.IniPath)
+        App.Forms.MellaVex = Nothing
         Dim main = App.Forms.MellaVex
         main.Show()
         Ui.Pump(300)
