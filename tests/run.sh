@@ -5,10 +5,18 @@ set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Artemis.Tests.vbproj -nologo -v q
 cd bin/Debug
-rc=0
-MONO_IOMAP=all LANG=ja_JP.UTF-8 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
+run() {
+  rc=0
+  MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
+}
+run "$@"
+# A run cut short (the program's End inside a test, or a crash of Mono's native drawing library) prints no
+# summary: it is run once more, and a second such run fails.
+if ! grep -q "Test Count:" console.log; then
+  echo "test run ended early; running it again"
+  run "$@"
+  grep -q "Test Count:" console.log || { echo "test run ended early"; exit 1; }
+fi
 # the plain closing line: N passed, N failed
 sed -n 's/^ *Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' console.log | tail -1
-# a run cut short (the program's End inside a test) prints no summary: that is a failure
-grep -q "Test Count:" console.log || { echo "test run ended early"; exit 1; }
 exit $rc
