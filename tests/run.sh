@@ -7,7 +7,7 @@ dotnet build Artemis.Tests.vbproj -nologo -v q
 cd bin/Debug
 run() {
   rc=0
-  MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
+  FONTCONFIG_FILE="$PWD/fonts.conf" MONO_IOMAP=all LANG=ja_JP.UTF-8 timeout 1800 mono nunit3-console.exe Artemis.Tests.dll --inprocess --domain=None --noresult "$@" | tee console.log || rc=$?
 }
 run "$@"
 # A run cut short (the program's End inside a test, or a crash of Mono's native drawing library) prints no
