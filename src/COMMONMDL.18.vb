@@ -82,4 +82,18 @@ Partial Module COMMONMDL
         End Try
     End Function
 
+    '----------------------------------------------------------------------
+    '機能：印刷座標の補正
+    '引数：IN  sender   -> 印刷中のPrintDocument
+    '　　：IN  g        -> 印刷ページのGraphics
+    '備考：Monoのプリンタ出力は座標(1/100インチ)をポイントとして描くため、
+    '　　　プレビュー以外では0.72倍して用紙上の本来の位置に描く
+    '----------------------------------------------------------------------
+    Public Sub prtScaleSet(ByVal sender As Object, ByVal g As Graphics)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        If CType(sender, Printing.PrintDocument).PrintController.IsPreview Then Exit Sub
+        g.ResetTransform()
+        g.ScaleTransform(0.72F, 0.72F)
+    End Sub
+
 End Module

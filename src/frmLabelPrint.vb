@@ -476,6 +476,7 @@ Public Class frmLabelPrint
     ''' <remarks></remarks>
     Private Sub prtDoc_PrintPage(ByVal sender As System.Object, _
                                  ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Try
             ' prtProc and prtLine draw through prtObj, so it must be set from this page's Graphics
             ' before either is called.

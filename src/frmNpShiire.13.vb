@@ -285,6 +285,7 @@ Partial Public Class frmNpShiire
 	'***************************************************************************
 	Private Sub prtDoc_PrintPage(ByVal sender As Object, _
 			ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+		prtScaleSet(sender, e.Graphics)
 		Try
 			' The print helpers draw through prtObj. This Graphics belongs to the current page
 			' only and must be taken again on each event.

@@ -154,6 +154,7 @@ Partial Public Class frmNpUriage
     End Function
 
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
 
         Try
 

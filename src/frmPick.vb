@@ -594,6 +594,7 @@ Exit_Proc:
     End Function
 
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Try
             prtObj = e.Graphics
             e.HasMorePages = printMei()

@@ -17,6 +17,7 @@ Partial Public Class frmSeikyu
     ''' HasMorePages stays False and the job ends after one blank page.
     ''' </summary>
     Private Sub prtDoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Dim sts As Boolean
 
         ''表示データ取得チェック

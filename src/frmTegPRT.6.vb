@@ -10,6 +10,7 @@ Partial Public Class frmTegPRT
     ''' Runs once per page; the job ends when HasMorePages comes back False.
     ''' </summary>
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
 
         Dim RefFlag As Boolean
 

@@ -53,6 +53,7 @@ Partial Public Class frmUriBunseki
     End Function
 
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Try
             prtObj = e.Graphics
 

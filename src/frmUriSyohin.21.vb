@@ -65,6 +65,7 @@ Partial Public Class frmUriSyohin
 #End Region
 #Region "印刷処理実行イベント"
     Private Sub prtDoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Try
             '印刷実行
             prtObj = e.Graphics

@@ -243,6 +243,7 @@ Partial Public Class frmUriTanto
     End Sub
 
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
 
         Try
             ' e.Graphics belongs to this page only, so prtObj must be set here before any prtProc

@@ -402,6 +402,7 @@ Public Class frmshSyohin
     End Function
 
     Private Sub prtDoc_PrintPage(ByVal sender As System.Object, ByVal e As PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
         Try
             prtObj = e.Graphics
             e.HasMorePages = syMeiPrint()

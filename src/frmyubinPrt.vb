@@ -441,6 +441,7 @@ Public Class frmyubinPrt
     End Sub
 
     Private Sub prtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        prtScaleSet(sender, e.Graphics)
 
         Try
             '印刷オブジェクトインスタンス

@@ -310,7 +310,7 @@ Public Class SalesTests
             Dim before = Pdfs()
             Tool(f, "印刷").PerformClick()
             Dim pdf = NextPdf(before, "商品売上管理表")
-            Assert.That(pdf, Does.Contain("24       12,000         7,200   60.00    24       12,000"))
+            Assert.That(pdf, Does.Match("24 +12,000 +7,200 +60.00 +24 +12,000"))
             Assert.That(pdf, Does.Contain("分類別売上管理表"))
             Assert.That(pdf, Does.Match("01 +食品 +17,000 +9,200 +54.12"))
             f.Close()
