@@ -177,10 +177,10 @@ Partial Public Class FETCHCLS
                     If w = 0 Or i = rs.RecordCount Then
                         MellaVex.ToolStripStatusLabelCnt.Text = CStr(i) & "件読込中です…"
 
-                        ' DoEvents repaints the label and bar. It also runs any other pending UI
-                        ' events.
+                        ' Refresh repaints the label and bar. No other pending UI event runs here, so
+                        ' a print preview that reads slips while it paints is not entered again.
                         MellaVex.ToolStripPrgBar.Value = CInt(i)
-                        System.Windows.Forms.Application.DoEvents()
+                        MellaVex.StatusStrip.Refresh()
                     End If
                     ' Every 10,000 rows the wait cursor is applied again after pending messages
                     ' have run.
@@ -200,7 +200,7 @@ Partial Public Class FETCHCLS
                 oToolStripPrgEnd.Text = Nothing
                 oToolStripPrgEnd = Nothing
                 MellaVex.ToolStripStatusLabelCnt.Text = Nothing
-                System.Windows.Forms.Application.DoEvents()
+                MellaVex.StatusStrip.Refresh()
                 fetchMei = True
             Else
                 fetchMei = False

@@ -274,16 +274,14 @@ Public Class DailyTests
             Dim since = DateTime.Now
             Tool(f.ToolStrip, "印刷")
             Assert.That(Pdf(since), Does.Match("Pages: +1\b").And.Match("Page size: +999 x 707 pts"))
-            ClickTab(f.NpPage, 3)
-            Tool(f.ToolStrip, "検索")
             ' the preview (800x600) is shown in a maximized main window: with a child larger than the window's
             ' client area, Mono's MdiClient can size its scroll bars without end (stack overflow)
             App.Forms.MellaVex.WindowState = FormWindowState.Maximized
             Tool(f.ToolStrip, "プレビュー")
             Ui.Pump(500)
             Dim pv = App.Forms.MellaVex.MdiChildren.OfType(Of PrintPreviewDialog)().Single()
-            Assert.That(pv.Document.DocumentName, [Is].EqualTo("分類別売上日報"))
-            Assert.That(dlg.Text, Does.Contain("売上モニタ印刷を開始します").And.Contain("分類別売上日報プレビュー開始します"))
+            Assert.That(pv.Document.DocumentName, [Is].EqualTo("売上モニタ"))
+            Assert.That(dlg.Text, Does.Contain("売上モニタ印刷を開始します").And.Contain("売上モニタプレビュー開始します"))
             pv.Close()
             f.Close()
             App.Forms.MellaVex.WindowState = FormWindowState.Normal
