@@ -5,55 +5,12 @@ Partial Public Class frmNpShiire
     Inherits System.Windows.Forms.Form
 
 #Region "cmbDaySet"
-    ''# 機能      : 選択月の日数をコンボボックスにセットする
+    ''# 機能      : 選択年月の日数をコンボボックスにセットし、本日の日を選択する
     ''# 返り値    : True --> 成功終了  False --> 異常終了
     ''# ------------------------------------------------------------------------------
     Private Function cmbDaySet(ByVal cmbNen As System.Windows.Forms.ComboBox, ByVal cmbMonth As System.Windows.Forms.ComboBox, _
                                 ByVal cmbDay As System.Windows.Forms.ComboBox) As Boolean
-        Dim Index As Integer = 0    ' 制御変数
-        Dim intLast As Integer = 0  ' 月末日
-        Try
-            cmbDay.Items.Clear()                        '日コンボクリア
-
-            If cmbMonth.Text = "01" Or cmbMonth.Text = "03" Or cmbMonth.Text = "05" Or cmbMonth.Text = "07" _
-                Or cmbMonth.Text = "08" Or cmbMonth.Text = "10" Or cmbMonth.Text = "12" Then
-                intLast = 31                            '大の月
-            ElseIf cmbMonth.Text = "02" Then
-                intLast = leapyear(CInt(cmbNen.Text))   '2月（閏年は29日）
-            Else
-                intLast = 30                            '以外の場合、30日まで
-            End If
-            For Index = 1 To intLast
-                cmbDay.Items.Add(Format(Index, "00"))
-            Next
-
-            ' 本日の日を選択
-            Return daySet(cmbDay)
-        Catch ex As Exception
-            cmbDaySet = False
-        End Try
-    End Function
-#End Region
-
-#Region "daySet"
-    ''# 機能      : 日をセット
-    ''# 返り値    : True --> 成功終了  False --> 異常終了
-    ''# ------------------------------------------------------------------------------
-    Private Function daySet(ByVal cmbName As ComboBox) As Boolean
-        Dim Index As Integer = 0
-        Dim MyDate() As String
-        Try
-            daySet = True
-            MyDate = Split(CStr(Date.Today), COMMONMDL.sMark)       '本日の日付を取得
-            For Index = 0 To cmbName.Items.Count - 1
-                cmbName.SelectedIndex = Index
-                If cmbName.Text = MyDate(2) Then
-                    Exit For
-                End If
-            Next
-        Catch ex As Exception
-            daySet = False
-        End Try
+        Return setDay(cmbDay, cmbNen.Text & sMark & cmbMonth.Text & sMark & Format(Date.Today.Day, "00"))
     End Function
 #End Region
 

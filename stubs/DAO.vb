@@ -286,7 +286,7 @@ Namespace DAO
                 While rd.Read()
                     Dim row(n - 1) As Object
                     For i = 0 To n - 1
-                        row(i) = Jet.Convert(rd.GetValue(i), rs.types(i), declared(i))
+                        row(i) = Jet.Convert(rd.GetValue(i), rs.types(i))
                     Next
                     rs.rows.Add(row)
                 End While
@@ -303,12 +303,6 @@ Namespace DAO
         Public ReadOnly Property EOF As Boolean
             Get
                 Return pos >= rows.Count
-            End Get
-        End Property
-
-        Public ReadOnly Property BOF As Boolean
-            Get
-                Return rows.Count = 0
             End Get
         End Property
 
@@ -466,7 +460,7 @@ Namespace DAO
         End Function
 
         ''' <summary>Gives a value the type that Jet gives the declared column type.</summary>
-        Friend Function Convert(ByVal v As Object, ByVal type As Short, ByVal declared As String) As Object
+        Friend Function Convert(ByVal v As Object, ByVal type As Short) As Object
             If v Is Nothing OrElse TypeOf v Is DBNull Then Return DBNull.Value
             Select Case type
                 Case DataTypeEnum.dbText, DataTypeEnum.dbMemo
