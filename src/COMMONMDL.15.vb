@@ -140,6 +140,8 @@ Partial Module COMMONMDL
                                     End With
                                 Next
 
+                                frmInpDen.txt売上税端数.Text = hdTyP.type税端数
+                                frmInpDen.txt売上金額端数.Text = hdTyP.type金額端数
                                 '--- 税端数処理表示の為の合計算出
                                 If totalCmp(intdenSw, hdTyP.typeDate) Then
                                     ' The rate note appears only when the partner's tax mode text
@@ -199,6 +201,8 @@ Partial Module COMMONMDL
                                     End With
                                 Next
 
+                                frmInpDen.txt仕入税端数.Text = hdTyP.type税端数
+                                frmInpDen.txt仕入金額端数.Text = hdTyP.type金額端数
                                 '--- 税端数処理表示の為の合計算出
                                 If totalCmp(intdenSw, hdTyP.typeDate) Then
                                     ' Same rule as the sales tax note.

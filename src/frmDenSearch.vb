@@ -724,8 +724,8 @@ Public Class frmDenSearch
                 strSQL = strSQL & " and FS50050 = " & lngDenKey            '伝票番号
                 strSQL = strSQL & " and FS50260 <> '*'"
                 strSQL = strSQL & " order by FS50050,FS50060"
-                ' denNoGet returns -1 when no row matches.
-                lngResult = denNoGet(strSQL)
+                ' GetTrDenNo returns -1 when no row matches.
+                lngResult = GetTrDenNo(strSQL)
             End If
             '画面初期化
             If lngResult = -1 Then

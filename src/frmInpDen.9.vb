@@ -463,7 +463,6 @@ Partial Public Class frmInpDen
                 ' syouhiZei returns a fraction, so 0.1 shows as "(税率;10.00%) " followed by the
                 ' rounding-method text.
                 txt売上税率.Text = "(税率;" + Format(syouhiZei(denDate, False) * 100, "###0.00") + "%) " + 取引先税端数処理(tInfo.tkZh)
-                ' Only sales keep the partner's amount rounding setting.
                 txt売上金額端数.Text = tInfo.tkKh
 
                 ' Focus moves to the first product code only after the partner's unit prices
@@ -482,6 +481,7 @@ Partial Public Class frmInpDen
             ElseIf DenTab.SelectedIndex = 2 Then
                 txt仕入税端数.Text = tInfo.tkZh
                 txt仕入税率.Text = "(税率;" + Format(syouhiZei(denDate, False) * 100, "###0.00") + "%) " + 取引先税端数処理(tInfo.tkZh)
+                txt仕入金額端数.Text = tInfo.tkKh
 
                 If reDispFS47(tInfo.tkCode) Then '仕入先コードによる単価表示
                     shiPage.Controls("shiSyCode1").Focus()

@@ -88,6 +88,9 @@ Public Class frmMDBCr
 
                         End If
 
+                        If Not FETCHCLS.initDataSet() Then
+                            Call errProc("frmMDBCr-btnPath_Click", "初期設定読み込みに失敗しました。")
+                        End If
                         'メニュー表示
                         Call menuEnabled()
                         With frmMenu

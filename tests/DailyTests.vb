@@ -297,11 +297,12 @@ Public Class DailyTests
             ClickTab(f.NpPage, 1)
             SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
             Tool(f.ToolStrip, "検索")
-            f.uriView.Items(4).Selected = True      ' the line of slip No.3
+            f.uriView.Items(0).Selected = True      ' the first line of slip No.1
             GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.uriView, {EventArgs.Empty})
             Ui.Pump(300)
             Dim den = App.Forms.frmInpDen
-            Assert.That({den.Visible, CLng(den.txtDenNo.Text), den.DenTab.SelectedIndex, den.txtTrCode.Text}, [Is].EqualTo({True, 3L, 0, "C01"}), "sales slip No.3 of 得意先A")
+            Assert.That({den.Visible, CLng(den.txtDenNo.Text), den.DenTab.SelectedIndex, den.txtTrCode.Text}, [Is].EqualTo({True, 1L, 0, "C01"}), "sales slip No.1 of 得意先A")
+            Assert.That({den.uriSkei.Text, den.uriZei.Text, den.uriGkei.Text}, [Is].EqualTo({"3,000", "240", "3,240"}), "its tax and total, as the slip form itself shows them")
             Assert.That(dlg.Shown, [Is].Empty)
             den.Close()
             f.Close()

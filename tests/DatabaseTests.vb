@@ -45,6 +45,7 @@ Public Class DatabaseTests
     Public Sub FirstRunCreatesTheDatabaseWithEveryTableAndItsSeeds()
         Dim dir = Path.Combine(Path.GetTempPath(), "artemis_first_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
+        COMMONMDL.FC00280Z = Nothing
         Using dlg = CreateThroughFrmMDBCr(dir)
             Assert.That(dlg.Text, Does.Contain("データベースを新規作成します"))
         End Using
@@ -52,13 +53,11 @@ Public Class DatabaseTests
         Assert.That(TableNames(dir), [Is].EquivalentTo(Tables))
         Assert.That(FETCHCLS.existCheck("select * from MDBLOCK where ID = '1'"), [Is].True)
         Assert.That(FETCHCLS.existCheck("select * from FD00 where FD00010 = '1'"), [Is].True)
-        ' the menus are enabled, the NAVI opens, and the next start loads the FC00 settings
+        ' the menus are enabled, the NAVI opens, and the FC00 settings are loaded in this same session
         Dim main = App.Forms.MellaVex
         Assert.That(main.MenuStrip.Items(1).Enabled, [Is].True)
         Assert.That(main.MenuStrip.Items(8).Enabled, [Is].False)
         Assert.That(main.MdiChildren.Select(Function(f) f.GetType().Name), Does.Contain("frmMenu"))
-        COMMONMDL.FC00280Z = Nothing
-        Assert.That(FETCHCLS.initDataSet(), [Is].True)
         Assert.That(COMMONMDL.FC00280Z, [Is].EqualTo("31"))
         App.Forms.frmMenu.Close()
     End Sub

@@ -208,6 +208,22 @@ Public Class SlipTests
     End Sub
 
     <Test>
+    Public Sub PurchaseSlipWithATypedSupplierCodeGetsItsAmountTaxAndTotal()
+        TestDb.Fresh()
+        Masters()
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            Tab(f, 2)
+            Partner(f, "S001")
+            Enter(f.shiPage, "shiSyCode1", "P002")
+            Enter(f.shiPage, "shiSu1", "20")
+            Key(f.shiPage.Controls("shiTanka1"), Keys.Enter)
+            Assert.That({f.shiPage.Controls("shiKin1").Text, f.shiSkei.Text, f.shiZei.Text, f.shiGkei.Text}, [Is].EqualTo({"3,000", "3,000", "240", "3,240"}))
+            Assert.That(dlg.Shown, [Is].Empty)
+        End Using
+    End Sub
+
+    <Test>
     Public Sub PaymentSlipIsSaved()
         TestDb.Fresh()
         Masters()
@@ -270,6 +286,28 @@ Public Class SlipTests
             Assert.That(CLng(f.txtDenNo.Text), [Is].EqualTo(3))
             Save(f)
             Assert.That(Rows("select FS50050,FS50120,FS50180 from FS50 where FS50060 = 1 order by FS50050"), [Is].EqualTo({"1|P001|1", "2|P002|2", "3|P002|2"}))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SearchByNumberOpensThatSlipOrSaysThereIsNone()
+        TestDb.Fresh()
+        Masters()
+        Using dlg As New Dialogs(Yes)
+            Dim f = OpenSlips()
+            Partner(f, "T001") : SaleLine(f, 1, "P001", "1") : Save(f)
+            Partner(f, "T001") : SaleLine(f, 1, "P002", "2") : Save(f)
+            Tool(f, "検索").PerformClick()
+            Ui.Pump(50)
+            Dim s = App.Forms.frmDenSearch
+            s.txtDenNo.Text = "1"
+            s.btnSearch.PerformClick()
+            Ui.Pump(30)
+            Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("1:P001"))
+            s.txtDenNo.Text = "9"
+            s.btnSearch.PerformClick()
+            Ui.Pump(30)
+            Assert.That(dlg.Shown.Last(), Does.Contain("指定された伝票がありません"))
         End Using
     End Sub
 
