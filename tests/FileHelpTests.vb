@@ -321,20 +321,40 @@ Public Class FileHelpTests
     End Sub
 
     <Test>
-    Public Sub LoginAlwaysRefusesAndLeavesTheLimit()
+    Public Sub LoginRefusesWithNoAddressSetAnIdTheFetchedListLacksAndAFailedFetch()
         TestDb.Fresh()
         Dim m = Main()
         Assert.That(Ui.MenuItem(m.MenuStrip.Items, "ヘルプ", "ログイン").Enabled, [Is].False)
+        m.MenuStrip.Items(1).Enabled = False       ' as limitSet leaves it when the trial has run out
         Dim f = App.Forms.frmlogIn
         f.MdiParent = m
         f.Show()
         f.txtUsrId.Text = "user01"
+        Dim port = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        port.Start()
+        Dim url = "http://localhost:" & CType(port.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        port.Stop()
+        Dim server As New Net.HttpListener()
+        server.Prefixes.Add(url)
+        server.Start()
+        server.BeginGetContext(Sub(ar)
+                                   Dim ctx = server.EndGetContext(ar)
+                                   Dim body = Text.Encoding.GetEncoding(932).GetBytes("someone" & vbCrLf & "山田" & vbCrLf)
+                                   ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                   ctx.Response.Close()
+                               End Sub, Nothing)
         Using dlg As New Dialogs()
             f.btnOk.PerformClick()
-            Assert.That(dlg.Text, Does.Contain("ユーザーIDを確認できませんでした"))
+            IniFileWrite("Artemis", "LOGIN_URL", url, TestDb.IniPath)
+            f.btnOk.PerformClick()
+            server.Close()
+            f.btnOk.PerformClick()
+            Assert.That(dlg.Shown.Select(Function(s) s.Split("|"c)(1)), [Is].EqualTo({"ユーザー一覧の取得先が設定されていません。", "ユーザーIDを確認できませんでした。", "ユーザー一覧を取得できませんでした。"}))
         End Using
+        Assert.That(m.MenuStrip.Items(1).Enabled, [Is].False)
         Assert.That(FETCHCLS.existCheck("select * from MDBLOCK where LIMIT_Z = ' '"), [Is].True)
         f.btnEnd.PerformClick()
+        m.MenuStrip.Items(1).Enabled = True
     End Sub
 
 End Class
