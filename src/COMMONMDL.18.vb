@@ -96,4 +96,35 @@ Partial Module COMMONMDL
         g.ScaleTransform(0.72F, 0.72F)
     End Sub
 
+    '----------------------------------------------------------------------
+    '機能：罫線の描画
+    '引数：IN  g        -> 印刷ページのGraphics
+    '　　：IN  p        -> ペン
+    '　　：IN  x1～y2   -> 始点・終点(1/100インチ)
+    '備考：Monoのプリンタ出力は線だけを1/100インチからポイントへ換算するため、
+    '　　　prtScaleSetで縮小したページではポイント単位で引き、文字と位置を揃える
+    '----------------------------------------------------------------------
+    Public Sub prtLineDraw(ByVal g As Graphics, ByVal p As Pen, ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single)
+        Dim unit As GraphicsUnit = g.PageUnit
+        If Not g.Transform.IsIdentity Then g.PageUnit = GraphicsUnit.Point
+        g.DrawLine(p, x1, y1, x2, y2)
+        g.PageUnit = unit
+    End Sub
+
+    '----------------------------------------------------------------------
+    '機能：プレビューの用紙設定(QueryPageSettings)
+    '引数：IN  sender   -> 印刷中のPrintDocument
+    '　　：IN  e        -> ページ設定
+    '備考：Monoのプレビューは用紙の向きを見ずに縦長のページを作るため、
+    '　　　横向きの文書では用紙の幅と高さを入れ替える
+    '----------------------------------------------------------------------
+    Public Sub prtPageSet(ByVal sender As Object, ByVal e As Printing.QueryPageSettingsEventArgs)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        If Not CType(sender, Printing.PrintDocument).PrintController.IsPreview Then Exit Sub
+        If Not e.PageSettings.Landscape Then Exit Sub
+        With e.PageSettings.PaperSize
+            e.PageSettings.PaperSize = New Printing.PaperSize(.PaperName, .Height, .Width)
+        End With
+    End Sub
+
 End Module

@@ -464,7 +464,7 @@ Public Class frmLabelPrint
         Dim shiftRow As Integer = 0
 
         shiftRow = CSng(Row * prtFont.GetHeight(prtObj))
-        prtObj.DrawLine(System.Drawing.Pens.Gray, startCol, shiftRow, endCol, shiftRow)
+        prtLineDraw(prtObj, System.Drawing.Pens.Gray, startCol, shiftRow, endCol, shiftRow)
 
     End Sub
 

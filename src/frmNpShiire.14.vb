@@ -42,6 +42,7 @@ Partial Public Class frmNpShiire
 
             '印刷を実行する際にプリンタに渡されるデータを作成するPrintPageイベントハンドラを追加
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             prtView = New PrintPreviewDialog
 
@@ -85,7 +86,7 @@ Partial Public Class frmNpShiire
         Dim Y As Integer = 0
         '高さを計算
         Y = CType(Row * prtFont.GetHeight(prtObj), Integer)
-        prtObj.DrawLine(Pens.Black, startCol, Y, endCol, Y)
+        prtLineDraw(prtObj, Pens.Black, startCol, Y, endCol, Y)
 
     End Sub
 

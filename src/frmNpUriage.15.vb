@@ -222,6 +222,7 @@ Partial Public Class frmNpUriage
             ' A new PrintDocument is created on each call, so this handler is attached only once
             ' per document.
             AddHandler prtDoc.PrintPage, New PrintPageEventHandler(AddressOf Me.prtDoc_PrintPage)
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             Me.prtView = New PrintPreviewDialog()
             Me.prtView.Document = Me.prtDoc
@@ -262,7 +263,7 @@ Partial Public Class frmNpUriage
         ' The line is drawn at the top edge of the given row, so it sits between that row's text
         ' and the row above.
         ypos = CInt(Row * Me.prtFont.GetHeight(prtObj))
-        prtObj.DrawLine(Pens.Black, startCol, ypos, endCol, ypos)
+        prtLineDraw(prtObj, Pens.Black, startCol, ypos, endCol, ypos)
 
     End Sub
 

@@ -272,6 +272,13 @@ Exit_Proc:
 
     Public Function dataDisp() As Boolean
         Try
+            If Not limitCheck() Then
+                MsgBox("開始・終了コード選択に誤りがあります", MsgBoxStyle.Exclamation, "出荷指示書")
+                pickView.Items.Clear()
+                toolStripDropDownPrint.Enabled = False
+                toolStripItemExcel.Enabled = False
+                Return True
+            End If
 
             dataDisp = GetDispData()
             If dataDisp Then
@@ -762,6 +769,7 @@ Exit_Proc:
             'レコードが終了した場合(e.HasMorePage = False)以外では
             '繰り返し呼び出される
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             prtView = New PrintPreviewDialog
             'X　プロパティの設定
@@ -800,7 +808,7 @@ Exit_Proc:
         Dim prtY As Integer = 0
 
         prtY = Row * prtFont.GetHeight(prtObj)
-        prtObj.DrawLine(Pens.Black, startCol, prtY, endCol, prtY)
+        prtLineDraw(prtObj, Pens.Black, startCol, prtY, endCol, prtY)
 
     End Sub
 

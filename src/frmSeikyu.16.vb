@@ -140,6 +140,7 @@ Partial Public Class frmSeikyu
             ' Each call builds a new PrintDocument, so the handler is attached to that new
             ' document only.
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             prtView = New PrintPreviewDialog
             prtView.Document = prtDoc
@@ -176,7 +177,7 @@ Partial Public Class frmSeikyu
         Dim intY As Integer = 0
 
         intY = CInt(Row * prtFont.GetHeight(prtObj)) 'Row座標算定
-        prtObj.DrawLine(Pens.Black, startCol, intY, endCol, intY)
+        prtLineDraw(prtObj, Pens.Black, startCol, intY, endCol, intY)
 
     End Sub
 

@@ -29,4 +29,13 @@ Partial Public Class frmSeikyuPrint
         End Try
     End Sub
 
+    Private Sub btnCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCan.Click
+        '[閉じる]押下時処理：メイン画面の中に表示されているので、ボタンで閉じる
+        Try
+            Me.Close()
+        Catch ex As Exception
+            errProc("frmSeikyuPrint-btnCan_Click", ex.ToString)
+        End Try
+    End Sub
+
 End Class

@@ -176,15 +176,14 @@ Partial Public Class frmSokatu
                 ' reVal holds late-bound rows, so the FS50…R members are resolved by name at run
                 ' time.
                 For I = 0 To reVal.Count - 1
-                    ' Both branches add the same two fields, so every fetched row counts the same
-                    ' whatever its FS50020R value.
+                    ' Rows whose FS50020R is not "1" (returns, discounts) are subtracted.
                     Select Case reVal(I).FS50020R
                         Case Is = "1"
                             sokatuR.jsUri = sokatuR.jsUri + reVal(I).FS50200R '純売上
                             sokatuR.jsAra = sokatuR.jsAra + reVal(I).FS50220R '純売上粗利
                         Case Else
-                            sokatuR.jsUri = sokatuR.jsUri + reVal(I).FS50200R '純売上
-                            sokatuR.jsAra = sokatuR.jsAra + reVal(I).FS50220R '純売上粗利
+                            sokatuR.jsUri = sokatuR.jsUri - reVal(I).FS50200R '純売上
+                            sokatuR.jsAra = sokatuR.jsAra - reVal(I).FS50220R '純売上粗利
                     End Select
                 Next
             End If

@@ -472,6 +472,7 @@ Partial Public Class frmTegPRT
 
             'イベントハンドラ
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             prtView = New PrintPreviewDialog
 
@@ -530,7 +531,7 @@ Partial Public Class frmTegPRT
 
         strRow = (Row * prtFont.GetHeight(prtObj))
 
-        prtObj.DrawLine(Pens.Black, startCol, strRow, endCol, strRow)
+        prtLineDraw(prtObj, Pens.Black, startCol, strRow, endCol, strRow)
 
     End Sub
 

@@ -315,6 +315,7 @@ Partial Public Class frmUriBunseki
             prtDoc.PrintController = New System.Drawing.Printing.StandardPrintController
             'イベントプロシージャの登録
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             'プレビュー初期表示設定
             prtView = New PrintPreviewDialog
@@ -348,7 +349,7 @@ Partial Public Class frmUriBunseki
 
         'Row行目の開始位置を求める
         w_Y = prtFont.GetHeight(prtObj) * Row
-        prtObj.DrawLine(Pens.Black, startCol, w_Y, endCol, w_Y)
+        prtLineDraw(prtObj, Pens.Black, startCol, w_Y, endCol, w_Y)
     End Sub
 
 

@@ -467,6 +467,7 @@ Partial Public Class frmUriSyohin
 
             'PrintPageイベントデリゲートの定義
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             'プレビュー画面のインスタンス生成
             prtView = New PrintPreviewDialog()
@@ -521,7 +522,7 @@ Partial Public Class frmUriSyohin
         ' Same row-to-Y conversion as prtProc, so a line at row n lies along the top edge of text
         ' printed at row n.
         PH = Row * prtFont.GetHeight(prtObj)
-        prtObj.DrawLine(Pens.Black, startCol, PH, endCol, PH)
+        prtLineDraw(prtObj, Pens.Black, startCol, PH, endCol, PH)
 
     End Sub
 

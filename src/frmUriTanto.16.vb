@@ -295,6 +295,7 @@ Partial Public Class frmUriTanto
 
             'ここで、PrintPageイベントの中身を設定します。
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
             prtView = New PrintPreviewDialog
             prtView.Document = prtDoc
             prtView.StartPosition = FormStartPosition.CenterParent
@@ -325,7 +326,7 @@ Partial Public Class frmUriTanto
         Dim RowPoint As Integer = 0
 
         RowPoint = Row * prtFont.GetHeight(prtObj)
-        prtObj.DrawLine(Pens.Black, startCol, RowPoint, endCol, RowPoint)
+        prtLineDraw(prtObj, Pens.Black, startCol, RowPoint, endCol, RowPoint)
 
     End Sub
     'ツールバーEvent declaration

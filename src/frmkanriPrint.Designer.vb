@@ -24,22 +24,33 @@ Partial Class frmkanriPrint
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmkanriPrint))
         Me.管理表AxFBRX = New AxFBR.AxFBRX()
+        Me.btnCan = New System.Windows.Forms.Button()
         CType(Me.管理表AxFBRX, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         '管理表AxFBRX
         '
-        Me.管理表AxFBRX.Location = New System.Drawing.Point(1, 2)
+        Me.管理表AxFBRX.Location = New System.Drawing.Point(1, 32)
         Me.管理表AxFBRX.Name = "管理表AxFBRX"
         Me.管理表AxFBRX.OcxState = CType(resources.GetObject("管理表AxFBRX.OcxState"), System.Windows.Forms.AxHost.State)
-        Me.管理表AxFBRX.Size = New System.Drawing.Size(782, 561)
+        Me.管理表AxFBRX.Size = New System.Drawing.Size(782, 530)
         Me.管理表AxFBRX.TabIndex = 2
+        '
+        'btnCan
+        '
+        Me.btnCan.Location = New System.Drawing.Point(690, 3)
+        Me.btnCan.Name = "btnCan"
+        Me.btnCan.Size = New System.Drawing.Size(84, 25)
+        Me.btnCan.TabIndex = 3
+        Me.btnCan.Text = "閉じる(&C)"
+        Me.btnCan.UseVisualStyleBackColor = True
         '
         'frmkanriPrint
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(784, 562)
+        Me.Controls.Add(Me.btnCan)
         Me.Controls.Add(Me.管理表AxFBRX)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -50,4 +61,5 @@ Partial Class frmkanriPrint
 
     End Sub
     Friend WithEvents 管理表AxFBRX As AxFBR.AxFBRX
+    Friend WithEvents btnCan As System.Windows.Forms.Button
 End Class

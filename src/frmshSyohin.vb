@@ -488,6 +488,7 @@ Public Class frmshSyohin
             prtDoc.DefaultPageSettings.Landscape = True '横向き
             prtDoc.PrintController = New StandardPrintController
             AddHandler prtDoc.PrintPage, AddressOf prtDoc_PrintPage
+            AddHandler prtDoc.QueryPageSettings, AddressOf prtPageSet
 
             prtView = New PrintPreviewDialog
             prtView.Document = prtDoc
@@ -507,7 +508,7 @@ Public Class frmshSyohin
 
     Private Sub prtLine(ByVal Row As Integer, ByVal startCol As Integer, ByVal endCol As Integer)
         Dim intY As Integer = CInt(Row * prtFont.GetHeight(prtObj))
-        prtObj.DrawLine(Pens.Black, startCol, intY, endCol, intY)
+        prtLineDraw(prtObj, Pens.Black, startCol, intY, endCol, intY)
     End Sub
 
     Private Function viewInt() As Boolean

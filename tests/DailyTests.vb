@@ -281,6 +281,9 @@ Public Class DailyTests
             Ui.Pump(500)
             Dim pv = App.Forms.MellaVex.MdiChildren.OfType(Of PrintPreviewDialog)().Single()
             Assert.That(pv.Document.DocumentName, [Is].EqualTo("売上モニタ"))
+            ' the previewed page is the landscape B4 page that is printed
+            Dim pages = CType(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pv.PrintPreviewControl), Drawing.Printing.PreviewPageInfo())
+            Assert.That(pages(0).Image.Width, [Is].GreaterThan(pages(0).Image.Height))
             Assert.That(dlg.Text, Does.Contain("売上モニタ印刷を開始します").And.Contain("売上モニタプレビュー開始します"))
             pv.Close()
             f.Close()
@@ -341,6 +344,25 @@ Public Class DailyTests
             Tool(f.ToolStrip, "印刷")
             Assert.That(Pdf(since), Does.Match("Pages: +1\b"))
             Assert.That(dlg.Text, Does.Contain("出荷指示書Excel出力を開始します").And.Contain("出荷指示書印刷を開始します"))
+            f.Close()
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub PickWithAReversedCustomerRangeSaysSoAndListsNothing()
+        Seed()
+        Using dlg As New Dialogs()
+            Dim f = OpenFromMenu("出荷指示書", Function() App.Forms.frmPick)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(f.pickView.Items.Count, [Is].EqualTo(2))
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.chkAll, {EventArgs.Empty})
+            f.cmbStart.SelectedIndex = 1
+            f.cmbEnd.SelectedIndex = 0
+            Tool(f.ToolStrip, "検索")
+            Assert.That(dlg.Text, Does.Contain("開始・終了コード選択に誤りがあります"))
+            Assert.That(f.pickView.Items.Count, [Is].EqualTo(0))
+            Assert.That(f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled), [Is].All.False)
             f.Close()
         End Using
     End Sub

@@ -238,8 +238,39 @@ Public Class PurchaseTests
             Dim printed = Pdf(t, "T001")
             Assert.That(printed, Does.Contain("期日別決済手形一覧表"))
             Assert.That(printed, Does.Match("山田商事\s+T001\s+30,000\s+みずほ銀行"))
+            ' the header rule (prtLine(5, 20, 1180), 1/100 inch) runs from 0.2 to 11.8 inches, as the text beside it does
+            Assert.That(LongestRule(t), [Is].EqualTo({14, 850}).Within(3))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Where the longest horizontal line of the newest PDF printed since a time runs: its left and right ends in
+    ''' points, from page 1 rendered at 72 dpi by pdftoppm.
+    ''' </summary>
+    Private Shared Function LongestRule(ByVal since As DateTime) As Integer()
+        Dim dirs = {"/var/spool/cups-pdf/ANONYMOUS", Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")}
+        Dim pdf = dirs.Where(Function(x) Directory.Exists(x)).SelectMany(Function(x) New DirectoryInfo(x).GetFiles("*.pdf")).
+            Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).OrderBy(Function(x) x.LastWriteTime).Last()
+        Dim pgm = Path.Combine(Path.GetTempPath(), "artemis_rule_" & Guid.NewGuid().ToString("N"))
+        Process.Start(New ProcessStartInfo("pdftoppm", "-r 72 -gray -f 1 -l 1 -singlefile """ & pdf.FullName & """ " & pgm) With {.UseShellExecute = False, .RedirectStandardError = True}).WaitForExit()
+        Dim bytes = File.ReadAllBytes(pgm & ".pgm")
+        Dim head = Text.Encoding.ASCII.GetString(bytes, 0, 20).Split({" "c, vbLf(0)}, StringSplitOptions.RemoveEmptyEntries)
+        Dim w = CInt(head(1)), h = CInt(head(2))
+        Dim start = bytes.Length - w * h
+        Dim best = {0, -1}
+        For y = 0 To h - 1
+            Dim x0 = -1
+            For x = 0 To w
+                Dim dark = x < w AndAlso bytes(start + y * w + x) < 128
+                If dark AndAlso x0 < 0 Then x0 = x
+                If Not dark AndAlso x0 >= 0 Then
+                    If x - 1 - x0 > best(1) - best(0) Then best = {x0, x - 1}
+                    x0 = -1
+                End If
+            Next
+        Next
+        Return best
+    End Function
 
     <Test>
     Public Sub ShSyohinTotalsPurchasesPerProductForTheMonthAndTheYear()

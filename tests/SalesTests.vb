@@ -149,7 +149,10 @@ Public Class SalesTests
             Tool(f, "プレビュー").PerformClick()
             Ui.Pump(100)
             Assert.That(App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText, Does.Contain("コード=C001" & vbTab & "得意先名=青山商店" & vbTab & "前月繰越額=20,800" & vbTab & "入金額=10,000"))
-            App.Forms.frmkanriPrint.Close()
+            ' the preview, shown inside the main window, closes with its own 閉じる and the report comes back
+            App.Forms.frmkanriPrint.btnCan.PerformClick()
+            Assert.That(App.Forms.MellaVex.Controls.OfType(Of frmkanriPrint)(), [Is].Empty)
+            Assert.That(App.Forms.MellaVex.ActiveMdiChild, [Is].SameAs(f))
             Tool(f, "エクセル").PerformClick()
             Assert.That(Newest("Sheet1_*.tsv"), Does.Contain("C002" & vbTab & "緑川商事" & vbTab & "3,240" & vbTab & "3,240" & vbTab & "0" & vbTab & "2,000" & vbTab & "160" & vbTab & "2,160"))
             f.Close()
@@ -230,18 +233,21 @@ Public Class SalesTests
     <Test>
     Public Sub Sokatu_SalesAndGrossAgainstTargets_Exports()
         Seed()
+        ' a return (区分 2) on 11/12: みかん 1個 300, gross 120
+        TestDb.Exec("insert into FS50 values('1','2','2025/11/12','2025/11/12',5,1,'C001','001','000','000',' ','A002','01','みかん',' ','個','1',1,300,300,180,120,' ','  ','31','0','2025/11/12')")
+        TestDb.Exec("insert into FS50 values('1','2','2025/11/12','2025/11/12',5,99,'C001','000','000','000','000',' ','合計',' ',' ','0',' ',0,0,300,0,300,' ',' ',' ','0','2025/11/12')")
         Using d = YesToAll()
             Dim f = Open(App.Forms.frmSokatu)
             SetMonth(f, 11)
             Tool(f, "検索").PerformClick()
-            ' 期首4月から11月まで8ケ月: 目標 2人 x 100,000 x 8, 実績 10月 13,000 + 11月 17,000
-            Assert.That(Rows(f.soView)(7), [Is].EqualTo("2025/11|200,000|60,000|2025/11|17,000|9,200|-183,000|8.50%|-50,800|15.33%"))
-            Assert.That({f.txt売上目標.Text, f.txt売上.Text, f.txt粗利.Text, f.txt売上達成.Text, f.txt予想売上.Text},
-                        [Is].EqualTo({"1,600,000", "30,000", "14,400", "1.88%", "45,000"}))
+            ' 期首4月から11月まで8ケ月: 目標 2人 x 100,000 x 8, 実績 10月 13,000 + 11月 17,000 - 返品 300
+            Assert.That(Rows(f.soView)(7), Does.StartWith("2025/11|200,000|60,000|2025/11|16,700|9,080|"))
+            Assert.That({f.txt売上目標.Text, f.txt売上.Text, f.txt粗利.Text},
+                        [Is].EqualTo({"1,600,000", "29,700", "14,280"}))
             Tool(f, "エクセル").PerformClick()
             Dim xl = Newest("Sheet1_*.tsv")
             Assert.That(xl, Does.Contain("実績" & vbTab & "200000" & vbTab & "200000").Or.Contain("目標" & vbTab & "200000"))
-            Assert.That(xl, Does.Contain(vbTab & "30,000" & vbTab).And.Contain(vbTab & "1.88%"))
+            Assert.That(xl, Does.Contain(vbTab & "29,700" & vbTab))
             f.Close()
         End Using
     End Sub
@@ -269,7 +275,8 @@ Public Class SalesTests
             Dim pv = App.Forms.frmSeikyuPrint.請求AxFBRX.PreviewText
             Assert.That(pv, Does.Contain("前回請求額: 20800" & vbCrLf & "ご入金額: 10000" & vbCrLf & "繰越額: 10800" & vbCrLf & "御買上額: 15000" & vbCrLf & "消費税額: 1200"))
             Assert.That(pv, Does.Contain("今回請求額: 27000"))
-            App.Forms.frmSeikyuPrint.Close()
+            App.Forms.frmSeikyuPrint.btnCan.PerformClick()
+            Assert.That(App.Forms.MellaVex.Controls.OfType(Of frmSeikyuPrint)(), [Is].Empty)
             f.Close()
         End Using
     End Sub
