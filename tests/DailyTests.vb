@@ -315,7 +315,7 @@ Public Class DailyTests
     ' ---- 出荷指示書 ----
 
     <Test>
-    Public Sub PickListsTheSalesLinesOfOneDayByCustomer()
+    Public Sub PickListsTheSalesLinesOfOneDayByCustomerAndRefusesAReversedRange()
         Seed()
         Row("1", "1", 10, 4, 1, "C02", "P02", "商品2", 6000, su:=3, tanka:=2000, tana:="B2")
         Row("1", "1", 10, 4, 99, "C02", " ", " ", 6000)
@@ -325,6 +325,14 @@ Public Class DailyTests
             Tool(f.ToolStrip, "検索")
             Assert.That(Rows(f.pickView), [Is].EqualTo({"C01|得意先A|P01|商品1|2|個|A1|午前着", "||P02|商品2|1|個|B2", "C02|得意先B|P02|商品2|3|個|B2| "}))
             Assert.That(dlg.Shown, [Is].Empty)
+            ' a reversed customer range: the message, and nothing listed or put out
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.chkAll, {EventArgs.Empty})
+            f.cmbStart.SelectedIndex = 1
+            f.cmbEnd.SelectedIndex = 0
+            Tool(f.ToolStrip, "検索")
+            Assert.That(dlg.Text, Does.Contain("開始・終了コード選択に誤りがあります"))
+            Assert.That(f.pickView.Items.Count, [Is].EqualTo(0))
+            Assert.That(f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled), [Is].All.False)
             f.Close()
         End Using
     End Sub
@@ -344,25 +352,6 @@ Public Class DailyTests
             Tool(f.ToolStrip, "印刷")
             Assert.That(Pdf(since), Does.Match("Pages: +1\b"))
             Assert.That(dlg.Text, Does.Contain("出荷指示書Excel出力を開始します").And.Contain("出荷指示書印刷を開始します"))
-            f.Close()
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub PickWithAReversedCustomerRangeSaysSoAndListsNothing()
-        Seed()
-        Using dlg As New Dialogs()
-            Dim f = OpenFromMenu("出荷指示書", Function() App.Forms.frmPick)
-            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
-            Tool(f.ToolStrip, "検索")
-            Assert.That(f.pickView.Items.Count, [Is].EqualTo(2))
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.chkAll, {EventArgs.Empty})
-            f.cmbStart.SelectedIndex = 1
-            f.cmbEnd.SelectedIndex = 0
-            Tool(f.ToolStrip, "検索")
-            Assert.That(dlg.Text, Does.Contain("開始・終了コード選択に誤りがあります"))
-            Assert.That(f.pickView.Items.Count, [Is].EqualTo(0))
-            Assert.That(f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled), [Is].All.False)
             f.Close()
         End Using
     End Sub

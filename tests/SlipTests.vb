@@ -265,7 +265,7 @@ Public Class SlipTests
     End Sub
 
     <Test>
-    Public Sub SearchListsTheSlipsLoadsOneAndCopiesIt()
+    Public Sub SearchListsTheSlipsFindsOneByNumberLoadsOneAndCopiesIt()
         TestDb.Fresh()
         Masters()
         Using dlg As New Dialogs(Yes)
@@ -277,6 +277,14 @@ Public Class SlipTests
             Dim s = App.Forms.frmDenSearch
             Assert.That(s.MdiParent, [Is].SameAs(App.Forms.MellaVex))
             Assert.That(s.dlist.Items.Cast(Of String).Select(Function(i) i.Substring(11)), [Is].EqualTo({"000001 売上        130 山田商店", "000002 売上        540 山田商店"}))
+            ' by number: the slip, or a message when there is none
+            s.txtDenNo.Text = "1"
+            s.btnSearch.PerformClick()
+            Ui.Pump(30)
+            Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("1:P001"))
+            s.txtDenNo.Text = "9"
+            s.btnSearch.PerformClick()
+            Assert.That(dlg.Shown.Last(), Does.Contain("指定された伝票がありません"))
             s.dlist.SelectedIndex = 1
             Ui.Pump(30)
             Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("2:P002"))
@@ -286,28 +294,6 @@ Public Class SlipTests
             Assert.That(CLng(f.txtDenNo.Text), [Is].EqualTo(3))
             Save(f)
             Assert.That(Rows("select FS50050,FS50120,FS50180 from FS50 where FS50060 = 1 order by FS50050"), [Is].EqualTo({"1|P001|1", "2|P002|2", "3|P002|2"}))
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub SearchByNumberOpensThatSlipOrSaysThereIsNone()
-        TestDb.Fresh()
-        Masters()
-        Using dlg As New Dialogs(Yes)
-            Dim f = OpenSlips()
-            Partner(f, "T001") : SaleLine(f, 1, "P001", "1") : Save(f)
-            Partner(f, "T001") : SaleLine(f, 1, "P002", "2") : Save(f)
-            Tool(f, "検索").PerformClick()
-            Ui.Pump(50)
-            Dim s = App.Forms.frmDenSearch
-            s.txtDenNo.Text = "1"
-            s.btnSearch.PerformClick()
-            Ui.Pump(30)
-            Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("1:P001"))
-            s.txtDenNo.Text = "9"
-            s.btnSearch.PerformClick()
-            Ui.Pump(30)
-            Assert.That(dlg.Shown.Last(), Does.Contain("指定された伝票がありません"))
         End Using
     End Sub
 
