@@ -1041,8 +1041,6 @@ Public Class frmDenSearch
         Dim lngtotZei As Long = 0          '消費税合計
         Dim sngRitsu As Single = 0         '比率
 
-        Dim string_wk() As String = {}
-
         Dim var端数処理 As String = Nothing
 
         Try
@@ -1052,9 +1050,6 @@ Public Class frmDenSearch
                 Exit Function
 
             End If
-
-            ' Field 0 of the selected dlist row is its date column, which is passed to zeiKin.
-            string_wk = Split(dlist.Text, " ")
 
             If frmInpDen.DenTab.SelectedIndex = 0 Then
                 If blnKei(frmInpDen.DenTab.SelectedIndex) Then      '売上実行タブの場合
@@ -1091,7 +1086,7 @@ Public Class frmDenSearch
 
                     var端数処理 = frmInpDen.txt売上税端数.Text
 
-                    lngZei = zeiKin(取引先税通知Int(), string_wk(0), var端数処理, frmInpDen.DenTab.SelectedIndex, denDate())
+                    lngZei = zeiKin(取引先税通知Int(), denDate(), var端数処理, frmInpDen.DenTab.SelectedIndex, denDate())
 
                     ' -999999 is the failure value of zeiKin. The subtotal has already been
                     ' written, but tax and total are not.
@@ -1135,7 +1130,7 @@ Public Class frmDenSearch
                     Next
                     frmInpDen.shiPage.Controls("shiSkei").Text = Format(lngShouKin, "###,##0")
 
-                    lngZei = zeiKin(取引先税通知Int(), string_wk(0), frmInpDen.txt仕入税端数.Text, frmInpDen.DenTab.SelectedIndex, denDate())
+                    lngZei = zeiKin(取引先税通知Int(), denDate(), frmInpDen.txt仕入税端数.Text, frmInpDen.DenTab.SelectedIndex, denDate())
 
                     If lngZei = -999999 Then
                         Return False

@@ -56,7 +56,7 @@ Partial Public Class frmSeikyuPrint
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSeikyuPrint"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         CType(Me.請求AxFBRX, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 

@@ -55,7 +55,7 @@ Partial Class frmkanriPrint
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmkanriPrint"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         CType(Me.管理表AxFBRX, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 

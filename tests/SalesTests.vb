@@ -149,6 +149,7 @@ Public Class SalesTests
             Tool(f, "プレビュー").PerformClick()
             Ui.Pump(100)
             Assert.That(App.Forms.frmkanriPrint.管理表AxFBRX.PreviewText, Does.Contain("コード=C001" & vbTab & "得意先名=青山商店" & vbTab & "前月繰越額=20,800" & vbTab & "入金額=10,000"))
+            Assert.That(App.Forms.frmkanriPrint.Location, [Is].EqualTo(New Drawing.Point(30, 30)))
             ' the preview, shown inside the main window, closes with its own 閉じる and the report comes back
             App.Forms.frmkanriPrint.btnCan.PerformClick()
             Assert.That(App.Forms.MellaVex.Controls.OfType(Of frmkanriPrint)(), [Is].Empty)
@@ -275,6 +276,7 @@ Public Class SalesTests
             Dim pv = App.Forms.frmSeikyuPrint.請求AxFBRX.PreviewText
             Assert.That(pv, Does.Contain("前回請求額: 20800" & vbCrLf & "ご入金額: 10000" & vbCrLf & "繰越額: 10800" & vbCrLf & "御買上額: 15000" & vbCrLf & "消費税額: 1200"))
             Assert.That(pv, Does.Contain("今回請求額: 27000"))
+            Assert.That(App.Forms.frmSeikyuPrint.Location, [Is].EqualTo(New Drawing.Point(30, 30)))
             App.Forms.frmSeikyuPrint.btnCan.PerformClick()
             Assert.That(App.Forms.MellaVex.Controls.OfType(Of frmSeikyuPrint)(), [Is].Empty)
             f.Close()

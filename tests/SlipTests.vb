@@ -282,6 +282,8 @@ Public Class SlipTests
             s.btnSearch.PerformClick()
             Ui.Pump(30)
             Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("1:P001"))
+            ' tax at the slip's own date (8%), as the list shows it
+            Assert.That(f.uriPage.Controls("uriZei").Text & ":" & f.uriPage.Controls("uriGkei").Text, [Is].EqualTo("10:130"))
             s.txtDenNo.Text = "9"
             s.btnSearch.PerformClick()
             Assert.That(dlg.Shown.Last(), Does.Contain("指定された伝票がありません"))
