@@ -66,6 +66,8 @@ Partial Module COMMONMDL
                 For i = 0 To FS10ArrayList.Count - 1
 
                     f2 = False
+                    tmpFS10Array(0) = 0
+                    tmpFS10Array(1) = 0
 
                     If trZanFlg = True Then
                         ' ArrayList.IndexOf compares with Equals, so kaiCode and trCode match only
