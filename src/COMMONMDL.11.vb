@@ -153,7 +153,7 @@ Partial Module COMMONMDL
                         End If
 
                         Dim yyy As Single = (x + 1) Mod 100
-                        If yyy = 0 Or x + 1 = zaikoArrayList.Count Then
+                        If yyy = 0 Or x + 1 = DenDataH.Count Then
                             MellaVex.ToolStripStatusLabelCnt.Text = (x + 1) & "件処理中です…"
                             Application.DoEvents()
                         End If
