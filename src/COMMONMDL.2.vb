@@ -139,6 +139,7 @@ Partial Module COMMONMDL
                     ' DateAdd returns a Date, which becomes text in the current culture. The split
                     ' needs that text to put the year first and use sMark.
                     wSR = Split(wSD, sMark)               '値を分解する
+                    tLDAY(1) = leapyear(CInt(wSR(0)))
                     'to日付
                     ftoDay.endDay = wSR(0) & sMark
                     ftoDay.endDay = ftoDay.endDay & wSR(1) & sMark
@@ -261,11 +262,11 @@ Partial Module COMMONMDL
     Public Function leapyear(ByVal yearInt As Integer) As Integer
         ' Returns 29 or 28 for the February slot of the month-length tables.
         Try
-            If yearInt Mod 4 = 0 Then
+            If yearInt Mod 400 = 0 Then
                 leapyear = 29
             ElseIf yearInt Mod 100 = 0 Then
                 leapyear = 28
-            ElseIf yearInt Mod 400 = 0 Then
+            ElseIf yearInt Mod 4 = 0 Then
                 leapyear = 29
             Else
                 leapyear = 28
@@ -513,7 +514,7 @@ Partial Module COMMONMDL
                 End If
 
                 For i = 0 To FS41Array.Count - 1
-                    If FS41Array(i).FS41010R <> tancode Then
+                    If FS41Array(i).FS41010R <> Trim(tancode) Then
                         .Items.Add(FS41Array(i).FS41010R.PadRight(3) & " " & Left(FS41Array(i).FS41030R, 8))
                     End If
                 Next
