@@ -543,7 +543,7 @@ Partial Module COMMONMDL
                         sngAft = Fix(sngBef + 0.99)
                     Else
                         '負の場合
-                        sngAft = Fix(sngBef + 0.99)
+                        sngAft = Fix(sngBef - 0.99)
                     End If
                 Case "3"
                     '切捨て
