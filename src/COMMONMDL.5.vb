@@ -239,7 +239,7 @@ Partial Module COMMONMDL
                     zeiIndex = "Next軽減"
                 End If
             ElseIf IsDate(FC00210Z) And FC00220Z <> 0 And strDenDate >= FC00210Z Then
-                If str課税区分 = False Then
+                If str課税区分 = "3" Then
                     zeiIndex = "10"
                 Else
                     zeiIndex = "10軽減"
