@@ -404,8 +404,7 @@ Partial Module COMMONMDL
     '取引先検索時住所表示
     Public Sub tkAdrEdit(ByVal strTkAdr As String)
         Dim strAdr As String = Nothing
-        ' A new ToolTip is created on every call.
-        Dim tpToolTip As New System.Windows.Forms.ToolTip
+        Static tpToolTip As New System.Windows.Forms.ToolTip
         Dim intCnt As Integer = 0
 
         Try
