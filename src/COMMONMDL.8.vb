@@ -198,7 +198,6 @@ Partial Module COMMONMDL
 
                 If fs50Index <> -1 Or fs50Tax <> -1 Then
                     ' For this tax class, the totals from the tax slips are used as they stand.
-                    ' ZeiArr is cleared only in this branch.
                     If blnZei(FT10ArrayList.Item(ft10Index).uriZeikub) = True Then
                         FT10ArrayList.Item(ft10Index).urizZan += ZeiArr(0)
                         FT10ArrayList.Item(ft10Index).uriZei = ZeiArr(1)
@@ -215,6 +214,8 @@ Partial Module COMMONMDL
                                 Next
                             End If
                         End If
+                        ZeiArr(0) = 0
+                        ZeiArr(1) = 0
                     End If
                 End If
                 ' The status is refreshed every 10 customers and on the last one. For 25 customers
