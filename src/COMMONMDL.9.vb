@@ -87,6 +87,8 @@ Partial Module COMMONMDL
             For FT10i = 0 To FT10ArrayList.Count - 1
                 'Artemis MellaVex 残高を取得
                 flg = False
+                arrayZei(0) = 0
+                arrayZei(1) = 0
                 If getInfo Then
                     ' ArrayList.IndexOf compares with Equals, so uriCode and trCode must be the
                     ' same boxed type to match. A boxed Long never equals a boxed Integer of the
