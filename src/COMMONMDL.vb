@@ -73,12 +73,12 @@ Partial Module COMMONMDL
 
     Public Declare Function GetSystemMenu Lib "user32.dll" _
             (ByVal hwnd As IntPtr, _
-            ByVal bRevert As Long) As IntPtr
+            ByVal bRevert As Integer) As IntPtr
 
     Public Declare Function RemoveMenu Lib "user32.dll" _
             (ByVal hMenu As IntPtr, _
-            ByVal nPosition As Long, _
-            ByVal wFlags As Long) As Long
+            ByVal nPosition As Integer, _
+            ByVal wFlags As Integer) As Long
 
     ' WritePrivateProfileString / GetPrivateProfileString (kernel32) come from the managed
     ' replacement in stubs/ (PrivateProfile), which fills the returned buffer as the API does.
