@@ -262,8 +262,7 @@ Public Class DataAdd
                     buf = Split(alFS50(CInt(i)).FS50030R, COMMONMDL.sMark)
                     sq = Nothing
                     sq = "update FS50 set FS50030 = '" & SqlLiteral(buf(0) & COMMONMDL.sMark & "04" & COMMONMDL.sMark & buf(2)) & "',"
-                    ' FS50040 gets FS50030's year and day, not its own, so both dates end up
-                    ' equal.
+                    buf = Split(alFS50(CInt(i)).FS50040R, COMMONMDL.sMark)
                     sq &= "FS50040 = '" & SqlLiteral(buf(0) & COMMONMDL.sMark & "04" & COMMONMDL.sMark & buf(2)) & "'"
                     sq &= " where  FS50010 = '" & SqlLiteral(alFS50(CInt(i)).FS50010R) & "'"
                     ' Rows are matched by type, slip number and FS50060. All rows sharing those
