@@ -292,6 +292,7 @@ Partial Public Class FETCHCLS
         Catch ex As Exception
 
             ' Errors are rethrown unchanged so the caller decides how to report them.
+            closeOpenDb()
             Throw
 
         End Try
@@ -321,7 +322,7 @@ Partial Public Class FETCHCLS
 
             Catch ex As Exception
                 DbEngine.Rollback()
-                errProc("FETCHCLS-updDenNo", Err.ToString)
+                errProc("FETCHCLS-updDenNo", ex.ToString)
 
 
             End Try
@@ -408,6 +409,7 @@ Partial Public Class FETCHCLS
 
             ' Unlike fetchTran, failures here reach the caller as exceptions rather than a False
             ' return.
+            closeOpenDb()
             Throw
 
         Finally
@@ -415,5 +417,16 @@ Partial Public Class FETCHCLS
 
         End Try
     End Function
+
+    Private Shared Sub closeOpenDb()
+        Try
+            If rs IsNot Nothing Then rs.Close()
+        Catch
+        End Try
+        Try
+            If Db IsNot Nothing Then Db.Close()
+        Catch
+        End Try
+    End Sub
 
 End Class
