@@ -76,7 +76,8 @@ Partial Public Class FETCHCLS
 
         Catch oExcept As Exception
             ' The exception is rethrown unchanged, so callers see the original exception and
-            ' stack. This method adds only the cursor reset.
+            ' stack. This method adds only the recordset and database close and the cursor reset.
+            closeDbOnError()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -540,6 +541,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeDbOnError()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -686,5 +688,17 @@ Partial Public Class FETCHCLS
         End Try
     End Function
 #End Region
+
+    ' 例外時のレコードセット・データベースクローズ（クローズ済みの場合のエラーは無視）
+    Private Shared Sub closeDbOnError()
+        Try
+            rs.Close()
+        Catch
+        End Try
+        Try
+            Db.Close()
+        Catch
+        End Try
+    End Sub
 
 End Class
