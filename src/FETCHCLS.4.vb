@@ -28,9 +28,8 @@ Partial Public Class FETCHCLS
                     rs.MoveNext()
                 Loop
             Else
-                ' An empty FS41 ends the call here, so FS42 is not read and FS42ArrayList keeps
-                ' its old content.
-                Return False
+                ' An empty FS41 leaves FS41ArrayList empty, and FS42 is still read below.
+                fetchFT10Int = False
             End If
             rs.Close()
             strSQL = Nothing
@@ -346,8 +345,10 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchMeiStartEnd(ByVal strSQL As String) As String
         Dim strOneData As String = Nothing
+        Dim dbOpened As Boolean = False
         Try
             Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            dbOpened = True
             rs = Db.OpenRecordset(strSQL)
             ' There is no empty check, so a query with no rows raises a DAO error here, which goes
             ' to the caller.
@@ -362,6 +363,13 @@ Partial Public Class FETCHCLS
 
             Return strOneData
         Catch ex As System.Exception
+            If dbOpened Then
+                dbOpened = False
+                Try
+                    Db.Close()
+                Catch
+                End Try
+            End If
             Throw
         End Try
     End Function
