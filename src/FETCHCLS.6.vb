@@ -46,6 +46,7 @@ Partial Public Class FETCHCLS
 
             Return shiireSet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -104,6 +105,7 @@ Partial Public Class FETCHCLS
 
             Return kaiSet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -144,6 +146,7 @@ Partial Public Class FETCHCLS
 
             Return sySet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -183,6 +186,7 @@ Partial Public Class FETCHCLS
 
             Return tanSet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -228,6 +232,7 @@ Partial Public Class FETCHCLS
 
             Return 担当者内訳Set
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -268,6 +273,7 @@ Partial Public Class FETCHCLS
 
             Return bunSkSet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -312,6 +318,7 @@ Partial Public Class FETCHCLS
 
             Return fetchtrZanGp
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -362,6 +369,7 @@ Partial Public Class FETCHCLS
 
             Return fetchtrZan
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -392,7 +400,7 @@ Partial Public Class FETCHCLS
 
                     Dim shimeZanData As New shimeZanR
                     shimeZanData.shimeCode = rs.Fields("shimeCode").Value
-                    shimeZanData.shimeDate = rs.Fields("shimeDay").Value
+                    shimeZanData.shimeDay = rs.Fields("shimeDay").Value
                     shimeZanData.shimeDate = rs.Fields("shimeDate").Value
                     shimeZanData.shimeZan = rs.Fields("shimeZan").Value
 
@@ -412,6 +420,7 @@ Partial Public Class FETCHCLS
 
             Return fetchshimeZan
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -442,6 +451,7 @@ Partial Public Class FETCHCLS
 
             Return tranExist
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -467,6 +477,7 @@ Partial Public Class FETCHCLS
 
             Return lngCnt
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -533,6 +544,7 @@ Partial Public Class FETCHCLS
 
             Return denNoGet
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -570,6 +582,7 @@ Partial Public Class FETCHCLS
 
             Return GetTrDenNo
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
 
@@ -703,8 +716,20 @@ Partial Public Class FETCHCLS
 
             Return True
         Catch exThrown As Exception
+            CloseOnError()
             Throw
         End Try
     End Function
+
+    Private Shared Sub CloseOnError()
+        Try
+            If rs IsNot Nothing Then rs.Close()
+        Catch
+        End Try
+        Try
+            If Db IsNot Nothing Then Db.Close()
+        Catch
+        End Try
+    End Sub
 
 End Class
