@@ -47,6 +47,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeRsDb()
             Throw
         End Try
     End Function
@@ -168,6 +169,8 @@ Partial Public Class FETCHCLS
             Return tbExist
         Catch ex As Exception
             Throw
+        Finally
+            dbChk.Close()
         End Try
     End Function
 
@@ -262,6 +265,7 @@ Partial Public Class FETCHCLS
         Catch ex As System.Exception
             ' Any failure, including a Nothing list, returns False; rows added before the
             ' failure stay in the list.
+            closeRsDb()
             Return (False)
         End Try
     End Function
@@ -304,6 +308,7 @@ Partial Public Class FETCHCLS
             Return (bolRtn)
 
         Catch ex As System.Exception
+            closeRsDb()
             Return (False)
         End Try
 
@@ -352,6 +357,7 @@ Partial Public Class FETCHCLS
             Return (bolRtn)
 
         Catch ex As System.Exception
+            closeRsDb()
             Return (False)
         End Try
 
@@ -520,5 +526,16 @@ Partial Public Class FETCHCLS
             Call errProc("FETCHCLS-FC00UPD", Err.ToString)
         End Try
     End Function
+
+    Private Shared Sub closeRsDb()
+        Try
+            If rs IsNot Nothing Then rs.Close()
+        Catch
+        End Try
+        Try
+            If Db IsNot Nothing Then Db.Close()
+        Catch
+        End Try
+    End Sub
 
 End Class
