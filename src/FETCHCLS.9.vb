@@ -40,8 +40,10 @@ Private Shared Function 商品台帳更新SQL(ByRef FS30ArrayList As System.Coll
                         i = i + 1
                     Loop Until i > 10
                     flg = Nothing
+                    j = 0
                     For i = 1 To 10
                         If .uriPage.Controls("uriSyCode" & i).Text <> Nothing Then
+                            j = j + 1
                             ' Only codes found in the product master list get a price row.
                             ' FS30IndexArray must stay parallel to FS30ArrayList, because the
                             ' index is reused there.
@@ -52,7 +54,7 @@ Private Shared Function 商品台帳更新SQL(ByRef FS30ArrayList As System.Coll
                                     ' A code entered on several lines would otherwise produce one
                                     ' insert per line. Only a code not found among the earlier
                                     ' entries is inserted.
-                                    If syArrayCheck(.uriPage.Controls("uriSyCode" & i).Text, i, strSCode) Then
+                                    If syArrayCheck(.uriPage.Controls("uriSyCode" & i).Text, j, strSCode) Then
                                         flg = flg & "insert into FT47(FT47010,FT47020,FT47030,FT47040,FT47050) values("
                                         flg = flg & "'" & Replace(Trim(.txtTrCode.Text), "'", "''") & "',"
                                         flg = flg & "'" & Replace(Trim(.uriPage.Controls("uriSyCode" & i).Text), "'", "''") & "',"
@@ -101,13 +103,15 @@ Private Shared Function 商品台帳更新SQL(ByRef FS30ArrayList As System.Coll
                         i = i + 1
                     Loop Until i > 10
                     flg = Nothing
+                    j = 0
                     For i = 1 To 10
                         If .shiPage.Controls("shiSyCode" & i).Text <> Nothing Then
+                            j = j + 1
                             IFS30 = FS30IndexArray.IndexOf(Trim(.shiPage.Controls("shiSyCode" & i).Text))
                             If IFS30 <> -1 Then
                                 IFT47 = FT47.IndexOf(Trim(.shiPage.Controls("shiSyCode" & i).Text))
                                 If IFT47 = -1 Then
-                                    If syArrayCheck(.shiPage.Controls("shiSyCode" & i).Text, i, strSCode) Then
+                                    If syArrayCheck(.shiPage.Controls("shiSyCode" & i).Text, j, strSCode) Then
                                         flg = flg & "insert into FS47(FS47010,FS47020,FS47030,FS47040,FS47050) values("
                                         flg = flg & "'" & Replace(Trim(.txtTrCode.Text), "'", "''") & "',"
                                         flg = flg & "'" & Replace(Trim(.shiPage.Controls("shiSyCode" & i).Text), "'", "''") & "',"
