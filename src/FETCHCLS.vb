@@ -112,6 +112,10 @@ Partial Public Class FETCHCLS
             ' A DAO RecordCount is not the full count until MoveLast, but it is 0 only for an
             ' empty set, so it is used here just as an emptiness test.
             If rs.RecordCount = 0 Then
+                rs.Close()
+                Db.Close()
+                UnSetClass(rs)
+                UnSetClass(Db)
                 Return False
             Else
                 rs.MoveFirst()
@@ -324,6 +328,14 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
             Return True
         Catch ex As Exception
+            Try
+                If Not rs Is Nothing Then rs.Close()
+            Catch
+            End Try
+            Try
+                If Not Db Is Nothing Then Db.Close()
+            Catch
+            End Try
             Throw
         Finally
             Cursor.Current = Cursors.Default
