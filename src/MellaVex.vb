@@ -1283,6 +1283,21 @@ Public Class MellaVex
     End Sub
 
     ''' <summary>
+    ''' A menu item whose Ctrl+X, Ctrl+C or Ctrl+V pressed in a text box goes to the text box
+    ''' (cut, copy, paste), not to the menu.
+    ''' </summary>
+    Private Class TextKeyMenuItem
+        Inherits ToolStripMenuItem
+        Protected Overrides Function ProcessCmdKey(ByRef m As Message, ByVal keyData As Keys) As Boolean
+            If (keyData = (Keys.X Or Keys.Control) OrElse keyData = (Keys.C Or Keys.Control) OrElse keyData = (Keys.V Or Keys.Control)) _
+               AndAlso TypeOf Control.FromHandle(m.HWnd) Is TextBoxBase Then
+                Return False
+            End If
+            Return MyBase.ProcessCmdKey(m, keyData)
+        End Function
+    End Class
+
+    ''' <summary>
     ''' Builds the whole menu in code; the designer's MenuStrip starts empty. It returns True when
     ''' every item and handler is in place, and any exception is rethrown so Load's Catch reports
     ''' it.
@@ -1338,7 +1353,7 @@ Public Class MellaVex
             Dim s18 As New ToolStripSeparator
             file.DropDownItems.Add(s18)
             'サブ：終了
-            Dim s15 As New ToolStripMenuItem
+            Dim s15 As New TextKeyMenuItem
             With s15
                 .Text = "終了(&X)"
                 .ShortcutKeys = Keys.X Or Keys.Control
@@ -1585,7 +1600,7 @@ Public Class MellaVex
                 .ShortcutKeys = Keys.K Or Keys.Control
             End With
             '分類設定
-            Dim as3 As New ToolStripMenuItem
+            Dim as3 As New TextKeyMenuItem
             With as3
                 .Text = "分類設定(&C)"
                 .ShortcutKeys = Keys.C Or Keys.Control
@@ -1707,7 +1722,7 @@ Public Class MellaVex
             hel1.DropDownItems.Add(s26)
 
             'データベース作成
-            Dim s27a As New ToolStripMenuItem
+            Dim s27a As New TextKeyMenuItem
             With s27a
                 .Text = "データベース作成(&C)"
                 .ShortcutKeys = Keys.C Or Keys.Control
@@ -1769,7 +1784,7 @@ Public Class MellaVex
             s31.DropDownItems.Add(as10)
 
             '担当者設定
-            Dim as9 As New ToolStripMenuItem
+            Dim as9 As New TextKeyMenuItem
             With as9
                 .Text = "担当者設定(&C)"
                 .ShortcutKeys = Keys.C Or Keys.Control
@@ -1874,7 +1889,7 @@ Public Class MellaVex
             hel1.DropDownItems.Add(s34)
 
             '売掛管理表
-            Dim s22 As New ToolStripMenuItem
+            Dim s22 As New TextKeyMenuItem
             With s22
                 .Text = "売掛管理表(&C)"
                 .ShortcutKeys = Keys.C Or Keys.Control
@@ -2019,7 +2034,7 @@ Public Class MellaVex
             Dim win As New ToolStripMenuItem
             win.Text = "ウィンドウ(&W)"
             'ウィンドウを重ねる
-            Dim win1 As New ToolStripMenuItem
+            Dim win1 As New TextKeyMenuItem
             With win1
                 .Text = "ウィンドウを重ねる(&C)"
                 .ShortcutKeys = Keys.C Or Keys.Control
@@ -2033,14 +2048,14 @@ Public Class MellaVex
             End With
 
             'ウィンドウを左右に並べる
-            Dim win3 As New ToolStripMenuItem
+            Dim win3 As New TextKeyMenuItem
             With win3
                 .Text = "ウィンドウを左右に並べる(&V)"
                 .ShortcutKeys = Keys.V Or Keys.Control
             End With
 
             'すべてのウィンドウを閉じる
-            Dim win4 As New ToolStripMenuItem
+            Dim win4 As New TextKeyMenuItem
             With win4
                 .Text = "全てのウィンドウを閉じる(&X)"
                 .ShortcutKeys = Keys.X Or Keys.Control
@@ -2054,7 +2069,7 @@ Public Class MellaVex
             hel.DropDownItems.Add(win)
 
             'メール問合せ
-            Dim hel3 As New ToolStripMenuItem
+            Dim hel3 As New TextKeyMenuItem
             With hel3
                 .Text = "メール問合せ(&V)"
                 .ShortcutKeys = Keys.V Or Keys.Control
@@ -2062,7 +2077,7 @@ Public Class MellaVex
             hel.DropDownItems.Add(hel3)
 
             'ショートカット作成
-            Dim hel4 As New ToolStripMenuItem
+            Dim hel4 As New TextKeyMenuItem
             With hel4
                 .Text = "ショートカット(&X)"
                 .ShortcutKeys = Keys.X Or Keys.Control
