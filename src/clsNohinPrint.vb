@@ -94,6 +94,10 @@ Public Class clsNohinPrint
                                 errProc("clsNohinPrint-denPrintProc", "物品受領印刷に失敗しました")
                             End If
                         End If
+                    Else
+                        frmDenPrint.Cursor = Cursors.Default
+                        denPrintProc = False
+                        Exit Function
                     End If
                     frmDenPrint.Cursor = Cursors.Default
                     If blnPreview = True Then ' プレビュー印刷の場合
