@@ -27,6 +27,10 @@ Public Class frmCalc
     ''' strMark backs strSelMark, the operator waiting for its second operand.
     ''' </summary>
     Private strMark As String
+    ''' <summary>
+    ''' blnEq is set by = and makes the next digit start a new calculation.
+    ''' </summary>
+    Private blnEq As Boolean
 
 
     Private Sub frmCalc_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -211,8 +215,10 @@ Public Class frmCalc
     End Sub
     Private Sub cmddot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmddot.Click
         Try
-            ' Stops consecutive points only.
-            If Strings.Right(Me.txtAns.Text, 1) = "." Then
+            ' A new entry starts from "0."; a second point in the entry is stopped.
+            If blnClick = True Then
+                Me.txtAns.Text = 0
+            ElseIf Me.txtAns.Text.Contains(".") Then
                 Exit Sub
             End If
             If numSet(Me.cmddot.Text) = False Then
@@ -251,6 +257,7 @@ Public Class frmCalc
             Me.txtAns.Text = 0
             Me.lbMark.Text = Nothing
             strSelMark = Nothing
+            blnEq = False
 
         Catch ex As Exception
 
@@ -318,6 +325,9 @@ Public Class frmCalc
             If regDisp(Me.txtAns.Text, True, strSelMark) = False Then
                 errSub()
             End If
+            ' A digit pressed after = starts a new calculation.
+            blnClick = True
+            blnEq = True
 
         Catch ex As Exception
             Throw
@@ -351,6 +361,12 @@ Public Class frmCalc
     ' 機能　：数字群ボタンが押された時に実行する処理
     Private Function numSet(ByVal numData As String) As Boolean
         Try
+            If blnEq = True Then
+                regData = 0
+                strSelMark = Nothing
+                Me.lbMark.Text = Nothing
+                blnEq = False
+            End If
             '◆文字初期化、演算フラグのクリア
             txtClear(numData)
 
@@ -368,13 +384,14 @@ Public Class frmCalc
     ' 機能　：演算ボタンが押された時に実行する処理
     Private Function cmpClick(Optional ByVal cmpMark As String = Nothing) As Boolean
         Try
+            blnEq = False
             '比較フラグを表示
             Me.lbMark.Text = cmpMark
 
 
             'もし変数が初期値の時はtxtAnsの中を保存
             'かつ演算符号が"-"でない場合は
-            If regData = 0 And _
+            If regData = 0 And strSelMark = Nothing And _
                 IsNumeric(Me.txtAns.Text) = True AndAlso _
                 strSelMark <> "-" Then
                 '演算結果を一時保存
@@ -490,16 +507,15 @@ Public Class frmCalc
             End If
 
 
-            ' A new operator replaces the pending one only when the display is a nonzero number.
-            ' "-" is always taken. After C, the next call copies strCmpMark whatever it is and
+            ' A new operator replaces the pending one only when the display is a number.
+            ' "-" is always taken. After C, the next call copies strCmpMark if it has one and
             ' clears the C flag.
             If IsNumeric(numCaption) = True And _
-                numCaption <> "0" And _
                 strCmpMark <> Nothing Then
                 strSelMark = strCmpMark
             ElseIf strCmpMark = "-" Or _
                     blnClrClick = True Then
-                strSelMark = strCmpMark
+                If strCmpMark <> Nothing Then strSelMark = strCmpMark
                 blnClrClick = False
             End If
 
