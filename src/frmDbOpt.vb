@@ -494,6 +494,7 @@ Public Class frmDbOpt
                             lngZan += lngZeiZan
                             lngZeiZan = 0
                         Else 'tax in ft10
+                            lngZeiZan = 0
                             If Not ftoArrangeDt.Count < 1 Then 'use can arrangement data
                                 If ftoArrangeDt.Count > 1 Then
                                     For intTaxCnt = 1 To ftoArrangeDt.Count - 1
@@ -728,6 +729,7 @@ Public Class frmDbOpt
                             lngZan += lngZeiZan
                             lngZeiZan = 0
                         Else 'tax in fs10
+                            lngZeiZan = 0
                             If Not ftoArrangeDt.Count < 1 Then 'use can arrangement data
                                 If ftoArrangeDt.Count > 1 Then
                                     For intTaxCnt = 1 To ftoArrangeDt.Count - 1
