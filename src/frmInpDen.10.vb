@@ -42,14 +42,14 @@ Partial Public Class frmInpDen
                         ' price.
                         If uriPage.Controls("uriTanka" & intGyoNo).Text = vbNullString Then
                             .uriPage.Controls("uriTanka" & intGyoNo).Text = Format(sInfo.SyTanka, "#####0.00")
-                        ElseIf IsNumeric(uriPage.Controls("uriTanka" & intGyoNo).Text) And _
+                        ElseIf IsNumeric(uriPage.Controls("uriTanka" & intGyoNo).Text) AndAlso _
                             CSng(uriPage.Controls("uriTanka" & intGyoNo).Text) = 0 Then
                             .uriPage.Controls("uriTanka" & intGyoNo).Text = Format(sInfo.SyTanka, "#####0.00")
                         End If
 
                         If uriPage.Controls("uriGenka" & intGyoNo).Text = vbNullString Then
                             .uriPage.Controls("uriGenka" & intGyoNo).Text = Format(sInfo.SyGenka, "#####0.00")
-                        ElseIf IsNumeric(uriPage.Controls("uriGenka" & intGyoNo).Text) And _
+                        ElseIf IsNumeric(uriPage.Controls("uriGenka" & intGyoNo).Text) AndAlso _
                             CDbl(uriPage.Controls("uriGenka" & intGyoNo).Text) = 0 Then
                             .uriPage.Controls("uriGenka" & intGyoNo).Text = Format(sInfo.SyGenka, "#####0.00")
                         End If
@@ -96,7 +96,7 @@ Partial Public Class frmInpDen
                     Else
                         If shiPage.Controls("shiTanka" & intGyoNo).Text = vbNullString Then
                             .shiPage.Controls("shiTanka" & intGyoNo).Text = Format(sInfo.SyGenka, "#####0.00")
-                        ElseIf IsNumeric(shiPage.Controls("shiTanka" & intGyoNo).Text) And _
+                        ElseIf IsNumeric(shiPage.Controls("shiTanka" & intGyoNo).Text) AndAlso _
                             CSng(shiPage.Controls("shiTanka" & intGyoNo).Text) = 0 Then
                             .shiPage.Controls("shiTanka" & intGyoNo).Text = Format(sInfo.SyGenka, "#####0.00")
                         End If
