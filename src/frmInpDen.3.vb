@@ -164,6 +164,11 @@ Partial Public Class frmInpDen
 
         Try
 
+            '2月は閏年で日数が変わるので日リストを再作成
+            If cmbMonth.Text = "02" Then
+                cmbMonth_SelectedIndexChanged(sender, e)
+            End If
+
             '期間内かをチェック
             If DenTab.SelectedIndex = 0 Or DenTab.SelectedIndex = 2 Then
 
