@@ -492,7 +492,7 @@ Partial Public Class frmInpDen
         '返値：無
         '伝調：commonmdl-errProc
         Try
-            If e.KeyCode = Keys.F12 Or e.KeyCode = Keys.Left Then
+            If (e.KeyCode = Keys.F12 Or e.KeyCode = Keys.Left) AndAlso getLastInpGyoNo() > 0 Then
                 If DenTab.SelectedIndex = 0 Then
                     ' The target row is the count of rows with a numeric amount. It equals the
                     ' last filled row only when rows are filled from row 1 with no gaps.
