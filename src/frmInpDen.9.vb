@@ -389,7 +389,7 @@ Partial Public Class frmInpDen
                         If clrProc(gepCode + 1, True) Then
                             ''検索一覧表から該当項目を削除（経理時）
                             If Not frmDenSearch.Visible Then
-                            Else
+                            ElseIf listNo >= 0 Then
                                 If frmDenSearch.selPage.SelectedIndex = 0 Then
                                     frmDenSearch.dlist.Items.RemoveAt(listNo)
                                 Else
