@@ -139,10 +139,10 @@ Public Class frmLabel
     Private Function GetDispData() As Boolean
         Dim ret As Boolean
         Dim srchString As String = Nothing
-        ' Each combo index i from 1 to 10 uses myKana(i - 1) as the exclusive upper bound of its
-        ' kana range, so this array must stay in step with the list built in kanacmbSet. Index 0
+        ' Each combo index i from 1 to 9 uses myKana(i - 1) as the exclusive upper bound of its
+        ' kana range and index 10 uses it as an inclusive bound, so this array must stay in step with the list built in kanacmbSet. Index 0
         ' (全て) adds no filter, so myKana(-1) is never read.
-        Dim myKana As String() = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ヲ", "ン"}
+        Dim myKana As String() = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ワ", "ン"}
         Try
             ' The checkbox click handler is detached here and attached again after the fetch. Any
             ' new way out of this block must also re-attach it, or the checkbox stops reloading
@@ -167,7 +167,7 @@ Public Class frmLabel
                             srchString += " and left(FT10070,1) between '" & Microsoft.VisualBasic.Left(cmbkana.Text, 1) & "'"
                         End If
                         srchString += " and '" & myKana(cmbkana.SelectedIndex - 1) & "'"
-                        srchString += " and left(FT10070,1) <> '" & myKana(cmbkana.SelectedIndex - 1) & "'"
+                        If cmbkana.SelectedIndex < myKana.Length Then srchString += " and left(FT10070,1) <> '" & myKana(cmbkana.SelectedIndex - 1) & "'"
                     End If
                     ' In kana mode the list is filtered and ordered on the same reading column.
                     ' Without kana mode it is ordered by FT10010 or FS10010 instead.
@@ -188,7 +188,7 @@ Public Class frmLabel
                             srchString += " and left(FS10070,1) between '" & Microsoft.VisualBasic.Left(cmbkana.Text, 1) & "'"
                         End If
                         srchString += " and '" & myKana(cmbkana.SelectedIndex - 1) & "'"
-                        srchString += " and left(FS10070,1) <> '" & myKana(cmbkana.SelectedIndex - 1) & "'"
+                        If cmbkana.SelectedIndex < myKana.Length Then srchString += " and left(FS10070,1) <> '" & myKana(cmbkana.SelectedIndex - 1) & "'"
                     End If
                     srchString += " order by FS10070"
                 End If
