@@ -215,9 +215,10 @@ Partial Public Class frmMT10
                 ' followed directly by the kSet result.
                 strSql = strSql & "'" & ySet(cmbtkSight.Text) & kSet(cmbtkDay.Text) & "',"      '支払サイトと日
                 strSql = strSql & "'" & zSet(cmbtkZei.Text) & "',"              '税区分
-                ' The balance is appended without quotes, so this SQL is only valid because
-                ' dataCheck has already required IsNumeric on the same text.
-                strSql = strSql & txttkZan.Text & ")"                                           '期首残高
+                ' The balance is appended without quotes and with its thousands separators
+                ' removed, so this SQL is only valid because dataCheck has already required
+                ' IsNumeric on the same text.
+                strSql = strSql & txttkZan.Text.Replace(",", "") & ")"                          '期首残高
 
                 '  登録処理
                 If Not exeSQL(strSql, "FT10", FT10Array) Then
@@ -247,7 +248,7 @@ Partial Public Class frmMT10
                 strSql = strSql & "'" & kSet(cmbshiShime.Text) & "',"           '締日
                 strSql = strSql & "'" & ySet(cmbshiSight.Text) & kSet(cmbshiDay.Text) & "',"    '支払サイトと日
                 strSql = strSql & "'" & zSet(cmbshiZei.Text) & "',"             '税区分
-                strSql = strSql & txtshiZan.Text & ")"                                          '期首残高
+                strSql = strSql & txtshiZan.Text.Replace(",", "") & ")"                         '期首残高
 
                 '  登録処理
                 If Not exeSQL(strSql, "FS10", FS10Array) Then
@@ -485,7 +486,7 @@ Partial Public Class frmMT10
             ' delSQL returns False only when the delete itself fails. Reset and redisplay failures
             ' are reported, but the result stays True.
             If result = False Then
-                delSQL = False
+                Return False
             Else
                 '  初期化処理
                 If Not initClr() Then
