@@ -99,8 +99,7 @@ Partial Public Class frmMT10
                         lvlistitem.SubItems.Add(recst(counter).FT10080R)
                         lvlistitem.SubItems.Add(recst(counter).FT10090R)
                         ' The next lines split FT10150R: the first character goes to sightName and
-                        ' the rest to shimeChar; an empty value gives Right a length of -1, which
-                        ' throws.
+                        ' the rest to shimeChar; an empty value shows as blank.
                         lvlistitem.SubItems.Add(recst(counter).FT10100R)
 
 
@@ -108,7 +107,7 @@ Partial Public Class frmMT10
                         lvlistitem.SubItems.Add(shimeChar(recst(counter).FT10140R))
 
                         'カラム8(7)
-                        lvlistitem.SubItems.Add(sightName(Strings.Left(recst(counter).FT10150R, 1)) & shimeChar(Strings.Right(recst(counter).FT10150R, Len(recst(counter).FT10150R) - 1)))
+                        lvlistitem.SubItems.Add(sightName(Strings.Left(recst(counter).FT10150R & Space(1), 1)) & shimeChar(Strings.Right(recst(counter).FT10150R, Math.Max(Len(recst(counter).FT10150R) - 1, 0))))
 
                         'カラム10(9)
                         lvlistitem.SubItems.Add(Strings.Left(zeiName(recst(counter).FT10160R, False), 1))
@@ -176,7 +175,7 @@ Partial Public Class frmMT10
                             lvlistitem.SubItems.Add(shimeChar(zdcst(counter).FS10140R))
 
                             'カラム8(7)
-                            lvlistitem.SubItems.Add(sightName(Strings.Left(zdcst(counter).FS10150R, 1)) & shimeChar(Strings.Right(zdcst(counter).FS10150R, Len(zdcst(counter).FS10150R) - 1))) '期日
+                            lvlistitem.SubItems.Add(sightName(Strings.Left(zdcst(counter).FS10150R & Space(1), 1)) & shimeChar(Strings.Right(zdcst(counter).FS10150R, Math.Max(Len(zdcst(counter).FS10150R) - 1, 0)))) '期日
 
                             'カラム10(9)
                             lvlistitem.SubItems.Add(Strings.Left(zeiName(zdcst(counter).FS10160R, False), 1))
