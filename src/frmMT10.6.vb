@@ -129,9 +129,7 @@ Partial Public Class frmMT10
                         End If
                     End If
                 Next iCt
-                ' The trailing "--" on the month combo is added according to the day part, not the
-                ' month part.
-                If dayName <> Space(1) Then
+                If Strings.Left(sightCode, 1) <> Space(1) Then
                     'アイテムに追加
                     .Items.Add("--")
                 End If
