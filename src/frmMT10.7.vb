@@ -90,7 +90,7 @@ Partial Public Class frmMT10
                     End If
                     For arrayCnt = 0 To FS41ArrayList.Count - 1 '20200205
                         ' This skips the chosen technician so they are not listed twice.
-                        If FS41ArrayList(arrayCnt).FS41010R <> tancode Then
+                        If FS41ArrayList(arrayCnt).FS41010R <> Trim(tancode) Then
                             .Items.Add(FS41ArrayList(arrayCnt).FS41010R.PadRight(3) & " " & Strings.Left(FS41ArrayList(arrayCnt).FS41030R, 8))
 
                         End If
