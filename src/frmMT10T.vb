@@ -408,7 +408,7 @@ Partial Public Class frmMT10
 
                     If txtLock() Then
 
-                        If Page.SelectedIndex = 0 Then
+                        If selTab.SelectedIndex = 0 Then
                             tkCode.Focus()
                         Else
                             shiCode.Focus()
