@@ -9,7 +9,7 @@ Public Class frmMT30
     Dim toolStripItemPrintPreView As New System.Windows.Forms.ToolStripMenuItem
     Dim toolStripItemEnd As New System.Windows.Forms.ToolStripButton
 
-    Private Sub frmMT30_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmMT30_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Dim i As Long = 0
         Dim flg As Boolean
         Try
@@ -818,8 +818,8 @@ Public Class frmMT30
             sqlstr += "'" & COMMONMDL.spaceSet(StrConv(COMMONMDL.cvInpData(furigana.Text), VbStrConv.Katakana)) & "',"
             sqlstr += "'" & COMMONMDL.spaceSet(COMMONMDL.cvInpData(kikaku.Text)) & "',"
             sqlstr += "'" & COMMONMDL.spaceSet(COMMONMDL.cvInpData(tani.Text)) & "',"
-            sqlstr += uritan.Text & ","
-            sqlstr += shitan.Text & ","
+            sqlstr += CDec(uritan.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sqlstr += CDec(shitan.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sqlstr += 0 & ","
             sqlstr += "'" & zSet(cmbzei.Text) & "',"
             sqlstr += "'" & COMMONMDL.spaceSet(COMMONMDL.cvInpData(cmbtana.Text)) & "',"
@@ -837,7 +837,7 @@ Public Class frmMT30
             End If
 
         Catch ex As Exception
-            insSQL = False
+            Throw
         End Try
     End Function
 
