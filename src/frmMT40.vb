@@ -295,7 +295,7 @@ Public Class frmMT40
             sql = sql & " where FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
 
             If Not exeSQL(sql, "FS40", bunArray) Then
-                updSQL = False
+                Return False
             Else
                 If Not initClr() Then
                     errProc("frmMT40-udpSQL", "初期化に失敗しました。")
@@ -320,7 +320,7 @@ Public Class frmMT40
             '削除文字列作成
             sql = sql & "delete from FS40 where FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
             If Not exeSQL(sql, "FS40", bunArray) Then
-                delSQL = False
+                Return False
             Else
                 If Not initClr() Then
                     errProc("frmMT40-delSQL", "初期化に失敗しました。")
@@ -349,7 +349,7 @@ Public Class frmMT40
                     Exit Sub
                 End If
                 ' 存在チェック
-                sql = "select * from FS40 where FS40010 = '" & Replace(buncode.Text, "'", "''") & "'"
+                sql = "select * from FS40 where FS40010 = '" & Replace(Trim(buncode.Text), "'", "''") & "'"
                 If Not existCheck(sql) Then
                     If Not insSQL() Then
                         errProc("frmMT40-toolstripUpd_Click", "ﾃﾞｰﾀ追加に失敗しました。")
