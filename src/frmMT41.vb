@@ -238,10 +238,12 @@ Public Class frmMT41
             '月別目標金額のクリア処理
             For myCnt = 1 To 12
                 'ｲﾍﾞﾝﾄ追加
+                RemoveHandler Me.mokGp.Controls("muri" & myCnt).GotFocus, AddressOf Me.TextBox_GotFocus
+                RemoveHandler Me.mokGp.Controls("mara" & myCnt).GotFocus, AddressOf Me.TextBox_GotFocus
                 AddHandler Me.mokGp.Controls("muri" & myCnt).GotFocus, AddressOf Me.TextBox_GotFocus
                 AddHandler Me.mokGp.Controls("mara" & myCnt).GotFocus, AddressOf Me.TextBox_GotFocus
-                DirectCast(Me.mokGp.Controls("muri" & myCnt), TextBox).ContextMenuStrip = New ContextMenuStrip
-                DirectCast(Me.mokGp.Controls("mara" & myCnt), TextBox).ContextMenuStrip = New ContextMenuStrip
+                If DirectCast(Me.mokGp.Controls("muri" & myCnt), TextBox).ContextMenuStrip Is Nothing Then DirectCast(Me.mokGp.Controls("muri" & myCnt), TextBox).ContextMenuStrip = New ContextMenuStrip
+                If DirectCast(Me.mokGp.Controls("mara" & myCnt), TextBox).ContextMenuStrip Is Nothing Then DirectCast(Me.mokGp.Controls("mara" & myCnt), TextBox).ContextMenuStrip = New ContextMenuStrip
             Next
 
             '月設定
@@ -658,7 +660,7 @@ Public Class frmMT41
             For myCnt = 1 To 12
                 strSQL = strSQL & "insert into FS411(FS411010,FS411020,FS411030,FS411040,FS411050)"
                 strSQL = strSQL & " values("
-                strSQL = strSQL & "'" & Replace(tancode.Text, "'", "''") & "',"
+                strSQL = strSQL & "'" & Replace(Trim(tancode.Text), "'", "''") & "',"
                 strSQL = strSQL & "' ',"
                 ' The month key stored is the text shown in txtmN, which initClr filled from
                 ' monthSet. dataDisp, viewDisp and sheetPrint look rows up by that same text.
@@ -727,7 +729,7 @@ Public Class frmMT41
 
                 '更新実行
                 If FETCHCLS.exeSQL(strSQL, "FS41", tanArray) = False Then
-                    updSQL = False
+                    Return False
                 Else        'else-end if
                     '初期化処理
                     If Me.initClr = False Then
@@ -766,7 +768,7 @@ Public Class frmMT41
 
             '削除実行
             If FETCHCLS.exeSQL(strSQL, "FS41", tanArray) = False Then
-                delSQL = False
+                Return False
             Else        'if-end if [削除実行]
                 '初期化処理
                 If Me.initClr = False Then
