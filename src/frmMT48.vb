@@ -56,11 +56,14 @@ Public Class frmMT48
 
     '   タブ選択処理
     Private Sub selTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles selTab.Click
-        ' Only the list is reloaded. The box contents and read-only state of the newly shown tab
-        ' are left as they were.
+        ' The list is reloaded and the read-only state of the newly shown tab follows the mode.
+        ' The box contents are left as they were.
         Try
             If listDisp() = False Then
                 errProc("frmMT48-selTab_Click", "リスト表示に失敗しました。")
+            End If
+            If txtLock() = False Then
+                errProc("frmMT48-selTab_Click", "ﾃｷｽﾄﾛｯｸに失敗しました。")
             End If
         Catch ex As Exception
             errProc("frmMT48-selTab_Click", ex.ToString)
@@ -246,6 +249,7 @@ Public Class frmMT48
     Private Function listDisp() As Boolean
         ' This function returns True or throws. No path in it returns False.
         Try
+            intIndex = -1                   ' 選択レコード番号クリア
             '   変数定義
             Dim blnRes As Boolean
             Dim SQL As String = Nothing
@@ -828,7 +832,7 @@ Public Class frmMT48
 
             'データ削除SQL処理実行
             If blnRes = False Then
-                delSQL = False
+                Return False
             Else
                 '   画面クリア
                 If initClr() = False Then
