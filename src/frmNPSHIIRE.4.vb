@@ -27,7 +27,7 @@ Partial Public Class frmNpShiire
             w_FS50.FS50100R = FS50ArrayList.Item(i).FS50100R
             w_FS50.FS50110R = FS50ArrayList.Item(i).FS50110R
             w_FS50.FS50120R = FS50ArrayList.Item(i).FS50120R
-            w_FS50.FS50140R = FS50ArrayList.Item(i).FS50130R
+            w_FS50.FS50130R = FS50ArrayList.Item(i).FS50130R
             w_FS50.FS50140R = FS50ArrayList.Item(i).FS50140R
             w_FS50.FS50150R = FS50ArrayList.Item(i).FS50150R
             w_FS50.FS50160R = FS50ArrayList.Item(i).FS50160R
@@ -86,10 +86,12 @@ Partial Public Class frmNpShiire
                                 ' index selects the matching record.
                                 w_Ctr = FS10IndexArray.IndexOf(FS50Edit.Item(w_Cnt).FS50070R)
 
-                                ' When the key is absent, no name subitem is added, and every
-                                ' later value lands one column to the left.
+                                ' When the key is absent, an empty name subitem is added so
+                                ' later values keep their columns.
                                 If Not w_Ctr = -1 Then
                                     w_ListItm.SubItems.Add(FS10ArrayList(w_Ctr).FS10060R)
+                                Else
+                                    w_ListItm.SubItems.Add("")
                                 End If
 
                             Else
@@ -228,7 +230,7 @@ Partial Public Class frmNpShiire
             w_FS50.FS50100R = FS50ArrayList.Item(i).FS50100R
             w_FS50.FS50110R = FS50ArrayList.Item(i).FS50110R
             w_FS50.FS50120R = FS50ArrayList.Item(i).FS50120R
-            w_FS50.FS50140R = FS50ArrayList.Item(i).FS50130R
+            w_FS50.FS50130R = FS50ArrayList.Item(i).FS50130R
             w_FS50.FS50140R = FS50ArrayList.Item(i).FS50140R
             w_FS50.FS50150R = FS50ArrayList.Item(i).FS50150R
             w_FS50.FS50160R = FS50ArrayList.Item(i).FS50160R
