@@ -78,6 +78,9 @@ Partial Public Class frmNpShiire
             cmbToMonth.Enabled = False
             cmbtoDay.Enabled = False
 
+            ' A change of the start year rebuilds the start day list in the same way as a month change.
+            AddHandler cmbNen.SelectedIndexChanged, AddressOf cmbMonth_SelectedIndexChanged
+
             ' Print and spreadsheet export are turned off last, so this runs only when every
             ' earlier step succeeded.
             toolStripDropDownPrint.Enabled = False
@@ -95,8 +98,8 @@ Partial Public Class frmNpShiire
 
 #Region "コンボボックスイベント"
     ''' <summary>
-    ''' Rebuilds the start day list for the chosen year and month. Only a month change triggers
-    ''' this. Changing just the year does not re-run cmbDaySet in this form.
+    ''' Rebuilds the start day list for the chosen year and month. A month change triggers
+    ''' this, and so does a start year change once the form has loaded.
     ''' </summary>
     Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
         Try
