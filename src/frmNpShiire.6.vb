@@ -67,8 +67,9 @@ Partial Public Class frmNpShiire
         Dim ListData As System.Windows.Forms.ListViewItem
         Try
             '仕入先ビューに表示する -NPdB 
+            NpShiView.Items.Clear()
             If npView.Count <> 1 Then
-                ' A count of 1 means only the total row, so the view keeps its current items. A
+                ' A count of 1 means only the total row, so the view is left empty. A
                 ' count of 0 just clears the view.
                 With NpShiView
                     .Items.Clear()
@@ -105,6 +106,7 @@ Partial Public Class frmNpShiire
         Dim ListData As System.Windows.Forms.ListViewItem
         Try
             '仕入先ビューに表示する -NPdB 
+            NpSyShiView.Items.Clear()
             If npView.Count <> 1 Then
                 ' Same rules as shiNpDispFunc, applied to NpSyShiView.
                 With NpSyShiView
