@@ -6,6 +6,7 @@ Partial Public Class frmNpUriage
 
 #Region "Dim"
     ' データビューの宣言
+    Private FS50Page As Integer = -1
 
 #End Region
 
@@ -337,6 +338,10 @@ Partial Public Class frmNpUriage
                 + vbInformation, "売上日報")
             If strWork = vbYes Then
 
+                If (NpPage.SelectedIndex = 1 Or NpPage.SelectedIndex = 2) AndAlso FS50Page <> NpPage.SelectedIndex Then
+                    If GetDispData() = True Then intFunc(False)
+                End If
+
                 ' The totals are recomputed from selDate rather than taken from the text boxes on
                 ' the tab.
                 If NpPage.SelectedIndex = 0 Then    ' 伝票合計を選択時
@@ -354,8 +359,8 @@ Partial Public Class frmNpUriage
                         errProc("frmNpUriage-toolstripExcel_Click", "売上合計集計に失敗しました")
                     End If
                 ElseIf NpPage.SelectedIndex = 1 Then    ' 売上モニタを選択時
-                    ' Tabs 1 and 2 both export FS50ArrayList. It holds whatever rows the last
-                    ' search on either of those tabs fetched.
+                    ' Tabs 1 and 2 both export FS50ArrayList. It is fetched again above when the
+                    ' last search was made on the other of those tabs.
                     If uriExcel(FS50ArrayList) = False Then
                         errProc("frmNpUriage-toolstripExcel_Click", "売上モニタエクセル出力に失敗しました")
                     End If
@@ -596,6 +601,7 @@ Partial Public Class frmNpUriage
             FS50ArrayList.Clear()
             FS50Edit.Clear()
             GetDispData = FETCHCLS.fetchMei(strSelect, FS50ArrayList)
+            FS50Page = NpPage.SelectedIndex
 
             '' カーソルをビジー状態から元に遷移
             Cursor.Current = Cursors.Default
