@@ -38,12 +38,17 @@ Partial Public Class frmNpUriage
                             If FT10Index <> -1 Then
                                 wM.SubItems.Add(FT10ArrayList(FT10Index).FT10060R)
                                 wM.SubItems.Add(Microsoft.VisualBasic.Left(zeiName(FT10ArrayList(FT10Index).FT10160R, False), 1))
+                            Else
+                                wM.SubItems.Add("")
+                                wM.SubItems.Add("")
                             End If
 
                             Dim FS41Index As Long
                             FS41Index = FS41IndexArray.IndexOf(FS50Edit(s).FS50080R)
                             If FS41Index <> -1 Then
                                 wM.SubItems.Add(FS41ArrayList(FS41Index).FS41030R)
+                            Else
+                                wM.SubItems.Add("")
                             End If
                         Else
                             wM.Text = ""
@@ -195,13 +200,12 @@ Partial Public Class frmNpUriage
 
                     Else
                         If FS50ArrayList(s).FS50020R = "1" Then
-                            ' k01 is overwritten, not summed, so a later tax row in the same slip
-                            ' replaces an earlier one. K3 keeps the running sum for the grand
-                            ' total.
-                            k01 = FS50ArrayList(s).FS50200R
+                            ' k01 sums the tax rows of the same slip. K3 keeps the running sum
+                            ' for the grand total.
+                            k01 = k01 + FS50ArrayList(s).FS50200R
                             K3 = K3 + FS50ArrayList(s).FS50200R
                         Else
-                            k01 = FS50ArrayList(s).FS50200R * -1
+                            k01 = k01 - FS50ArrayList(s).FS50200R
                             K3 = K3 - FS50ArrayList(s).FS50200R
                         End If
 
