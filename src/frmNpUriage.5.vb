@@ -31,7 +31,7 @@ Partial Public Class frmNpUriage
             FS50data.FS50100R = FS50ArrayList(i).FS50100R
             FS50data.FS50110R = FS50ArrayList(i).FS50110R
             FS50data.FS50120R = FS50ArrayList(i).FS50120R
-            FS50data.FS50140R = FS50ArrayList(i).FS50130R
+            FS50data.FS50130R = FS50ArrayList(i).FS50130R
             FS50data.FS50140R = FS50ArrayList(i).FS50140R
             FS50data.FS50150R = FS50ArrayList(i).FS50150R
             FS50data.FS50160R = FS50ArrayList(i).FS50160R
@@ -186,7 +186,7 @@ Partial Public Class frmNpUriage
             FS50data.FS50100R = FS50ArrayList(i).FS50100R
             FS50data.FS50110R = FS50ArrayList(i).FS50110R
             FS50data.FS50120R = FS50ArrayList(i).FS50120R
-            FS50data.FS50140R = FS50ArrayList(i).FS50130R
+            FS50data.FS50130R = FS50ArrayList(i).FS50130R
             FS50data.FS50140R = FS50ArrayList(i).FS50140R
             FS50data.FS50150R = FS50ArrayList(i).FS50150R
             FS50data.FS50160R = FS50ArrayList(i).FS50160R
