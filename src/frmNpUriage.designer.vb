@@ -619,7 +619,7 @@ Partial Class frmNpUriage
         '
         'txtNph7
         '
-        Me.txtNph7.Location = New System.Drawing.Point(81, 172)
+        Me.txtNph7.Location = New System.Drawing.Point(81, 153)
         Me.txtNph7.Name = "txtNph7"
         Me.txtNph7.Size = New System.Drawing.Size(85, 19)
         Me.txtNph7.TabIndex = 34
@@ -655,7 +655,7 @@ Partial Class frmNpUriage
         '
         'txtNph8
         '
-        Me.txtNph8.Location = New System.Drawing.Point(81, 153)
+        Me.txtNph8.Location = New System.Drawing.Point(81, 172)
         Me.txtNph8.Name = "txtNph8"
         Me.txtNph8.Size = New System.Drawing.Size(85, 19)
         Me.txtNph8.TabIndex = 35
