@@ -234,6 +234,9 @@ Partial Public Class frmSeikyu
 
 		Catch ex As Exception
 			'エラー処理
+			If System.Runtime.InteropServices.Marshal.IsComObject(cntExcel) AndAlso Not cntExcel.Visible Then
+				cntExcel.Quit()
+			End If
 			Throw
 		Finally
 			If System.Runtime.InteropServices.Marshal.IsComObject(cntExcel) Then
@@ -241,6 +244,8 @@ Partial Public Class frmSeikyu
 			End If
 			cntExcel = Nothing
 			' Collects after the release so no runtime wrappers keep the Excel process alive.
+			GC.Collect()
+			GC.WaitForPendingFinalizers()
 			GC.Collect()
 		End Try
 
