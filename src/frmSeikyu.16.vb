@@ -119,11 +119,11 @@ Partial Public Class frmSeikyu
 
         Try
             prtDoc = New System.Drawing.Printing.PrintDocument
-            prtPaper = New System.Drawing.Printing.PaperSize
+            prtPaper = Nothing
 
             With prtDoc.PrinterSettings
-                ' Takes the first paper size whose name contains "B4". If none is found, the unset
-                ' PaperSize created above stays in use.
+                ' Takes the first paper size whose name contains "B4". If none is found, the
+                ' printer's default paper size stays in use.
                 For Each objSize In .PaperSizes 'B4用紙検索
                     If objSize.PaperName Like "*B4*" Then
                         prtPaper = objSize
@@ -132,7 +132,9 @@ Partial Public Class frmSeikyu
                 Next
             End With
 
-            prtDoc.DefaultPageSettings.PaperSize = prtPaper
+            If prtPaper IsNot Nothing Then
+                prtDoc.DefaultPageSettings.PaperSize = prtPaper
+            End If
             prtFont = New System.Drawing.Font("ＭＳ 明朝", 12)
             prtDoc.DefaultPageSettings.Landscape = True '横向き
             ' StandardPrintController prints without showing the progress dialog.
