@@ -471,13 +471,12 @@ Partial Public Class frmSeikyu
     '******************************************************************
     Private Sub toolstripExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim strInfo As String() = {"請求一覧表", "請求書", "入金予定表", "例外請求書"}
-        ' GetDispData runs before the confirmation and outside the Try, so it runs even when the
-        ' user answers No, and an exception from it is not caught by this handler.
-        Dim reTval As Boolean = GetDispData()
+        Dim reTval As Boolean
         Dim strMsg As String = Nothing
         Try
             strMsg = MsgBox(strInfo(Me.seiPage.SelectedIndex) & "をエクセルに出力します", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "請求書")
             If strMsg = MsgBoxResult.Yes Then
+                reTval = GetDispData()
                 If Me.seiPage.SelectedIndex = 0 Then
                     ' Every tab passes FT10ArrayList. What each export writes is decided by the
                     ' routine chosen for the tab.
