@@ -10,12 +10,11 @@ Partial Public Class frmSeikyu
         codeLen = 0
 
         Try
-            ' Tab 3 checks the period dates instead of the codes and reports through a message
-            ' box. The value returned on this path stays Nothing.
+            ' Tab 3 checks the period dates instead of the codes.
             If seiPage.SelectedIndex = 3 Then
                 If opkikan.Checked = True Then
                     If selRDate() > selRtoDate() Then
-                        MsgBox("日付指定に誤りがあります", MsgBoxStyle.Exclamation, "請求書")
+                        errMsg = "日付指定に誤りがあります"
                     End If
                 End If
             Else
