@@ -258,9 +258,10 @@ Partial Public Class frmSeikyu
             If FETCHCLS.uriShiemSet(strSQL, FT10ArrayList, False) = True Then
                 If shimeUriData(FT10ArrayList) = False Then
                     errProc("frmSeikyu-uriZanSet", "残高集計に失敗しました")
+                    Return False
                 End If
             End If
-
+            Return True
         Catch
             Throw
         End Try
