@@ -201,6 +201,7 @@ Public Class frmShimeModify
                         If shimeUriDataSyu(Me.txtShime.Text, 変更後請求期間, arrCal, arr) = True Then
                             '新締日の残高を取得
                             変更後前回請求 = arrCal(0).urizZan
+                            Return True
                         Else
                             errProc("frmShimeModify-shimeFromTo", "請求残高取得に失敗しました")
                         End If
@@ -209,7 +210,7 @@ Public Class frmShimeModify
                     errProc("frmShimeModify-shimeFromTo", "締日範囲取得に失敗しました")
                 End If
             End If
-            Return True
+            Return False
         Catch ex As Exception
             Throw
         End Try
