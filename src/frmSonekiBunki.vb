@@ -95,7 +95,7 @@ Public Class frmSonekiBunki
     '   Called      :   自動
     '---------------------------------------------------------------------------
     Private Sub toolstripCmp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim l変動費 As Long = CLng(txt変動費計算.Text) + CLng(txt変動費入力.Text)
+        Dim l変動費 As Long = 0
         Dim l限界利益 As Long = 0
         Dim s限界利益率 As Single = 0
         Dim l損益分岐点売上高 As Long = 0
@@ -103,6 +103,7 @@ Public Class frmSonekiBunki
         Try
 
             If IsNumeric(txt売上高.Text) = True And IsNumeric(txt変動費計算.Text) = True And IsNumeric(txt変動費入力.Text) = True Then
+                l変動費 = CLng(txt変動費計算.Text) + CLng(txt変動費入力.Text)
 
                 '※限界利益=売上高−変動費（原価＋費用）
                 l限界利益 = CLng(txt売上高.Text) - (CLng(txt変動費計算.Text) + CLng(txt変動費入力.Text))
@@ -131,11 +132,14 @@ Public Class frmSonekiBunki
                         Exit Sub
                     End If
 
+                Else
+                    txt固定費入力.Text = 0
                 End If
             Else
                 'いずれかの項目が未入力　または　数値以外が入っている場合
                 MsgBox("入力項目には数値データを入力して下さい" _
                         , MsgBoxStyle.Exclamation, "損益分岐点売上高")
+                Exit Sub
             End If
 
             '入力金額の再設定
