@@ -239,9 +239,9 @@ Public Class frmSySelect
     ''' <param name="strSQL">SQL文</param>
     ''' <returns>True,False</returns>
     Private Function listSetLaf(ByVal strSQL As String) As Boolean
-        ' This local list shadows the field of the same name. The rows fetched here only supply
-        ' names for tklist. The field FS30ArrayList and FS30IndexArray stay as the last listSet
-        ' left them.
+        ' This local list shadows the field of the same name. The rows fetched here supply
+        ' names for tklist and are then given to the field FS30ArrayList, and FS30IndexArray
+        ' is rebuilt from them.
         Dim FS30ArrayList As New ArrayList
         Dim BunIndexArray As New ArrayList
 
@@ -254,6 +254,8 @@ Public Class frmSySelect
             sSQL = "select * from FS30 order by FS30010"
             ' 該当結果有りの場合はtrue
             If fetchFS30(sSQL, FS30ArrayList) = True Then
+                Me.FS30ArrayList = FS30ArrayList
+                indexRestore()
                 BunIndexArray.Clear()
                 For i = 0 To FS30ArrayList.Count - 1
                     BunIndexArray.Add(FS30ArrayList.Item(i).FS30010R) 'FS30FS30010の取得
@@ -443,7 +445,7 @@ Public Class frmSySelect
             ' Upper bounds for kanaSet entries 1 to 10, in the same order. Entry 2 "カ～コ" gives
             ' FS30040 between 'カ' and 'サ'. Entry 10 "ワ～ン" gives between 'ワ' and 'ン'. BETWEEN
             ' includes both ends.
-            kána = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ヲ", "ン"}
+            kána = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ワ", "ン"}
             ' When the selection is -1, as after Items.Clear in kanaSet, no query runs. Setting
             ' index 0 afterwards runs the unfiltered one.
             If cmbKana.SelectedIndex = -1 Then
