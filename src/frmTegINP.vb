@@ -41,7 +41,11 @@ Public Class frmTegINP
         End Try
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
+    Private Sub cmbDate_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbNen.SelectedIndexChanged, cmbMonth.SelectedIndexChanged, cmbDay.SelectedIndexChanged
+        toolStripItemUpd.Enabled = False
+    End Sub
+
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged, cmbNen.SelectedIndexChanged
         Try
             If cmbDaySet(cmbDay) = False Then
                 errProc("frmTegeINP-cmbMonth_SelectedIndexChanged", "処理日付設定に失敗しました。")
@@ -73,7 +77,7 @@ Public Class frmTegINP
                     cmbName.Items.Add(strDay(i))
                 Next
             ElseIf cmbMonth.Text = "02" Then
-                If leapyear(cmbNen.Text) = True Then    '閏年
+                If leapyear(cmbNen.Text) = 29 Then    '閏年
                     ' Indexes 0 to 28 give "01" to "29", and 0 to 27 stop at "28".
                     For i = 0 To 28
                         cmbName.Items.Add(strDay(i))
@@ -163,8 +167,7 @@ Public Class frmTegINP
         Dim s As String = Nothing
 
         Try
-            s = MsgBox(wkmsg, MsgBoxStyle.Critical Or _
-                                      MsgBoxStyle.YesNo Or _
+            s = MsgBox(wkmsg, MsgBoxStyle.YesNo Or _
                                       MsgBoxStyle.Question, "手形決済処理")
 
             If s = vbYes Then
@@ -302,14 +305,16 @@ Public Class frmTegINP
                         Item.Text = tegArray(w).FS50240R
                         Item.SubItems.Add(tegArray(w).FS50120R)
                         temp = wkkcoll.IndexOf(tegArray(w).FS50070R)
-                        ' When FS50070R has no matching bank key, no bank sub-item is added for
-                        ' that row.
+                        ' When FS50070R has no matching partner key, an empty partner name is added
+                        ' for that row.
                         If temp <> -1 Then
                             If opJyu.Checked = True Then
                                 Item.SubItems.Add(wkBankArray(temp).FT10060R)
                             Else
                                 Item.SubItems.Add(wkBankArray(temp).FS10060R)
                             End If
+                        Else
+                            Item.SubItems.Add("")
                         End If
                         Item.SubItems.Add(Format(tegArray(w).FS50200R, "#,##0"))
                         Item.SubItems.Add(tegArray(w).FS50140R)
