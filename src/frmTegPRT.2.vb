@@ -59,8 +59,8 @@ Partial Public Class frmTegPRT
                             lstArt.SubItems.Add(tegArray(i).FS50040R)
                             lstArt.SubItems.Add(tegArray(i).FS50050R)
 
-                            ' IndexOf returns -1 when the code has no master row, and then no name
-                            ' column is added for this row.
+                            ' IndexOf returns -1 when the code has no master row, and then the name
+                            ' column is left blank for this row.
                             tyPRT = cntData.IndexOf(tegArray(i).FS50070R)
                             If tyPRT <> -1 Then
                                 ' This test must match the one used to load dt, because dt holds
@@ -71,6 +71,8 @@ Partial Public Class frmTegPRT
                                 Else
                                     lstArt.SubItems.Add(dt(tyPRT).FS10060R)
                                 End If
+                            Else
+                                lstArt.SubItems.Add("")
                             End If
 
                             lstArt.SubItems.Add(tegArray(i).FS50120R)
@@ -142,6 +144,8 @@ Partial Public Class frmTegPRT
                                 Else
                                     lstArt.SubItems.Add(dt(tyPRT).FS10060R)
                                 End If
+                            Else
+                                lstArt.SubItems.Add("")
                             End If
 
                             lstArt.SubItems.Add(tegArray(i).FS50120R)
