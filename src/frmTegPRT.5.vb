@@ -22,14 +22,12 @@ Partial Public Class frmTegPRT
             With wsName
                 '項目見出し作成
                 '表題
-                .Range(.Cells(1, 1), .Cells(1, 5)).MergeCells = True
-                .Range(.Cells(1, 1), .Cells(1, 5)).HorizontalAlignment = -4108 'xlCenter
-                .Range(.Cells(1, 1), .Cells(1, 5)).Value = "取引先別" & sTitle & "手形一覧表"
+                .Range(.Cells(1, 2), .Cells(1, 5)).MergeCells = True
+                .Range(.Cells(1, 2), .Cells(1, 5)).HorizontalAlignment = -4108 'xlCenter
+                .Range(.Cells(1, 2), .Cells(1, 5)).Value = "取引先別" & sTitle & "手形一覧表"
 
                 '作成日
                 .Range(.Cells(1, 1), .Cells(1, 1)).HorizontalAlignment = -4131 'xlLeft
-                ' Cell (1,1) is the top-left cell of the merged title range A1:E1, so this value
-                ' goes into that same merged cell.
                 .Cells(1, 1).Value = System.DateTime.Today & "作成"
                 '抽出期間
                 .Cells(1, 8).Value = "【" & cmbTeg.Text & "】"
