@@ -42,18 +42,18 @@ Partial Public Class frmTegPRT
 
         Dim idx As Long             '手形の添字
 
-        Dim strHasBrKey As String   '期日キー
+        Static strHasBrKey As String   '期日キー
 
         Dim m_maxline As Integer            'MAX LINE数
 
         Dim fetchMsg As String      '検索文字
 
-        Dim lngTotal As Long        '総合計
+        Static lngTotal As Long        '総合計
         Static lngIdx As Integer    '行位置
         ' Index into tegArray of the first note for the next page.
         Static lngStartIdx As Integer   '印刷開始位置
-        Dim lngWork As Long
-        Dim intWork As Integer
+        Static lngWork As Long
+        Static intWork As Integer
 
         ' The heading uses rows 2 to 4 and the rule sits at row 5, so detail rows run from 5 to
         ' 54, which gives 50 rows a page.
@@ -65,10 +65,12 @@ Partial Public Class frmTegPRT
         Dim hasarray As New ArrayList
 
         idx = 0
-        strHasBrKey = Nothing
-        lngWork = 0
-        lngTotal = 0
-        intWork = 0
+        If lngStartIdx = 0 Then
+            strHasBrKey = Nothing
+            lngWork = 0
+            lngTotal = 0
+            intWork = 0
+        End If
 
         Try
 
@@ -124,8 +126,8 @@ Partial Public Class frmTegPRT
 
                         End If
 
-                        ' strHasBrKey starts as Nothing on every call, so the first row of each
-                        ' page repeats the group key.
+                        ' strHasBrKey starts as Nothing on the first page. The first row of each
+                        ' later page repeats the group key.
                         If strHasBrKey = Nothing Then
                             strHasBrKey = tegArray(lngIdx).FS50240R
                             prtProc(intRow, 20, tegArray(lngIdx).FS50240R)
@@ -146,6 +148,8 @@ Partial Public Class frmTegPRT
 
                             prtProc(intRow, 20, tegArray(lngIdx).FS50240R)
 
+                        ElseIf intRow = 5 Then
+                            prtProc(intRow, 20, tegArray(lngIdx).FS50240R)
                         End If
 
                         prtProc(intRow, 130, tegArray(lngIdx).FS50040R)
@@ -245,12 +249,12 @@ Partial Public Class frmTegPRT
                             End If
 
                             If Me.cmbTeg.Text = "受取手形" Then
-                                idx = hasarray.IndexOf(strHasBrKey)
+                                idx = hasarray.IndexOf(tegArray(lngIdx).FS50070R)
                                 If idx <> -1 Then
                                     prtProc(intRow, 20, cvCharByte(tmparray(idx).FT10060R, 1, 20))
                                 End If
                             Else
-                                idx = hasarray.IndexOf(strHasBrKey)
+                                idx = hasarray.IndexOf(tegArray(lngIdx).FS50070R)
                                 If idx <> -1 Then
                                     prtProc(intRow, 20, cvCharByte(tmparray(idx).FS10060R, 1, 20))
                                 End If
@@ -259,6 +263,15 @@ Partial Public Class frmTegPRT
                             lngWork = 0
                             intWork = 0
 
+                        ElseIf intRow = 5 Then
+                            idx = hasarray.IndexOf(strHasBrKey)
+                            If idx <> -1 Then
+                                If Me.cmbTeg.Text = "受取手形" Then
+                                    prtProc(intRow, 20, cvCharByte(tmparray(idx).FT10060R, 1, 20))
+                                Else
+                                    prtProc(intRow, 20, cvCharByte(tmparray(idx).FS10060R, 1, 20))
+                                End If
+                            End If
                         End If
 
                         ' In this mode the due date moves to the detail columns and the partner
