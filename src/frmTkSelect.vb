@@ -236,6 +236,8 @@ Public Class frmTkSelect
 
                 If fetchRet = True Then
 
+                    FT10IndexArray.Clear()
+
                     For i = 0 To FT10ArrayList.Count - 1
 
                         ' The code index is built so a chosen row can be matched back to its
@@ -280,6 +282,8 @@ Public Class frmTkSelect
                 Dim fetchRet As Boolean = FETCHCLS.fetchFS10(strSQL, FS10ArrayList)
 
                 If fetchRet = True Then
+
+                    FS10IndexArray.Clear()
 
                     For i = 0 To FS10ArrayList.Count - 1
 
@@ -655,7 +659,7 @@ Public Class frmTkSelect
                         ' place against the combo items, so for row 2 "カ～コ" the range runs from
                         ' 'カ' to strArry(1), which is 'サ'.
                         sqlStr = sqlStr & " and " & "'" & strArry(cmbKana.SelectedIndex - 1) & "'"
-                        sqlStr = sqlStr & " and FT10070 <> " & "'" & strArry(cmbKana.SelectedIndex) & "'"
+                        sqlStr = sqlStr & " and FT10070 <> " & "'" & strArry(cmbKana.SelectedIndex - 1) & "'"
                         sqlStr = sqlStr & " order by FT10070"
 
                     End If
@@ -675,7 +679,7 @@ Public Class frmTkSelect
                         sqlStr = sqlStr & "select * from FS10 where FS10070 between "
                         sqlStr = sqlStr & "'" & Strings.Left(cmbKana.Text, 1) & "'"
                         sqlStr = sqlStr & " and " & "'" & strArry(cmbKana.SelectedIndex - 1) & "'"
-                        sqlStr = sqlStr & " and FS10070 <> " & "'" & strArry(cmbKana.SelectedIndex) & "'"
+                        sqlStr = sqlStr & " and FS10070 <> " & "'" & strArry(cmbKana.SelectedIndex - 1) & "'"
                         sqlStr = sqlStr & " order by FS10070"
 
                     End If
@@ -762,7 +766,7 @@ Public Class frmTkSelect
                 If frmInpDen.DenTab.SelectedIndex <= 1 Then
 
                     ' Only customers need a registered representative.
-                    If 担当者ExistCheck(Trim(Strings.Left(kenlist.Text, 13))) = True Then
+                    If 担当者ExistCheck(Trim(Strings.Left(CStr(IIf(tkTab.SelectedIndex = 0, kenlist.Text, IIf(tkTab.SelectedIndex = 1, kanalist.Text, tanlist.Text))), 13))) = True Then
 
                         If SelVal() = True Then
 
