@@ -81,13 +81,13 @@ Partial Public Class frmUriBunseki
         Static m_lop As Integer
         Dim pageMax As Integer = 54
         Dim m_Y As Single = 0
-        Dim cnt As Integer = 0
+        Static cnt As Integer = 0
 
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
             For m_lop = startIdx To bunSkData.Count - 1
-                ' cnt is local, so it counts only rows drawn in this call; CInt throws if the
+                ' cnt is static, so it counts rows drawn on all pages of this job; CInt throws if the
                 ' limit box does not hold a number.
                 If cnt > CInt(cmbLimit.Text) - 1 Then Exit For
 
@@ -153,6 +153,7 @@ Partial Public Class frmUriBunseki
             'ループ終了
             startIdx = 0
             m_Page = 0
+            cnt = 0
 
 
             System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -201,7 +202,7 @@ Partial Public Class frmUriBunseki
         Static m_lop As Integer
         Dim pageMax As Integer = 54
         Dim m_Y As Single = 0
-        Dim cnt As Integer = 0
+        Static cnt As Integer = 0
 
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -229,6 +230,8 @@ Partial Public Class frmUriBunseki
                     prtProc(detailCount, 380, String.Format("{0,11:###,###,##0}", bunSkDataTk(m_lop).bunUkin))
                     prtProc(detailCount, 500, String.Format("{0,11:###,###,##0}", bunSkDataTk(m_lop).bunAkin))
                     prtProc(detailCount, 620, String.Format("{0,7:###0.00}", bunSkDataTk(m_lop).bunAritu))
+                    prtProc(detailCount, 700, String.Format("{0,7:###0.00}", bunSkDataTk(m_lop).bunKosei))
+                    prtProc(detailCount, 780, String.Format("{0,7:###0.00}", bunSkDataTk(m_lop).bunKoseiSub))
 
                     detailCount = detailCount + 1
                     cnt = cnt + 1
@@ -256,6 +259,7 @@ Partial Public Class frmUriBunseki
             'ループ終了
             startIdx = 0
             m_Page = 0
+            cnt = 0
 
             System.Windows.Forms.Cursor.Current = Cursors.Default
             Return False
@@ -293,10 +297,10 @@ Partial Public Class frmUriBunseki
             ' it.
             prtDoc = New System.Drawing.Printing.PrintDocument
 
-            Dim myPaper As New System.Drawing.Printing.PaperSize
+            Dim myPaper As System.Drawing.Printing.PaperSize = Nothing
             With prtDoc.PrinterSettings
                 ' Takes the first paper size whose name contains B4; if none matches, the
-                ' PaperSize created above is assigned unchanged.
+                ' printer's default paper size is kept.
                 For Each chkPaper As Object In .PaperSizes
                     If chkPaper.PaperName Like "*B4*" Then
                         myPaper = chkPaper
@@ -306,7 +310,7 @@ Partial Public Class frmUriBunseki
             End With
 
             '用紙選択（Ｂ４）
-            prtDoc.DefaultPageSettings.PaperSize = myPaper
+            If myPaper IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = myPaper
             '印刷フォント（MS 明朝 １２ポイント通常）
             prtFont = New Font("ＭＳ 明朝", 12)
             '横設定
