@@ -36,7 +36,7 @@ Partial Public Class frmUriBunseki
             wsName.Range(wsName.Cells(2, 3), wsName.Cells(2, 6)).MergeCells = True
             wsName.Range(wsName.Cells(2, 3), wsName.Cells(2, 6)).HorizontalAlignment = -4108
 
-            wsName.Cells(2, 8).Value = "構成比"
+            wsName.Cells(2, 7).Value = "構成比"
 
             wsName.Range(wsName.Cells(2, 7), wsName.Cells(2, 10)).MergeCells = True
             wsName.Range(wsName.Cells(2, 7), wsName.Cells(2, 10)).HorizontalAlignment = -4108
