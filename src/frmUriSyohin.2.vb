@@ -471,6 +471,8 @@ Partial Public Class frmUriSyohin
                         End If
 
                     Else
+                        toolStripDropDownPrint.Enabled = False
+                        toolStripItemExcel.Enabled = False
                         tk_header.Items.Clear()
                     End If
 
