@@ -26,8 +26,9 @@ Partial Public Class frmUriSyohin
 
             '対象年月
             With wsName
-                .Range(.Cells(1, 1), .Cells(1, 9)).HorizontalAlignment = -4108
-                .Range(.Cells(1, 1), .Cells(1, 9)).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度"
+                .Range(.Cells(1, 7), .Cells(1, 9)).MergeCells = True
+                .Range(.Cells(1, 7), .Cells(1, 9)).HorizontalAlignment = -4108
+                .Range(.Cells(1, 7), .Cells(1, 9)).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度"
             End With
 
             With wsName
