@@ -110,7 +110,7 @@ Partial Public Class frmUriSyohin
                 Next
             End If
 
-            While i <= FT10ArrayList.Count
+            While i < FT10ArrayList.Count
                 If xyLafTkPrt(FT10ArrayList, i) = True Then
 
                     If xyLafSet(i) Then
@@ -250,6 +250,8 @@ Partial Public Class frmUriSyohin
                 i += 1
             End While
             Cursor.Current = Cursors.Default
+            i = 0
+            intFS30Idx = 0
 
             Return False
         Catch ex As Exception
