@@ -47,7 +47,7 @@ Partial Public Class frmUriSyohin
 
             ' Each pass tries one product; a product that fails either check is skipped without
             ' printing and the loop moves on.
-            Do While syCount <= FS30ArrayList.Count
+            Do While syCount < FS30ArrayList.Count
                 '商品レコードセット
                 If xyLafSyPrt(FS30ArrayList, syCount) AndAlso xyLafSet(syCount) = True Then            '選択された売上データ＜＞0件
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -243,6 +243,11 @@ Partial Public Class frmUriSyohin
             ' Reached only when no remaining product passed the checks, so there is no page to
             ' print.
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            syCount = 0
+            Counter = 0
+            syStart = 0
+            firstPageMode = 0
+            syKaiji = False
             xyLafSyPrint = False
         Catch ex As Exception
             Throw
