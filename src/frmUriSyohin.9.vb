@@ -60,9 +60,10 @@ Partial Public Class frmUriSyohin
         Dim msg As String = Nothing
         Try
             If chkAll.Checked = False Then
-                ' This is a text comparison of the first three characters, e.g. "010" > "002". It
-                ' returns Nothing when the range is valid.
-                If Trim(Strings.Left(cmbScode.Text, 3)) > Trim(Strings.Left(cmbEcode.Text, 3)) Then
+                ' This is a text comparison of the code part (three characters on the first tab,
+                ' thirteen on the others), e.g. "010" > "002". It returns Nothing when the range is valid.
+                Dim codeLen As Integer = If(uriSyPage.SelectedIndex = 0, 3, 13)
+                If Trim(Strings.Left(cmbScode.Text, codeLen)) > Trim(Strings.Left(cmbEcode.Text, codeLen)) Then
                     msg = "開始・終了コード選択に誤りがあります"
                 End If
             End If
