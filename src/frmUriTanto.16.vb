@@ -11,8 +11,8 @@ Partial Public Class frmUriTanto
 
     Private Function 内訳Print() As Boolean
         ' These Static locals keep their values between PrintPage calls, so one call prints one
-        ' page and the next call resumes where it stopped. They are reset only after the last
-        ' checked salesperson is printed.
+        ' page and the next call resumes where it stopped. They are reset after the last
+        ' checked salesperson is printed, or when the list ends first.
         Static intTanCnt As Integer = 0
         Static i As Integer
         Static intLine As Long
@@ -56,7 +56,7 @@ Partial Public Class frmUriTanto
                     Next
                 End If
             End If
-            Do While i <= FS41ArrayList.Count
+            Do While i < FS41ArrayList.Count
                 If tanPrtOk(FS41ArrayList, i) = True AndAlso 内訳Set(i) = True Then
                     Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -181,6 +181,8 @@ Partial Public Class frmUriTanto
                 End If
                 i = i + 1
             Loop
+            i = 0
+            intTanCnt = 0
 
             Windows.Forms.Cursor.Current = Cursors.Default
             Return False
