@@ -578,13 +578,14 @@ Public Class frmUrikake
                             xlRow = 1
 
                             For cnt = 0 To uriData.Count - 1
-                                ' This test ignores uriTeg and uriDataCnt, so it keeps fewer rows
-                                ' than the list and print filters. Rows with only notes or only
-                                ' records are left out of the sheet.
+                                ' This test matches the list filter, so rows with only notes or
+                                ' only records are kept on the sheet.
                                 If uriData(cnt).urizZan <> 0 Or
                                    uriData(cnt).uriNyu <> 0 Or
                                    uriData(cnt).uriUri <> 0 Or
-                                   uriData(cnt).uriZei <> 0 Then
+                                   uriData(cnt).uriZei <> 0 Or
+                                   uriData(cnt).uriTeg <> 0 Or
+                                   uriData(cnt).uriDataCnt <> 0 Then
 
                                     ''行セット
                                     xlRow += 2
@@ -764,7 +765,7 @@ Public Class frmUrikake
                     ' non-zero.
                     If uriData(cnt).urizZan <> 0 Or uriData(cnt).uriNyu <> 0 Or
                        uriData(cnt).uriUri <> 0 Or uriData(cnt).uriZei <> 0 Or
-                       uriData(cnt).uriDataCnt <> 0 Then
+                       uriData(cnt).uriTeg <> 0 Or uriData(cnt).uriDataCnt <> 0 Then
 
                         ' intLineCnt is the page number passed to urikakeHeader. This branch runs
                         ' only for the first row that passes the filter, so pages start at 1.
