@@ -245,6 +245,22 @@ Partial Public Class frmZaikoMei
                         ' The price is right-aligned in 10 characters with two decimals, e.g. 12.5
                         ' becomes "     12.50".
                         s2 = "【次月繰越】(評価単価:" & String.Format("{0,10:######0.00}", tmpTanka) & ")"
+                        '行寄りきたらば、次のページへ
+                        If cnt > 38 Then
+                            '印刷ページ終了
+                            k = .DrawForm()
+                            If k <> 0 Then Return False
+
+                            '改ページ設定
+                            k = .NewPage()
+                            If k <> 0 Then Return False
+                            l = l + 1
+                            cnt = 0
+                            '行ヘッダーセット
+                            If zaiHeader(zaikoArrayList, cnt2, tmpStr, l, Zaiko) = False Then
+                                Return False
+                            End If
+                        End If
                         ' Skipping a line leaves one blank row before the carried-forward row.
                         cnt = cnt + 1
 
