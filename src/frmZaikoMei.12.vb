@@ -100,6 +100,8 @@ Partial Public Class frmZaikoMei
                         zaiCheck = zaiHeader_Ido(zaikoArrayList, i, keiMonth, pCnt, printF)
                         If zaiCheck = False Then Exit Function
                         intFS10idx = 0
+                        beforeDenNo = 0
+                        beforeTorihikisaki = Nothing
                         For idx = 0 To FS50ArrayList.Count - 1
                             ' Row 0 holds the carry-forward line and detail rows are written at
                             ' intFS10idx + 1, so each page takes 40 detail rows (1 to 40) before a
@@ -112,6 +114,8 @@ Partial Public Class frmZaikoMei
 
                                 pCnt = pCnt + 1
                                 intFS10idx = 0
+                                beforeDenNo = 0
+                                beforeTorihikisaki = Nothing
                                 ' Later pages pass the running printF, so their header shows the
                                 ' balance reached at the foot of the previous page.
                                 zaiCheck = zaiHeader_Ido(zaikoArrayList, i, keiMonth, pCnt, printF)
