@@ -106,7 +106,7 @@ Partial Public Class frmZaikoMei
                 Me.cmbEnd.Enabled = False
 
                 With Me.chkAll
-                    .Checked = False
+                    .Checked = True
                     .Enabled = False
                 End With
 
@@ -341,12 +341,24 @@ Partial Public Class frmZaikoMei
             End If
 
 
-            ' Reads the data again with the current settings, so the file follows those settings
-            ' rather than the rows on screen.
-            strErr = GetDispData(True)
+            ' Reads the data again with the current settings and redraws the screen list, so the
+            ' file and the rows on screen both follow those settings; ticked rows stay ticked.
+            Dim chkCodes As New ArrayList
+            For Each lvItem As ListViewItem In zaiView.CheckedItems
+                chkCodes.Add(lvItem.Text)
+            Next
+            strErr = GetDispData()
 
 
             If strErr = Nothing Then
+
+                If Not zaikoDisp() Then
+                    Call errProc("frmZaikoMei-toolstripExcel_Click", "在庫データ表示に失敗しました")
+                    Exit Sub
+                End If
+                For Each lvItem As ListViewItem In zaiView.Items
+                    If chkCodes.Contains(lvItem.Text) Then lvItem.Checked = True
+                Next
 
                 If FC00310Z = "1" Then
                     If Not zaikoMeiExcel(selDate(), zaikoArrayList) Then
@@ -362,6 +374,8 @@ Partial Public Class frmZaikoMei
                 End If
             Else
                 MsgBox(strErr, MsgBoxStyle.Information, "入出庫台帳")
+                toolStripDropDownPrint.Enabled = False
+                toolStripItemExcel.Enabled = False
             End If
 
 
@@ -438,6 +452,8 @@ Partial Public Class frmZaikoMei
                 Else
 
                     MsgBox(strErr, MsgBoxStyle.Information, "入出庫台帳")
+                    toolStripDropDownPrint.Enabled = False
+                    toolStripItemExcel.Enabled = False
 
                 End If
 
@@ -586,8 +602,8 @@ Partial Public Class frmZaikoMei
 
         Try
 
-            ' The Excel export passes True, so the screen lists stay as they are while
-            ' zaikoArrayList is rebuilt.
+            ' Passing True leaves the screen lists as they are while zaikoArrayList is
+            ' rebuilt.
             If Not prtFlag Then
                 Call Me.zaiView.Items.Clear()
                 Call Me.meiView.Items.Clear()
