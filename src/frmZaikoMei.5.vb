@@ -410,7 +410,14 @@ procEnd:
         zaikoMeiExcel = True
 
     Catch ex As Exception
-        ' Rethrows with the original stack trace. Finally still releases Excel.
+        ' Closes Excel, then rethrows with the original stack trace. Finally still releases Excel.
+        If exlApl IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(exlApl) Then
+            Try
+                exlApl.DisplayAlerts = False
+                exlApl.Quit()
+            Catch
+            End Try
+        End If
         Throw
     Finally
 
