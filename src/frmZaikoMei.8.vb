@@ -144,6 +144,8 @@ Partial Public Class frmZaikoMei
 
                                     ' 転記表示
                                     forKakusuu = 4
+                                    forPreviousMonth = Nothing
+                                    forPreviousZaiCode = 0
                                     ' The running stock starts from zaiTasu plus zaiKuri. Each
                                     ' movement row then adds to it or subtracts from it, and the
                                     ' final value becomes the carried-forward stock.
@@ -386,10 +388,12 @@ Partial Public Class frmZaikoMei
 
                     'Sheet1が空なら削除
                     Dim item As Object
-                    ' Any sheet whose name begins with "Sheet" is removed here, including an
-                    ' unused default Sheet1.
+                    Dim sheetNo As Integer = 0
+                    ' The item sheets are the first forSheetCount sheets. Only default sheets after
+                    ' them are removed, and the first sheet is always kept.
                     For Each item In excelApp.Worksheets
-                        If VB.Left(item.Name, 5) = "Sheet" Then
+                        sheetNo += 1
+                        If sheetNo > 1 AndAlso sheetNo > forSheetCount AndAlso VB.Left(item.Name, 5) = "Sheet" Then
                             item.Delete()
                         End If
                     Next
@@ -410,8 +414,12 @@ Partial Public Class frmZaikoMei
             Throw
         Finally
             ' Only the top-level application reference is released here. Excel stays open and
-            ' visible for the user.
+            ' visible for the user once shown; an Excel that was never shown is quit.
             If excelApp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(excelApp) Then
+                If excelApp.Visible = False Then
+                    excelApp.DisplayAlerts = False
+                    excelApp.Quit()
+                End If
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(excelApp)
             End If
             excelApp = Nothing
