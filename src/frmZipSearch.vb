@@ -115,6 +115,8 @@ Public Class frmZipSearch
 
         Try
             Cursor.Current = Cursors.WaitCursor
+            txtZipNo.Text = Nothing
+            cmdOk.Enabled = False
             '町名を取得
             sql = "select choname as strName from ziptb where kenname ='" & Replace(Trim(cmbKen.Text), "'", "''") & "'"
             sql = sql & " and shiname = '" & Replace(Trim(cmbShi.Text), "'", "''") & "'"
