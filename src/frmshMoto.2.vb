@@ -405,8 +405,8 @@ Partial Public Class frmshMoto
 
 #Region "●取引先マスター金額情報を表示する"
     ''' <summary>
-    ''' Fills shi_header with one row per supplier in list order. On an empty list, the previous
-    ''' rows stay as they were.
+    ''' Fills shi_header with one row per supplier in list order. On an empty list, the rows
+    ''' are cleared.
     ''' </summary>
     Private Function kaiDispFunc(ByRef FS10ArrayList As ArrayList) As Boolean
         Dim lngCnt As Integer = 0
@@ -461,6 +461,8 @@ Partial Public Class frmshMoto
 
                     End If
                 End With
+            Else
+                shi_header.Items.Clear()
             End If
 
             Return True
