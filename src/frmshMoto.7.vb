@@ -72,11 +72,11 @@ Partial Public Class frmshMoto
 
                                                 ' The date and slip number print on the first line
                                                 ' of a slip and again at the top of each page.
-                                                ' curTotal restarts wherever they print.
+                                                ' curTotal restarts only at a slip's first line.
                                                 If FS50ArrayList.Item(lngX).FS50060R = 1 Or j = 0 Then
                                                     intFbrtn = .setFieldLines(j + 1, "伝票日付", FS50ArrayList.Item(lngX).FS50030R)
                                                     intFbrtn = .setFieldLines(j + 1, "伝票番号", FS50ArrayList.Item(lngX).FS50050R)
-                                                    curTotal = 0
+                                                    If FS50ArrayList.Item(lngX).FS50060R = 1 Then curTotal = 0
                                                 End If
                                                 If FS50ArrayList.Item(lngX).FS50010R = "3" Then
                                                     intFbrtn = .setFieldLines(j + 1, "取引", kName(FS50ArrayList.Item(lngX).FS50010R, FS50ArrayList.Item(lngX).FS50020R))
@@ -127,6 +127,15 @@ Partial Public Class frmshMoto
                                             ElseIf chkDenZei.Checked Then
                                                 ' The tax line takes a row even when its amount is
                                                 ' zero, and it never changes the balance.
+                                                If FS50ArrayList.Item(lngX).FS50200R <> 0 AndAlso j > 38 Then
+                                                    intFbrtn = .DrawForm()
+                                                    If intFbrtn <> 0 Then GoTo shiMotoPrintERR
+                                                    intFbrtn = .NewPage()
+                                                    If intFbrtn <> 0 Then GoTo shiMotoPrintERR
+                                                    intInnji = intInnji + 1
+                                                    j = 0
+                                                    If motoHeader(FS10ArrayList, i, KeiMonth, intInnji, lngZan) = False Then GoTo shiMotoPrintERR
+                                                End If
                                                 j = j + +1
                                                 If FS50ArrayList.Item(lngX).FS50200R <> 0 Then
                                                     Dim curstr As String = "(課税対象" & Format(curTotal, "#,##0") & ")*"
