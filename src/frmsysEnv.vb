@@ -111,7 +111,6 @@ Public Class frmsysEnv
         Dim 文字列2 As String = Nothing
 
         Try
-            If chk手形.Checked = True Then   '未決済手形チェック
                 ' fromTo is handed to fromToEnd with the earliest listed cutoff and then passed on
                 ' to the compression routines.
                 If fromToEnd(strfisrtDate, fromTo, False) = True Then
@@ -135,7 +134,7 @@ Public Class frmsysEnv
                     sqlbuf &= " and FS50060 <> " & 99
                     sqlbuf &= " and FS50260 <> " & "'" & "1" & "'"   '再生残高マーク
                     sqlbuf &= " and FS50260 <> " & "'" & "*" & "'"   '圧縮済み（除外）マーク
-                    If FETCHCLS.tbDataCnt(sqlbuf) <> 0 Then
+                    If chk手形.Checked = True AndAlso FETCHCLS.tbDataCnt(sqlbuf) <> 0 Then   '未決済手形チェック
                         MsgBox(文字列2 & "未決済手形データが存在します", MsgBoxStyle.Exclamation, "ARTeMiS")
                         Exit Sub
                     End If
@@ -144,6 +143,7 @@ Public Class frmsysEnv
                                 MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, _
                                 "ARTeMiS")
                 If retBtn = vbYes Then
+                    Me.Enabled = False
                     If opUri.Checked Then   '売掛
                         If uriZanUpd(fromTo) = True Then
                             ' The button stays disabled until a kind or date change runs
@@ -166,9 +166,10 @@ Public Class frmsysEnv
                         End If
                     End If
                 End If
-            End If
         Catch ex As Exception
             errProc(mySelf, ex.ToString)
+        Finally
+            Me.Enabled = True
         End Try
     End Sub
     Private Sub selTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles selTab.Click
@@ -180,6 +181,8 @@ Public Class frmsysEnv
             Else
                 MenuStrip.Items(0).Enabled = False
                 opUri.Checked = True
+                cmbDateSet()
+                btnCompress.Enabled = exeEnabled()
             End If
         Catch ex As Exception
             errProc("frmsysEnv-selTab_Click", ex.ToString)
@@ -390,6 +393,7 @@ Public Class frmsysEnv
                             trZan += zanBuf
                             zanBuf = Nothing
                         Else                                                       '課税
+                            zanBuf = Nothing
                             If excludeDate.Count >= 1 Then
                                 If excludeDate.Count > 0 Then
                                     For J = 0 To excludeDate.Count - 1
@@ -440,6 +444,8 @@ Public Class frmsysEnv
                     Next
                     MellaVex.ToolStripPrgBar.Visible = False
                     MellaVex.ToolStripStatusLabelCnt.Text = Nothing
+                Else
+                    Exit Function
                 End If  '"select * from FT10 order by FT10010"
             Else
                 errProc(mySelf, "残高ファイル削除に失敗しました")
@@ -612,8 +618,8 @@ Public Class frmsysEnv
                             zanBuf = Nothing
                         Else                                                       '課税
                             If excludeDate.Count >= 1 Then
-                                If excludeDate.Count > 1 Then
-                                    For J = 1 To excludeDate.Count - 1
+                                If excludeDate.Count > 0 Then
+                                    For J = 0 To excludeDate.Count - 1
                                         trZan += seiZei(excludeDate, J, FS10Array(CInt(I)).FS10040R)       '締め日によって税額が異なる
                                     Next J
                                 End If
