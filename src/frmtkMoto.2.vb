@@ -310,6 +310,7 @@ Partial Public Class frmtkMoto
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
+            uri_header.Items.Clear()
             If FT10ArrayList.Count <> 0 Then
 
                 With uri_header
