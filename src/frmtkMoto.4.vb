@@ -254,6 +254,10 @@ exit_Renamed:
 
         Finally
             If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then
+                If xlApp.Visible = False Then
+                    xlApp.DisplayAlerts = False
+                    xlApp.Quit()
+                End If
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             End If
             xlApp = Nothing
