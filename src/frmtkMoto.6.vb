@@ -99,10 +99,12 @@ Partial Public Class frmtkMoto
 
                                             ' The date and number print on a document's first row
                                             ' and again at the top of every page. uriKin, the
-                                            ' taxable subtotal, is reset whenever they print.
+                                            ' taxable subtotal, is reset at a document's first row.
                                             If (FS50ArrayList(Cnt1).FS50060R = 1) Or (sirLine = 0) Then
                                                 rsTmp = .setFieldLines(sirLine + 1, "伝票日付", CStr(FS50ArrayList.Item(Cnt1).FS50030R))
                                                 rsTmp = .setFieldLines(sirLine + 1, "伝票番号", CStr(FS50ArrayList.Item(Cnt1).FS50050R))
+                                            End If
+                                            If FS50ArrayList(Cnt1).FS50060R = 1 Then
                                                 uriKin = 0
                                             End If
 
