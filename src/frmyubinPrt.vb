@@ -312,6 +312,8 @@ Public Class frmyubinPrt
                 ' flagSet once per item.
                 RemoveHandler yubinView.ItemChecked, AddressOf yubinView_ItemChecked
                 retValue = "select * from FT10 order by FT10010"
+                FT10ArrayList.Clear()
+                FT10IndexArray.Clear()
                 If FETCHCLS.fetchFT10(retValue, FT10ArrayList) = True Then
                     'インデックス番号格納
                     For i = 0 To FT10ArrayList.Count - 1
@@ -368,6 +370,9 @@ Public Class frmyubinPrt
 
         Try
             'プリントドキュメントオブジェクトインスタンス
+            If Me.prtView IsNot Nothing Then Me.prtView.Dispose()
+            If Me.prtFont IsNot Nothing Then Me.prtFont.Dispose()
+            If Me.prtDoc IsNot Nothing Then Me.prtDoc.Dispose()
             Me.prtDoc = New PrintDocument
 
             '用紙設定(B4)
@@ -549,6 +554,7 @@ Public Class frmyubinPrt
                     Row = Row + 2
 
                     '御依頼主郵便番号
+                    If setIndex <> -1 Then
                     printMode = Replace(FT10ArrayList.Item(setIndex).FT10080R, "-", "")
                     Call prtProc(Row, 130, Strings.Left(printMode, 3))
                     Call prtProc(Row, 176, Mid(printMode, 4, 4))
@@ -583,6 +589,7 @@ Public Class frmyubinPrt
                     Call prtProc(Row, 210, Strings.Left(printMode, 3))
                     Call prtProc(Row, 260, Mid(printMode, 4, 3))
                     Call prtProc(Row, 306, Mid(printMode, 7, 4))
+                    End If
 
                     '印字位置保持
                     If nextDataCheck(Me.prtPageCnt, FS50ArrayList) = True Then
