@@ -354,7 +354,8 @@ Public Class frmKaikake
                         xlRow = 1
                         For cnt = 0 To kaiData.Count - 1
                             If kaiData(cnt).kaizZan <> 0 Or kaiData(cnt).kaiNyu <> 0 Or
-                               kaiData(cnt).kaiUri <> 0 Or kaiData(cnt).kaiZei <> 0 Then
+                               kaiData(cnt).kaiUri <> 0 Or kaiData(cnt).kaiZei <> 0 Or
+                               kaiData(cnt).kaiTeg <> 0 Or kaiData(cnt).kaiDataCnt <> 0 Then
                                 ''行セット
                                 xlRow += 2
                                 .Cells(xlRow, 1).NumberFormat = "@"
@@ -485,7 +486,7 @@ Public Class frmKaikake
                 For cnt = 0 To kaiData.Count - 1
                     If kaiData(cnt).kaizZan <> 0 Or kaiData(cnt).kaiNyu <> 0 Or
                        kaiData(cnt).kaiUri <> 0 Or kaiData(cnt).kaiZei <> 0 Or
-                       kaiData(cnt).kaiDataCnt <> 0 Then
+                       kaiData(cnt).kaiTeg <> 0 Or kaiData(cnt).kaiDataCnt <> 0 Then
 
                         If intLineCnt = 0 Or intMeiCnt > 30 Then ''改ページ
                             If intLineCnt <> 0 Then
