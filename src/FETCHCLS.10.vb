@@ -96,7 +96,7 @@ Partial Public Class FETCHCLS
             Call UnSetClass(Db)
 
         Catch ex As Exception
-            CloseDbQuietly()
+            closeOpenDb()
             ' A bare Throw rethrows with the original stack trace intact.
             Throw
         End Try
@@ -157,24 +157,13 @@ Partial Public Class FETCHCLS
             Call UnSetClass(Db)
 
         Catch ex As Exception
-            CloseDbQuietly()
+            closeOpenDb()
             Throw
         Finally
             'カーソルを元に戻す
             Cursor.Current = Cursors.Default
         End Try
     End Function
-
-    Private Shared Sub CloseDbQuietly()
-        Try
-            If rs IsNot Nothing Then rs.Close()
-        Catch
-        End Try
-        Try
-            If Db IsNot Nothing Then Db.Close()
-        Catch
-        End Try
-    End Sub
 
 
     ''' <summary>

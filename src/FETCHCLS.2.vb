@@ -418,6 +418,7 @@ Partial Public Class FETCHCLS
         End Try
     End Function
 
+    ' 例外時のレコードセット・データベースクローズ（クローズ済みの場合のエラーは無視）
     Private Shared Sub closeOpenDb()
         Try
             If rs IsNot Nothing Then rs.Close()

@@ -77,7 +77,7 @@ Partial Public Class FETCHCLS
         Catch oExcept As Exception
             ' The exception is rethrown unchanged, so callers see the original exception and
             ' stack. This method adds only the recordset and database close and the cursor reset.
-            closeDbOnError()
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -541,7 +541,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
-            closeDbOnError()
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -688,17 +688,5 @@ Partial Public Class FETCHCLS
         End Try
     End Function
 #End Region
-
-    ' 例外時のレコードセット・データベースクローズ（クローズ済みの場合のエラーは無視）
-    Private Shared Sub closeDbOnError()
-        Try
-            rs.Close()
-        Catch
-        End Try
-        Try
-            Db.Close()
-        Catch
-        End Try
-    End Sub
 
 End Class

@@ -46,7 +46,7 @@ Partial Public Class FETCHCLS
 
             Return shiireSet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -105,7 +105,7 @@ Partial Public Class FETCHCLS
 
             Return kaiSet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -146,7 +146,7 @@ Partial Public Class FETCHCLS
 
             Return sySet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -186,7 +186,7 @@ Partial Public Class FETCHCLS
 
             Return tanSet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -232,7 +232,7 @@ Partial Public Class FETCHCLS
 
             Return 担当者内訳Set
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -273,7 +273,7 @@ Partial Public Class FETCHCLS
 
             Return bunSkSet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -318,7 +318,7 @@ Partial Public Class FETCHCLS
 
             Return fetchtrZanGp
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -369,7 +369,7 @@ Partial Public Class FETCHCLS
 
             Return fetchtrZan
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -420,7 +420,7 @@ Partial Public Class FETCHCLS
 
             Return fetchshimeZan
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -451,7 +451,7 @@ Partial Public Class FETCHCLS
 
             Return tranExist
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -477,7 +477,7 @@ Partial Public Class FETCHCLS
 
             Return lngCnt
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -544,7 +544,7 @@ Partial Public Class FETCHCLS
 
             Return denNoGet
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -582,7 +582,7 @@ Partial Public Class FETCHCLS
 
             Return GetTrDenNo
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
 
@@ -716,20 +716,9 @@ Partial Public Class FETCHCLS
 
             Return True
         Catch exThrown As Exception
-            CloseOnError()
+            closeOpenDb()
             Throw
         End Try
     End Function
-
-    Private Shared Sub CloseOnError()
-        Try
-            If rs IsNot Nothing Then rs.Close()
-        Catch
-        End Try
-        Try
-            If Db IsNot Nothing Then Db.Close()
-        Catch
-        End Try
-    End Sub
 
 End Class

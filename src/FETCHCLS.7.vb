@@ -47,7 +47,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
-            closeRsDb()
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -265,7 +265,7 @@ Partial Public Class FETCHCLS
         Catch ex As System.Exception
             ' Any failure, including a Nothing list, returns False; rows added before the
             ' failure stay in the list.
-            closeRsDb()
+            closeOpenDb()
             Return (False)
         End Try
     End Function
@@ -308,7 +308,7 @@ Partial Public Class FETCHCLS
             Return (bolRtn)
 
         Catch ex As System.Exception
-            closeRsDb()
+            closeOpenDb()
             Return (False)
         End Try
 
@@ -357,7 +357,7 @@ Partial Public Class FETCHCLS
             Return (bolRtn)
 
         Catch ex As System.Exception
-            closeRsDb()
+            closeOpenDb()
             Return (False)
         End Try
 
@@ -526,16 +526,5 @@ Partial Public Class FETCHCLS
             Call errProc("FETCHCLS-FC00UPD", Err.ToString)
         End Try
     End Function
-
-    Private Shared Sub closeRsDb()
-        Try
-            If rs IsNot Nothing Then rs.Close()
-        Catch
-        End Try
-        Try
-            If Db IsNot Nothing Then Db.Close()
-        Catch
-        End Try
-    End Sub
 
 End Class
