@@ -382,7 +382,7 @@ Partial Public Class FETCHCLS
                 Db.Execute(strSQLs(0))
             Catch ex As Exception
                 Call DbEngine.Rollback()
-                Call errProc("FETCHCLS-伝票削除SQL", Err.ToString)
+                Call errProc("FETCHCLS-伝票削除SQL", ex.ToString)
             End Try
 
             Call DbEngine.CommitTrans()
@@ -407,7 +407,7 @@ Partial Public Class FETCHCLS
             Return (True)
         Catch ex As Exception
             ' On this path the function returns its default, False.
-            Call errProc("FETCHCLS-伝票削除SQL", Err.ToString)
+            Call errProc("FETCHCLS-伝票削除SQL", ex.ToString)
         End Try
     End Function
 
@@ -455,7 +455,7 @@ Partial Public Class FETCHCLS
                     Db.Execute(strSQLs(i))
                 Catch ex As Exception
                     Call DbEngine.Rollback()
-                    Call errProc("FETCHCLS-FC00UPD", Err.ToString)
+                    Call errProc("FETCHCLS-FC00UPD", ex.ToString)
                 End Try
             Next i
 
@@ -523,7 +523,7 @@ Partial Public Class FETCHCLS
             Return (True)
         Catch ex As Exception
             ' On this path the function returns its default, False.
-            Call errProc("FETCHCLS-FC00UPD", Err.ToString)
+            Call errProc("FETCHCLS-FC00UPD", ex.ToString)
         End Try
     End Function
 

@@ -317,7 +317,7 @@ Partial Public Class FETCHCLS
                     DbEngine.CommitTrans()
                 Catch ex As Exception
                     DbEngine.Rollback()
-                    errProc("FETCHCLS-insSQL", Err.ToString)
+                    errProc("FETCHCLS-insSQL", ex.ToString)
                 End Try
 
                 '伝票番号取得SQL
@@ -1356,7 +1356,7 @@ Partial Public Class FETCHCLS
 
                 Catch ex As Exception
                     DbEngine.Rollback()
-                    errProc("FETCHCLS-insSQL", Err.ToString)
+                    errProc("FETCHCLS-insSQL", ex.ToString)
 
                 End Try
             Next

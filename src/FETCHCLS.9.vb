@@ -318,7 +318,7 @@ End Function
                 Db.Execute(flg)
             Catch ex As Exception   'すでにテーブルは作成されている場合
                 DbEngine.Rollback()
-                errProc("FETCHCLS-郵便番号データ生成", Err.ToString)
+                errProc("FETCHCLS-郵便番号データ生成", ex.ToString)
             End Try
             Do Until objTStream.AtEndOfStream   'テキストデータがなくなるまで
                 Cursor.Current = Cursors.WaitCursor
@@ -344,7 +344,7 @@ End Function
                     Db.Execute(flg)
                 Catch ex As Exception   'レコードの追加に失敗した場合
                     DbEngine.Rollback()
-                    errProc("FETCHCLS-郵便番号データ生成", Err.ToString)
+                    errProc("FETCHCLS-郵便番号データ生成", ex.ToString)
                 End Try
 
                 recCnt = recCnt + 1
