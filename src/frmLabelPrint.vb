@@ -388,17 +388,17 @@ Public Class frmLabelPrint
         Try
             prtDoc = New Printing.PrintDocument()
 
-            pSize = New PaperSize()
+            pSize = Nothing
 
-            ' The first printer paper size whose name contains "A4" is used. If none matches, a
-            ' new PaperSize() is assigned instead.
+            ' The first printer paper size whose name contains "A4" is used. If none matches, the
+            ' printer's default paper size is kept.
             For Each tes In prtDoc.PrinterSettings.PaperSizes
                 If tes.PaperName Like "*A4*" Then
                     pSize = tes
                     Exit For
                 End If
             Next
-            prtDoc.DefaultPageSettings.PaperSize = pSize
+            If pSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = pSize
 
             ' Every vertical position scales with this font's height, so changing the size moves
             ' every line on the label.

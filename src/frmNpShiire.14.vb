@@ -17,7 +17,7 @@ Partial Public Class frmNpShiire
             prtDoc = New System.Drawing.Printing.PrintDocument()
 
             'B4サイズの用紙を設定
-            Dim bSize As New System.Drawing.Printing.PaperSize()
+            Dim bSize As System.Drawing.Printing.PaperSize = Nothing
             ' Declared as Object, so PaperName is resolved late and needs Option Strict Off. The
             ' first paper whose name contains "B4" wins.
             Dim pSize As Object
@@ -29,7 +29,7 @@ Partial Public Class frmNpShiire
                     End If
                 Next
             End With
-            prtDoc.DefaultPageSettings.PaperSize = bSize
+            If bSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = bSize
 
             '印刷するフォントを指定
             prtFont = New Font("ＭＳ 明朝", 12)

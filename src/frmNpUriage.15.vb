@@ -197,21 +197,21 @@ Partial Public Class frmNpUriage
 
             Me.prtDoc = New System.Drawing.Printing.PrintDocument()
 
-            Dim paper As New PaperSize()
+            Dim paper As PaperSize = Nothing
             Dim paperObj As Object
             With Me.prtDoc.PrinterSettings
                 ' paperObj is typed Object, so PaperName is resolved at run time.
                 For Each paperObj In .PaperSizes
                     ' Like is case-sensitive here because of Option Compare Binary. The first size
-                    ' whose name contains "B4" is used. If none matches, the new PaperSize() from
-                    ' above is assigned unchanged.
+                    ' whose name contains "B4" is used. If none matches, the printer's default
+                    ' paper size is kept.
                     If paperObj.PaperName Like "*B4*" Then
                         paper = paperObj
                         Exit For
                     End If
                 Next
             End With
-            Me.prtDoc.DefaultPageSettings.PaperSize = paper
+            If paper IsNot Nothing Then Me.prtDoc.DefaultPageSettings.PaperSize = paper
 
             Me.prtFont = New Font("ＭＳ 明朝", 12)
             Me.prtDoc.DefaultPageSettings.Landscape = True

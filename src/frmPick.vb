@@ -744,11 +744,11 @@ Exit_Proc:
             ' A new PrintDocument is made on each print or preview. The PrintPage handler is
             ' therefore attached only once per document.
             prtDoc = New PrintDocument
-            Paper = New PaperSize
+            Paper = Nothing
 
             With prtDoc.PrinterSettings
-                ' The first paper whose name contains "B4" is used. If none matches, an empty
-                ' PaperSize is assigned.
+                ' The first paper whose name contains "B4" is used. If none matches, the
+                ' printer's default paper size is kept.
                 For Each PreItem In .PaperSizes()
                     If PreItem.PaperName Like "*B4*" Then
                         Paper = PreItem
@@ -757,7 +757,7 @@ Exit_Proc:
                 Next
             End With
 
-            prtDoc.DefaultPageSettings.PaperSize = Paper
+            If Paper IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = Paper
             prtFont = New System.Drawing.Font("ＭＳ 明朝", 12)
 
             '横向き指定

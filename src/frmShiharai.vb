@@ -443,6 +443,7 @@ Public Class frmShiharai
             objApp.Visible = True
             Return True
         Catch ex As Exception
+
             Throw
         Finally
             If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
@@ -534,14 +535,14 @@ Public Class frmShiharai
 
         Try
             prtDoc = New PrintDocument
-            prtPaper = New PaperSize
+            prtPaper = Nothing
             For Each objSize In prtDoc.PrinterSettings.PaperSizes 'B4用紙検索
                 If objSize.PaperName Like "*B4*" Then
                     prtPaper = objSize
                     Exit For
                 End If
             Next
-            prtDoc.DefaultPageSettings.PaperSize = prtPaper
+            If prtPaper IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = prtPaper
             prtFont = New System.Drawing.Font("ＭＳ 明朝", 12)
             prtDoc.DefaultPageSettings.Landscape = True '横向き
             prtDoc.PrintController = New StandardPrintController

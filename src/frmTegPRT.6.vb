@@ -454,7 +454,7 @@ Partial Public Class frmTegPRT
             'オブジェクト、インスタンスを生成する
             prtDoc = New PrintDocument
 
-            ps = New PaperSize
+            ps = Nothing
 
             With prtDoc.PrinterSettings
 
@@ -471,8 +471,8 @@ Partial Public Class frmTegPRT
 
             End With
 
-            ' When no name matched, the blank PaperSize created above is assigned.
-            prtDoc.DefaultPageSettings.PaperSize = ps
+            ' When no name matched, the printer's default paper size is kept.
+            If ps IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = ps
 
             'フォントを設定する
             prtFont = New Font("ＭＳ 明朝", 12)

@@ -443,13 +443,13 @@ Partial Public Class frmUriSyohin
             ' Each call creates a new PrintDocument, so the PrintPage handler is attached only
             ' once to each document.
             prtDoc = New Drawing.Printing.PrintDocument()
-            oPrtSize = New System.Drawing.Printing.PaperSize
+            oPrtSize = Nothing
 
             'デフォルトプリンタを取得
 
             With prtDoc.PrinterSettings
                 ' Takes the first paper size whose name contains "B4". If the printer has none,
-                ' the new PaperSize created above is assigned as is.
+                ' the printer's default paper size is kept.
                 For Each clsPrtSize In .PaperSizes
                     If clsPrtSize.PaperName Like "*B4*" Then
                         oPrtSize = clsPrtSize
@@ -459,7 +459,7 @@ Partial Public Class frmUriSyohin
             End With
 
             'Ｂ4印刷をセットする
-            prtDoc.DefaultPageSettings.PaperSize = oPrtSize
+            If oPrtSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = oPrtSize
 
             '印刷用フォントの設定
             prtFont = New Drawing.Font("ＭＳ 明朝", 12)

@@ -271,9 +271,9 @@ Partial Public Class frmUriTanto
             prtDoc = New System.Drawing.Printing.PrintDocument
 
             'B4用紙を探します
-            Dim wPaperSize As Drawing.Printing.PaperSize = New Drawing.Printing.PaperSize
-            ' The first paper whose name contains "B4" is used. If none matches, wPaperSize stays
-            ' the newly constructed PaperSize.
+            Dim wPaperSize As Drawing.Printing.PaperSize = Nothing
+            ' The first paper whose name contains "B4" is used. If none matches, the printer's
+            ' default paper size is kept.
             With prtDoc.PrinterSettings
                 For Each ps As Object In .PaperSizes
                     If ps.PaperName Like "*B4*" Then
@@ -284,7 +284,7 @@ Partial Public Class frmUriTanto
             End With
 
             '用紙を設定します
-            prtDoc.DefaultPageSettings.PaperSize = wPaperSize
+            If wPaperSize IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = wPaperSize
 
             prtFont = New Font("ＭＳ 明朝", 12)
 

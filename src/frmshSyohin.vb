@@ -476,14 +476,14 @@ Public Class frmshSyohin
         Dim objSize As Object
         Try
             prtDoc = New PrintDocument
-            prtPaper = New PaperSize
+            prtPaper = Nothing
             For Each objSize In prtDoc.PrinterSettings.PaperSizes 'B4用紙検索
                 If objSize.PaperName Like "*B4*" Then
                     prtPaper = objSize
                     Exit For
                 End If
             Next
-            prtDoc.DefaultPageSettings.PaperSize = prtPaper
+            If prtPaper IsNot Nothing Then prtDoc.DefaultPageSettings.PaperSize = prtPaper
             prtFont = New System.Drawing.Font("ＭＳ 明朝", 12)
             prtDoc.DefaultPageSettings.Landscape = True '横向き
             prtDoc.PrintController = New StandardPrintController

@@ -376,7 +376,7 @@ Public Class frmyubinPrt
             Me.prtDoc = New PrintDocument
 
             '用紙設定(B4)
-            Dim ps As New PaperSize
+            Dim ps As PaperSize = Nothing
             With Me.prtDoc.PrinterSettings
                 For Each s As Object In .PaperSizes
                     ' The first paper size whose name contains "B4" is taken. All print positions
@@ -388,7 +388,7 @@ Public Class frmyubinPrt
                 Next
             End With
 
-            Me.prtDoc.DefaultPageSettings.PaperSize = ps
+            If ps IsNot Nothing Then Me.prtDoc.DefaultPageSettings.PaperSize = ps
             '印刷フォントオブジェクト
             Me.prtFont = New Font("ＭＳ Ｐゴシック", 12)
             '印刷の向き：縦
