@@ -488,9 +488,10 @@ Partial Module COMMONMDL
                     ElseIf str端数 = "2" Then '切り捨ての場合
                         wKin = Format(Fix(Suryo * CDbl(Tanka)), "###,##0")
                     ElseIf str端数 = "3" Then '端数処理が切り上げの場合
-                        ' Adding 0.99 before Fix raises only fractions of 0.01 or more, so 10.005
-                        ' becomes 10, not 11. The tax ceiling below works the same way.
-                        wKin = Format(Fix(Suryo * CDbl(Tanka) + 0.99), "###,##0")
+                        ' Adding 0.99 before Fix (subtracting it from a negative amount) raises only
+                        ' fractions of 0.01 or more, so 10.005 becomes 10, not 11, and -4 stays -4.
+                        ' The tax ceiling below works the same way.
+                        wKin = Format(Fix(Suryo * CDbl(Tanka) + Math.Sign(Suryo * CDbl(Tanka)) * 0.99), "###,##0")
                     End If
                 Else '伝票区分優先でない場合
                     If str端数処理 = "1" Then '四捨五入の場合(paraはセットされてくる値)VBではこちらが四捨五入となる。(四捨五入をFix(n+0.5)としてるため）
@@ -498,7 +499,7 @@ Partial Module COMMONMDL
                     ElseIf str端数処理 = "2" Then '切り捨ての場合
                         wKin = Format(Fix(Suryo * CDbl(Tanka)), "###,##0")
                     ElseIf str端数処理 = "3" Then '端数処理が切り上げの場合
-                        wKin = Format(Fix(Suryo * CDbl(Tanka) + 0.99), "###,##0")
+                        wKin = Format(Fix(Suryo * CDbl(Tanka) + Math.Sign(Suryo * CDbl(Tanka)) * 0.99), "###,##0")
                     End If
                 End If
             Else
@@ -606,7 +607,7 @@ Partial Module COMMONMDL
                     ElseIf FC00200Z = "2" Then
                         zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0)) + Fix(lngZeibetu(1) * dblZeiritu(1)))
                     ElseIf FC00200Z = "3" Then
-                        zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0) + 0.99) + Fix(lngZeibetu(1) * dblZeiritu(1) + 0.99))
+                        zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0) + Math.Sign(lngZeibetu(0)) * 0.99) + Fix(lngZeibetu(1) * dblZeiritu(1) + Math.Sign(lngZeibetu(1)) * 0.99))
                     End If
                 Else
                     If str税端数区分 = "1" Then  'VB画面では1=伝区　2=四捨五入 3=切捨 4=切上げ で　VB6では・・・で　1＝四捨五入 2＝切捨 3＝切上げ
@@ -614,7 +615,7 @@ Partial Module COMMONMDL
                     ElseIf str税端数区分 = "2" Then
                         zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0)) + Fix(lngZeibetu(1) * dblZeiritu(1)))
                     ElseIf str税端数区分 = "3" Then
-                        zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0) + 0.99) + Fix(lngZeibetu(1) * dblZeiritu(1) + 0.99))
+                        zeiKin = CLng(Fix(lngZeibetu(0) * dblZeiritu(0) + Math.Sign(lngZeibetu(0)) * 0.99) + Fix(lngZeibetu(1) * dblZeiritu(1) + Math.Sign(lngZeibetu(1)) * 0.99))
                     End If
                 End If
             End If
