@@ -58,7 +58,7 @@ Public Class frmImportFS30
                         retStr = fs30Disp(recs)
                         If retStr = Nothing Then
                             txtCsv.Text = pathName
-                            Dim ToolTip1 As New System.Windows.Forms.ToolTip
+                            Static ToolTip1 As New System.Windows.Forms.ToolTip
                             ToolTip1.SetToolTip(txtCsv, pathName)
                             toolStripItemUpd.Enabled = True
                         Else
