@@ -408,6 +408,8 @@ Public Class frmDenSearch
         Dim strResult As String = Nothing                                           '文字列取得用
 
         Try
+            '2月は閏年で日数が変わるので日リストを再作成
+            If cmbMonth.Text = "02" Then Call cmbDaySet()
             If Not chkDay.Checked Then
                 ' While Load is still filling the combos, one of them is empty. This guard keeps
                 ' listSet from running on a half-built date.

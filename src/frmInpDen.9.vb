@@ -160,7 +160,7 @@ Partial Public Class frmInpDen
                             ' If none does, the loop ends with curno at 9 and hName(9) names the
                             ' slip type.
                             For curno = 1 To 8
-                                If IsNumeric(nyuPage.Controls("nyuKin" & curno).Text) And _
+                                If IsNumeric(nyuPage.Controls("nyuKin" & curno).Text) AndAlso _
                                     nyuPage.Controls("nyuKin" & curno).Text <> 0 Then
                                     Exit For
                                 End If
@@ -178,7 +178,7 @@ Partial Public Class frmInpDen
                             End If
                         Else
                             For curno = 1 To 8
-                                If IsNumeric(harPage.Controls("harKin" & curno).Text) And _
+                                If IsNumeric(harPage.Controls("harKin" & curno).Text) AndAlso _
                                     harPage.Controls("harKin" & curno).Text <> 0 Then
                                     Exit For
                                 End If

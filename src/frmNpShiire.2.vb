@@ -78,8 +78,9 @@ Partial Public Class frmNpShiire
             cmbToMonth.Enabled = False
             cmbtoDay.Enabled = False
 
-            ' A change of the start year rebuilds the start day list in the same way as a month change.
+            ' A change of a year rebuilds its day list in the same way as a month change.
             AddHandler cmbNen.SelectedIndexChanged, AddressOf cmbMonth_SelectedIndexChanged
+            AddHandler cmbToNen.SelectedIndexChanged, AddressOf cmbToMonth_SelectedIndexChanged
 
             ' Print and spreadsheet export are turned off last, so this runs only when every
             ' earlier step succeeded.

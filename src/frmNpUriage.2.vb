@@ -42,6 +42,10 @@ Partial Public Class frmNpUriage
                                         Me.cmbToMonth.Enabled = False
                                         Me.cmbtoDay.Enabled = False
 
+                                        ' A change of a year rebuilds its day list in the same way as a month change.
+                                        AddHandler Me.cmbNen.SelectedIndexChanged, AddressOf cmbMonth_SelectedIndexChanged
+                                        AddHandler Me.cmbToNen.SelectedIndexChanged, AddressOf cmbToMonth_SelectedIndexChanged
+
                                         '期間日付、当期処理日付設定中に帳票出力関係抑止
                                         toolStripDropDownPrint.Enabled = False
                                         toolStripItemExcel.Enabled = False
