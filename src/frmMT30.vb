@@ -464,7 +464,7 @@ Public Class frmMT30
         Dim kanaArray() As String  'カナ用
 
         Try
-            kanaArray = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ヲ", "ン"}
+            kanaArray = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ワ", "ン"}
 
             If cmbkana.SelectedIndex <> -1 Then
 

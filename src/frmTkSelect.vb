@@ -632,7 +632,7 @@ Public Class frmTkSelect
 
             '文字配列設定
             strArry = New String() {"カ", "サ", "タ", "ナ", "ハ", _
-                                    "マ", "ヤ", "ラ", "ヲ", "ン"}
+                                    "マ", "ヤ", "ラ", "ワ", "ン"}
 
             ' Guards the moment the combo has no selection, as after Items.Clear; no query is made
             ' then.
