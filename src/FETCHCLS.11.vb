@@ -64,6 +64,7 @@ Partial Public Class FETCHCLS
             Call UnSetClass(Db)
             Return strName
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
     End Function

@@ -39,6 +39,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -96,6 +97,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function

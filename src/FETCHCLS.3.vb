@@ -139,6 +139,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -187,6 +188,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -236,6 +238,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -287,6 +290,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -334,6 +338,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -386,6 +391,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -437,6 +443,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -589,6 +596,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -635,6 +643,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
@@ -682,6 +691,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
 
         Catch oExcept As Exception
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default

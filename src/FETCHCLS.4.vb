@@ -54,6 +54,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -103,6 +104,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
             Return True
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         Finally
             ' Runs on success and on failure, so the wait cursor set above never outlives the
@@ -209,6 +211,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -276,6 +279,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -313,6 +317,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -336,6 +341,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -395,6 +401,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
             Return RcCNT
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -442,6 +449,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
         Catch ex As System.Exception
             ' Rethrowing keeps the original exception and stack for the caller.
+            closeOpenDb()
             Throw
         End Try
     End Function

@@ -330,6 +330,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -373,6 +374,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         Finally
             ' Resets the cursor on every exit, including an empty result or an exception.
@@ -438,6 +440,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -498,6 +501,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -554,6 +558,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
 
@@ -600,6 +605,7 @@ Partial Public Class FETCHCLS
             Return retValue
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
 

@@ -88,6 +88,7 @@ Partial Public Class FETCHCLS
             Return lngDataCnt
 
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -139,6 +140,7 @@ Partial Public Class FETCHCLS
             Return CLng(bolRtn)
 
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         Finally
             ' Runs on every path, so the wait cursor set above is always cleared.
@@ -207,6 +209,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As System.Exception
+            closeOpenDb()
             Throw
         End Try
     End Function

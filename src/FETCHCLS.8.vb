@@ -1641,6 +1641,7 @@ Partial Public Class FETCHCLS
             insSQL = True
 
         Catch ex As Exception
+            closeOpenDb()
             Throw
 
         End Try

@@ -170,6 +170,7 @@ Partial Public Class FETCHCLS
                 Return True
             End If
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
@@ -227,6 +228,7 @@ Partial Public Class FETCHCLS
             UnSetClass(rs)
             UnSetClass(Db)
         Catch ex As Exception
+            closeOpenDb()
             Throw
         End Try
     End Function
