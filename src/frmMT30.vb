@@ -1246,7 +1246,7 @@ Public Class frmMT30
                     Exit Sub
                 End If
                 'ｺｰﾄﾞの重複
-                sqlstr = "select * from FS30 where FS30010 = '" & Replace(sycode.Text, "'", "''") & "'"
+                sqlstr = "select * from FS30 where FS30010 = '" & Replace(Trim(sycode.Text), "'", "''") & "'"
 
                 If FETCHCLS.existCheck(sqlstr) = False Then
 

@@ -1176,7 +1176,7 @@ Public Class frmMT41
                 End If
 
                 'ﾃﾞｰﾀの重複があった時の確認メッセージ()
-                strSQL = "select * from FS41 where FS41010 = '" & Replace(tancode.Text, "'", "''") & "'"
+                strSQL = "select * from FS41 where FS41010 = '" & Replace(Trim(tancode.Text), "'", "''") & "'"
                 ' Add mode refuses a code that already exists in FS41.
                 If Not FETCHCLS.existCheck(strSQL) Then
                     '追加処理を実行する

@@ -257,7 +257,7 @@ Public Class frmMTBANK
             sql = sql & " where BANKCODE = '" & Replace(bankcode.Text, "'", "''") & "'"
 
             If Not exeSQL(sql, "BANK", bankArray) Then
-                updSQL = False
+                Return False
             Else
                 If Not initClr() Then
                     errProc("frmMTBANK-udpSQL", "初期化に失敗しました。")
@@ -282,7 +282,7 @@ Public Class frmMTBANK
             '削除文字列作成
             sql = sql & "delete from BANK where BANKCODE = '" & Replace(bankcode.Text, "'", "''") & "'"
             If Not exeSQL(sql, "BANK", bankArray) Then
-                delSQL = False
+                Return False
             Else
                 If Not initClr() Then
                     errProc("frmMTBANK-delSQL", "初期化に失敗しました。")
@@ -311,7 +311,7 @@ Public Class frmMTBANK
                     Exit Sub
                 End If
                 ' 存在チェック
-                sql = "select * from BANK where BANKCODE = '" & Replace(bankcode.Text, "'", "''") & "'"
+                sql = "select * from BANK where BANKCODE = '" & Replace(Trim(bankcode.Text), "'", "''") & "'"
                 If Not existCheck(sql) Then
                     If Not insSQL() Then
                         errProc("frmMTBANK-toolstripUpd_Click", "ﾃﾞｰﾀ追加に失敗しました。")
