@@ -126,8 +126,8 @@ Partial Public Class frmMT10
                                 ' into 1 + 3.
                                 .Cells(i + 3, 11).Value = shimeChar(rec10Arr(i).FT10140R)
                                 '約定
-                                .Cells(i + 3, 12).Value = sightName(Strings.Left(rec10Arr(i).FT10150R, 1)) & _
-                                                            shimeChar(Strings.Right(rec10Arr(i).FT10150R, Len(rec10Arr(i).FT10150R) - 1))
+                                .Cells(i + 3, 12).Value = sightName(Strings.Left(rec10Arr(i).FT10150R & Space(1), 1)) & _
+                                                            shimeChar(Strings.Right(rec10Arr(i).FT10150R, Math.Max(Len(rec10Arr(i).FT10150R) - 1, 0)))
                                 '税通知
                                 .Cells(i + 3, 13).Value = zeiName(rec10Arr(i).FT10160R, False)
                                 '期首残高
@@ -250,8 +250,8 @@ Partial Public Class frmMT10
                                 .Range(.Cells(i + 3, 10), .Cells(i + 3, 11)).HorizontalAlignment = -4152 '右寄せ
                                 .Cells(i + 3, 10).Value = shimeChar(rec20Arr(i).FS10140R)
                                 '約定
-                                .Cells(i + 3, 11).Value = sightName(Strings.Left(rec20Arr(i).FS10150R, 1)) & _
-                                                            shimeChar(Strings.Right(rec20Arr(i).FS10150R, Len(rec20Arr(i).FS10150R) - 1))
+                                .Cells(i + 3, 11).Value = sightName(Strings.Left(rec20Arr(i).FS10150R & Space(1), 1)) & _
+                                                            shimeChar(Strings.Right(rec20Arr(i).FS10150R, Math.Max(Len(rec20Arr(i).FS10150R) - 1, 0)))
                                 '税通知
                                 .Cells(i + 3, 12).Value = zeiName(rec20Arr(i).FS10160R, False)
                                 '期首残高

@@ -95,6 +95,8 @@ Partial Public Class frmMT10
         '-------------------------------------------------------------------------------
         Try
             yakuDataSet = True
+            ' An empty value is shown as blank, like a single space.
+            If sightCode = Nothing Then sightCode = Space(1)
 
             '約定変換～約定名称変換
             If Strings.Right(sightCode, Len(sightCode) - 1) = "31" Then
