@@ -172,6 +172,10 @@ Partial Public Class frmNpShiire
                 + vbInformation, "仕入日報")
             If strWork = vbYes Then
 
+                If (NpPage.SelectedIndex = 1 Or NpPage.SelectedIndex = 2) AndAlso FS50Page <> NpPage.SelectedIndex Then
+                    If GetDispData() = True Then intFunc(False)
+                End If
+
                 If NpPage.SelectedIndex = 0 Then    ' 伝票合計を選択時
                     ' 仕入合計集計
                     If gk1Syu("3", selDate, in1Dtb, in1Mtb) = True Then
@@ -405,6 +409,7 @@ Partial Public Class frmNpShiire
             FS50ArrayList.Clear()
             FS50Edit.Clear()
             GetDispData = FETCHCLS.fetchMei(strSelect, FS50ArrayList)
+            FS50Page = NpPage.SelectedIndex
 
             '' カーソルをビジー状態から元に遷移
             Cursor.Current = Cursors.Default

@@ -126,6 +126,7 @@ Partial Class frmNpShiire
     ''' </summary>
     Private FS50ArrayList As New ArrayList()
     Private FS50Edit As New ArrayList()
+    Private FS50Page As Integer = -1
     Private npViewSy As New ArrayList()
     Private npViewSh As New ArrayList()
     ''' <summary>
