@@ -173,12 +173,10 @@ Partial Public Class frmNpShiire
 					Else
 						'消費税の場合は、伝票別の消費税を保持
 						If FS50ArrayList.Item(i).FS50020R = "1" Then
-							' A slip keeps only its latest tax row, while the grand total adds
-							' every tax row.
-							GoukeiHatZei = FS50ArrayList.Item(i).FS50200R
+							GoukeiHatZei = GoukeiHatZei + FS50ArrayList.Item(i).FS50200R
 							GoukeiHatZei_all = GoukeiHatZei_all + FS50ArrayList.Item(i).FS50200R
 						Else
-							GoukeiHatZei = FS50ArrayList.Item(i).FS50200R * -1
+							GoukeiHatZei = GoukeiHatZei - FS50ArrayList.Item(i).FS50200R
 							GoukeiHatZei_all = GoukeiHatZei_all - FS50ArrayList.Item(i).FS50200R
 						End If
 					End If
