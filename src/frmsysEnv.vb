@@ -617,6 +617,7 @@ Public Class frmsysEnv
                             trZan += zanBuf
                             zanBuf = Nothing
                         Else                                                       '課税
+                            zanBuf = Nothing
                             If excludeDate.Count >= 1 Then
                                 If excludeDate.Count > 0 Then
                                     For J = 0 To excludeDate.Count - 1
@@ -662,6 +663,8 @@ Public Class frmsysEnv
                     Next
                     MellaVex.ToolStripPrgBar.Visible = False
                     MellaVex.ToolStripStatusLabelCnt.Text = Nothing
+                Else
+                    Exit Function
                 End If  '"select * from FS10 order by FS10010"
             Else
                 errProc(mySelf, "残高ファイル削除に失敗しました")
