@@ -262,6 +262,9 @@ Partial Public Class frmSeikyu
         Catch ex As Exception
             ' The exception is rethrown unchanged. The Finally block still releases the Excel
             ' reference.
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) AndAlso Not objExcel.Visible Then
+                objExcel.Quit()
+            End If
             Throw
         Finally
             'オブジェクトを解放

@@ -88,6 +88,9 @@ Partial Public Class frmSeikyu
             Return True
 
         Catch ex As Exception
+            If System.Runtime.InteropServices.Marshal.IsComObject(objApp) AndAlso Not objApp.Visible Then
+                objApp.Quit()
+            End If
             Throw
 
         Finally

@@ -103,6 +103,9 @@ Partial Public Class frmSeikyu
             End With
             seiExcel = True
         Catch oExcept As Exception
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) AndAlso Not objExcel.Visible Then
+                objExcel.Quit()
+            End If
             Throw
         Finally
             '終了処理

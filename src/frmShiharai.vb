@@ -443,7 +443,9 @@ Public Class frmShiharai
             objApp.Visible = True
             Return True
         Catch ex As Exception
-
+            If System.Runtime.InteropServices.Marshal.IsComObject(objApp) AndAlso Not objApp.Visible Then
+                objApp.Quit()
+            End If
             Throw
         Finally
             If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)

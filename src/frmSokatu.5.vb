@@ -247,6 +247,9 @@ Partial Public Class frmSokatu
             soExcel = True
         Catch ex As Exception
             ' A bare Throw keeps the original stack trace, and the Finally block still runs.
+            If System.Runtime.InteropServices.Marshal.IsComObject(objApp) AndAlso Not objApp.Visible Then
+                objApp.Quit()
+            End If
             Throw
         Finally
             ' Releasing the reference does not close the visible Excel instance. The

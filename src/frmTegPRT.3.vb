@@ -345,6 +345,9 @@ Partial Public Class frmTegPRT
         Catch ex As Exception
             ' Throw rethrows the exception with its original stack trace. Finally still
             ' releases Excel.
+            If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) AndAlso Not seihinExcel.Visible Then
+                seihinExcel.Quit()
+            End If
             Throw
         Finally
             If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) Then

@@ -241,6 +241,10 @@ Partial Public Class frmshMoto
             ' ExcelApp is only a COM object if CreateObject ran, so the placeholder Object is
             ' never released. Releasing the reference does not close the visible Excel.
             If Runtime.InteropServices.Marshal.IsComObject(ExcelApp) Then
+                If ExcelApp.Visible = False Then
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
+                End If
                 Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
             End If
             '後処理
