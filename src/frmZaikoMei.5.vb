@@ -387,11 +387,13 @@ nextZaiko:
         Next
 
         '残ったSheet削除
+        Dim sheetNo As Integer = 0
         For Each thisPrintChar In exlApl.Worksheets
 
-            ' Deletes every sheet whose name starts with "Sheet", including an item sheet whose
-            ' name or code begins that way.
-            If Strings.Left(thisPrintChar.Name, 5) = "Sheet" Then
+            ' The item sheets are the first printCount sheets. Only default sheets after them are
+            ' removed, and the first sheet is always kept.
+            sheetNo += 1
+            If sheetNo > 1 AndAlso sheetNo > printCount AndAlso Strings.Left(thisPrintChar.Name, 5) = "Sheet" Then
                 thisPrintChar.Delete()
             End If
 
