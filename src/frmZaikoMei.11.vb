@@ -171,6 +171,7 @@ Partial Public Class frmZaikoMei
                                 If k <> 0 Then Return False
                                 l = l + 1
                                 cnt = 0
+                                pagCnt = 0
                                 '行ヘッダーセット
                                 If zaiHeader(zaikoArrayList, cnt2, tmpStr, l, Zaiko) = False Then
                                     Return False

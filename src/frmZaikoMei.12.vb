@@ -202,6 +202,23 @@ Partial Public Class frmZaikoMei
                         uriTanka = cmpDec(printF, motoTanka)
                         dispString = "【次月繰越】(評価単価:" & _
                                      String.Format("{0,10:######0.00}", motoTanka) & ")"
+                        '行寄りきたらば、次のページへ
+                        If intFS10idx > 39 Then
+                            '印刷ページ終了
+                            ret = .DrawForm
+                            If ret <> 0 Then Exit Function
+                            '改ページ設定
+                            ret = .NewPage
+                            If ret <> 0 Then Exit Function
+
+                            pCnt = pCnt + 1
+                            intFS10idx = 0
+                            beforeDenNo = 0
+                            beforeTorihikisaki = Nothing
+                            '行ヘッダーセット
+                            zaiCheck = zaiHeader_Ido(zaikoArrayList, i, keiMonth, pCnt, printF)
+                            If zaiCheck = False Then Exit Function
+                        End If
                         ' The carry-forward line goes on the row right after the last detail row
                         ' of the current page.
                         intFS10idx = intFS10idx + 1

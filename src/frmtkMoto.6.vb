@@ -188,6 +188,25 @@ Partial Public Class frmtkMoto
                                                 ' written. This step happens before the next
                                                 ' page-break check. The tax amount is printed but
                                                 ' does not change Zangetsu.
+                                                If FS50ArrayList.Item(Cnt1).FS50200R <> 0 AndAlso sirLine > 38 Then
+                                                    rsTmp = .DrawForm()
+                                                    If rsTmp <> 0 Then
+                                                        Return False
+                                                    End If
+
+                                                    rsTmp = .NewPage
+                                                    If rsTmp <> 0 Then
+                                                        Return False
+                                                    End If
+
+                                                    pCnt = pCnt + 1
+                                                    sirLine = 0
+
+                                                    '売上基本項目印刷
+                                                    If (motoHeader(FT10ArrayList, i, keiMonth, pCnt, Zangetsu) = False) Then
+                                                        Return False
+                                                    End If
+                                                End If
                                                 sirLine = sirLine + 1
                                                 If FS50ArrayList.Item(Cnt1).FS50200R <> 0 Then
                                                     ' For example, uriKin 12,345 gives "(課税対象12,345)*".
