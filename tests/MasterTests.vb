@@ -278,6 +278,11 @@ Public Class MasterTests
             f.opdel.PerformClick()
             f.kenlist.SelectedIndex = 0 : Tool(f, "更新")
             Assert.That(FETCHCLS.existCheck("select * from FS30"), [Is].False)
+            ' a price typed with a thousands separator
+            f.opent.PerformClick()
+            f.sycode.Text = "S2" : f.cmbbuncode.SelectedIndex = 0 : f.syname.Text = "メロン" : f.furigana.Text = "メロン" : f.uritan.Text = "1,200" : f.shitan.Text = "800"
+            Tool(f, "更新")
+            Assert.That(FETCHCLS.existCheck("select * from FS30 where FS30010 = 'S2' and FS30070 = 1200"), [Is].True)
         End Using
     End Sub
 
@@ -294,8 +299,9 @@ Public Class MasterTests
             f.tkName.Text = "山田商店" : f.tkFuri.Text = "ヤマダ"
             Assert.That(f.cmbtkShime.Items.Cast(Of String)(), Does.Contain("20"))
             f.cmbtkShime.Text = "20"
+            f.txttkZan.Text = "1,000"
             Tool(f, "更新")
-            Assert.That(FETCHCLS.existCheck("select * from FT10 where FT10010 = '001' and FT10020 = '01' and FT10140 = '20'"), [Is].True)
+            Assert.That(FETCHCLS.existCheck("select * from FT10 where FT10010 = '001' and FT10020 = '01' and FT10140 = '20' and FT10170 = 1000"), [Is].True)
             f.opsyu.PerformClick()
             f.kenlist.SelectedIndex = 0
             f.tkName.Text = "山田商会" : Tool(f, "更新")

@@ -156,6 +156,10 @@ Public Class SalesTests
             Assert.That(App.Forms.MellaVex.ActiveMdiChild, [Is].SameAs(f))
             Tool(f, "エクセル").PerformClick()
             Assert.That(Newest("Sheet1_*.tsv"), Does.Contain("C002" & vbTab & "緑川商事" & vbTab & "3,240" & vbTab & "3,240" & vbTab & "0" & vbTab & "2,000" & vbTab & "160" & vbTab & "2,160"))
+            ' a tax row on a slip of C001 (請求) stays out of the next customer's figures
+            Sale(5, "2025/11/12", "C001", "001", "31", 80, {"A002", 2, 500, 200})
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.uriView)(1), [Is].EqualTo("C002|緑川商事|3,240|3,240|0|2,000|160|2,160|当月20|伝"))
             f.Close()
         End Using
     End Sub

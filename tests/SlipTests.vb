@@ -187,10 +187,16 @@ Public Class SlipTests
     Public Sub PurchaseSlipTakesPartnerAndProductFromThePickers()
         TestDb.Fresh()
         Masters()
+        TestDb.Exec("insert into FS10 values('S002','001','1','1','000','渡辺商店','ワタナベ','','','','','','','20','120','1',0)")
         Using dlg As New Dialogs(Yes)
             Dim f = OpenSlips()
             Tab(f, 2)
             Key(f.txtTrCode, Keys.F1)
+            ' the last kana row, ワ～ン, lists the suppliers read from ワ
+            App.Forms.frmTkSelect.tkTab.SelectedIndex = 1
+            App.Forms.frmTkSelect.cmbKana.SelectedIndex = 10
+            Assert.That(App.Forms.frmTkSelect.kanalist.Items.Cast(Of Object)().Select(Function(x) x.ToString()), Has.Some.Contains("渡辺商店"))
+            App.Forms.frmTkSelect.tkTab.SelectedIndex = 0
             App.Forms.frmTkSelect.kenlist.SelectedIndex = 0
             App.Forms.frmTkSelect.btnOk.PerformClick()
             Assert.That(f.txtTrName.Text, [Is].EqualTo("鈴木製作所"))
@@ -357,6 +363,9 @@ Public Class SlipTests
             Assert.That(c.Visible, [Is].True)
             c.cmd1.PerformClick() : c.cmd2.PerformClick() : c.cmdMul.PerformClick() : c.cmd3.PerformClick() : c.cmdEq.PerformClick()
             Assert.That(c.txtAns.Text, Does.StartWith("36"))
+            ' a digit after = starts a new calculation: 4 + 1 = 5
+            c.cmd4.PerformClick() : c.cmdAdd.PerformClick() : c.cmd1.PerformClick() : c.cmdEq.PerformClick()
+            Assert.That(c.txtAns.Text, [Is].EqualTo("5"))
         End Using
     End Sub
 
@@ -440,6 +449,9 @@ Public Class SlipTests
             Assert.That(taxFor("T001", "1231"), [Is].EqualTo("98"), "四捨五入")
             Assert.That(taxFor("T002", "1234"), [Is].EqualTo("98"), "切捨")
             Assert.That(taxFor("T003", "1231"), [Is].EqualTo("99"), "切上")
+            ' a returned item: -1 x 100 at 8% is exactly -8, which rounding up keeps
+            SaleLine(f, 1, "P001", "-1", "100")
+            Assert.That(f.uriZei.Text, [Is].EqualTo("-8"), "切上")
         End Using
     End Sub
 
