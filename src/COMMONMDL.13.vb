@@ -46,8 +46,9 @@ Partial Module COMMONMDL
 					cmpStr売上原価 = cmpStr売上原価 * 100
 					' 切り上げ adds 0.99 before Fix. So 1.234 becomes 123.4 + 0.99 = 124.39, truncates
 					' to 124 and returns 1.24. A value already on a hundredth, such as 1.23, stays
-					' 1.23 because 123.99 truncates to 123.
-					cmpStr売上原価 = cmpStr売上原価 + 0.99
+					' 1.23 because 123.99 truncates to 123. A negative cost is raised away from zero
+					' the same way, so -1.23 stays -1.23.
+					cmpStr売上原価 = cmpStr売上原価 + Math.Sign(cmpStr売上原価) * 0.99
 					cmpStr売上原価 = Fix(cmpStr売上原価)
 					cmp売上原価 = cmpStr売上原価 / 100
 				Case "3" '切り捨て
