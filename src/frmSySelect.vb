@@ -440,12 +440,12 @@ Public Class frmSySelect
                                              ByVal e As System.EventArgs) _
                                              Handles cmbKana.SelectedIndexChanged
         Dim SQL As String = Nothing
-        Dim kána() As String = New String() {}
+        Dim kanaArray() As String = New String() {}
         Try
             ' Upper bounds for kanaSet entries 1 to 10, in the same order. Entry 2 "カ～コ" gives
             ' FS30040 between 'カ' and 'サ'. Entry 10 "ワ～ン" gives between 'ワ' and 'ン'. BETWEEN
             ' includes both ends.
-            kána = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ワ", "ン"}
+            kanaArray = New String() {"カ", "サ", "タ", "ナ", "ハ", "マ", "ヤ", "ラ", "ワ", "ン"}
             ' When the selection is -1, as after Items.Clear in kanaSet, no query runs. Setting
             ' index 0 afterwards runs the unfiltered one.
             If cmbKana.SelectedIndex = -1 Then
@@ -457,7 +457,7 @@ Public Class frmSySelect
             Else
                 SQL = "select * from FS30 where FS30040 between "
                 SQL = SQL & "'" & Microsoft.VisualBasic.Left(cmbKana.Text, 1) & "'"
-                SQL = SQL & " and '" & kána(cmbKana.SelectedIndex - 1) & "'"
+                SQL = SQL & " and '" & kanaArray(cmbKana.SelectedIndex - 1) & "'"
                 SQL = SQL & " order by FS30040"
             End If
             If listSet(SQL) = True Then
@@ -939,21 +939,21 @@ Public Class frmSySelect
     ''' </summary>
     Private Sub kanaSet()
         Dim i As Integer
-        Dim kána() As String = New String() {}
+        Dim kanaArray() As String = New String() {}
         i = 0
         Try
             ' 取得例）ア～オ
-            kána = New String() {"---全て選択---", "ア～オ", "カ～コ", _
+            kanaArray = New String() {"---全て選択---", "ア～オ", "カ～コ", _
                                  "サ～ソ", "タ～ト", "ナ～ノ", "ハ～ホ", _
                                  "マ～モ", "ヤ～ヨ", "ラ～ロ", "ワ～ン"}
-            ' The order of these entries is tied to the kána array in
+            ' The order of these entries is tied to the kanaArray in
             ' cmbKana_SelectedIndexChanged. Entry n (1 to 10) uses its first character as the
-            ' lower bound and kána(n - 1) as the upper bound. Any row added, removed or moved here
+            ' lower bound and kanaArray(n - 1) as the upper bound. Any row added, removed or moved here
             ' must be matched there.
             With cmbKana
                 .Items.Clear()
-                For i = LBound(kána) To UBound(kána)
-                    .Items.Add(kána(i))
+                For i = LBound(kanaArray) To UBound(kanaArray)
+                    .Items.Add(kanaArray(i))
                 Next
                 ' Index 0 is set after Clear, so the selection moves from -1.
                 ' cmbKana_SelectedIndexChanged then runs and fills kanalist with every product,
