@@ -376,8 +376,8 @@ Public Class frmKaikake
                                 ''合計行の枠設定
                                 If cnt = kaiData.Count - 1 Then
                                     With .Range(.Cells(xlRow, 1), .Cells(xlRow, 12))
-                                        .Borders(8).LineStyle = 1
-                                        .Borders(9).LineStyle = 1
+                                        .Borders(xlEdgeTop).LineStyle = xlContinuous
+                                        .Borders(xlEdgeBottom).LineStyle = xlContinuous
                                     End With
                                 End If
                             End If
@@ -433,18 +433,18 @@ Public Class frmKaikake
             ''明細見出し
             With wsName.Range(wsName.Cells(1, 3), wsName.Cells(1, 4))
                 .MergeCells = True
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "買掛管理表"
             End With
             ''年月表示
             wsName.Range(wsName.Cells(1, 7), wsName.Cells(1, 7)).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度"
             With wsName.Range(wsName.Cells(1, 10), wsName.Cells(1, 10))
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = xlCenter
                 .Value = "(期首より" & keiM(cmbMonth.Text) & "ケ月)"
             End With
             With wsName.Range(wsName.Cells(2, 1), wsName.Cells(2, 12))
-                .HorizontalAlignment = -4108
-                .Borders(9).LineStyle = 1
+                .HorizontalAlignment = xlCenter
+                .Borders(xlEdgeBottom).LineStyle = xlContinuous
             End With
             wsName.Cells(2, 1).Value = "コード"
             wsName.Cells(2, 2).Value = "仕入先名"

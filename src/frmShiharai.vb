@@ -393,14 +393,14 @@ Public Class frmShiharai
                 .Cells(1, 1).Value = Today & "作成"
                 With .Range(.Cells(1, 3), .Cells(1, 4))
                     .MergeCells = True
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "支払予定表"
                 End With
                 .Cells(1, 7).Value = cmbNen.Text & sMark & cmbMonth.Text & sMark & cmbDay.Text & "締"
                 With .Range(.Cells(2, 1), .Cells(2, 9))
-                    .HorizontalAlignment = -4108
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(2, 1).Value = "コード"
                 .Cells(2, 2).Value = "仕入先名"

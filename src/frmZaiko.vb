@@ -327,7 +327,7 @@ Public Class frmZaiko
 
                     strSplit = Split(selDate(), sMark)
 
-                    If FC00280Z = "31" Then
+                    If FC00280Z = lastDay Then
                         strTranTo = selDate() & sMark & strDaysIn(CInt(strSplit(1)) - 1)
                     Else
                         strTranTo = selDate() & sMark & FC00280Z
@@ -336,8 +336,8 @@ Public Class frmZaiko
                     '前回の棚卸の翌月から集計
                     strSQL = "select * from FS50"
                     If FETCHCLS.FZ60Set(selDate(), zaikoArrayList, strSelDate2) Then
-                        If FC00280Z = "31" Then
-                            strTranFrom = DateAdd("m", 1, cnvSeireki(CStr(strSelDate2)))
+                        If FC00280Z = lastDay Then
+                            strTranFrom = DateAdd("m", 1, cnvSeireki(strSelDate2))
                         Else
                             strTranFrom = DateAdd("d", 1, strSelDate2 & sMark & FC00280Z)
                         End If
@@ -569,9 +569,9 @@ Public Class frmZaiko
                     .Cells(3, j + 1).Value = strHed(j)
                 Next
                 With .Range(.Cells(3, 1), .Cells(3, strHed.Length))
-                    .HorizontalAlignment = -4108
-                    .Borders(8).LineStyle = 1
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeTop).LineStyle = xlContinuous
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 '明細
                 For i = 0 To zaikoArrayList.Count - 1

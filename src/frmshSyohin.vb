@@ -354,14 +354,14 @@ Public Class frmshSyohin
                 .Columns("F").ColumnWidth = 12
                 .Cells(1, 1).Value = Today & "作成"
                 With .Range(.Cells(1, 2), .Cells(1, 2))
-                    .HorizontalAlignment = -4108
+                    .HorizontalAlignment = xlCenter
                     .Value = "商品仕入管理表"
                 End With
                 .Cells(1, 3).Value = cmbNen.Text & "年" & cmbMonth.Text & "月度"
                 .Cells(1, 5).Value = "(期首より" & keiM(cmbMonth.Text) & "ケ月)"
                 With .Range(.Cells(2, 1), .Cells(2, 6))
-                    .HorizontalAlignment = -4108
-                    .Borders(9).LineStyle = 1
+                    .HorizontalAlignment = xlCenter
+                    .Borders(xlEdgeBottom).LineStyle = xlContinuous
                 End With
                 .Cells(2, 1).Value = "商品コード"
                 .Cells(2, 2).Value = "商品名"
