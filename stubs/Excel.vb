@@ -1,5 +1,5 @@
 ' Stand-in for Excel (a host program), found by CreateObject("Excel.Application") through its ProgId.
-' It holds the members the program calls late-bound (notes/outside.md 1.2) and keeps every value written.
+' It holds the members the program calls late-bound and keeps every value written.
 ' When Excel is made visible, each sheet is written as a tab-separated UTF-8 text file named after the sheet
 ' into the output folder (OutputFolder.Folder, see README.md); PrintPreview writes the previewed sheet so.
 Option Strict Off

@@ -1,6 +1,6 @@
 Option Strict Off
 
-''' <summary>Issue 3: the database jobs (first run, optimisation and slip compression, backup on exit, properties) and the DAO rules they rest on.</summary>
+''' <summary>The database jobs (first run, optimisation and slip compression, backup on exit, properties) and the DAO rules they rest on.</summary>
 <TestFixture>
 Public Class DatabaseTests
 

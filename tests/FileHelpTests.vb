@@ -85,7 +85,7 @@ Friend Class Pick
     End Sub
 End Class
 
-''' <summary>Issue 11: the ファイル and ヘルプ menus.</summary>
+''' <summary>The ファイル and ヘルプ menus.</summary>
 <TestFixture>
 Public Class FileHelpTests
 
