@@ -92,7 +92,7 @@ Public Class frmBankSelect
         End Try
     End Sub
 
-    Private Sub biklist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles bklist.DoubleClick
+    Private Sub bklist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles bklist.DoubleClick
         '銀行検索窓(リストボックス)をダブルクリックされた場合の処理
 
         Dim arr() As String = {}
@@ -120,7 +120,7 @@ Public Class frmBankSelect
 
     End Sub
 
-    Private Sub biklist_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles bklist.KeyDown
+    Private Sub bklist_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles bklist.KeyDown
         'キーダウンイベント(銀行窓のリストボックスにフォーカスがある場合)
 
         'Enterキー押下時は検索を行う

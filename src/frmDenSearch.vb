@@ -404,7 +404,7 @@ Public Class frmDenSearch
 #End Region
 
 #Region " 伝票検索コンボ処理 "
-    Private Sub cmbNen_SelectedIndexChanged(ByVal seder As Object, ByVal e As System.EventArgs) Handles cmbNen.SelectedIndexChanged
+    Private Sub cmbNen_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbNen.SelectedIndexChanged
         Dim strResult As String = Nothing                                           '文字列取得用
 
         Try
@@ -427,7 +427,7 @@ Public Class frmDenSearch
         End Try
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal seder As Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
         Dim strResult As String = Nothing                                           '文字列取得用
         Try
             ' The day list is rebuilt for the new month first, so a day filter never points at a

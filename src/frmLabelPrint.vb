@@ -107,7 +107,7 @@ Public Class frmLabelPrint
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub toolStriItemPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub toolstripItemPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim firstMessage As String = Nothing
         Dim val As String = Nothing
 
@@ -525,7 +525,7 @@ Public Class frmLabelPrint
             End With
             toolStripName.Items.Add(toolStripItemEnd)
 
-            AddHandler toolStripItemPrint.Click, AddressOf toolStriItemPrint_Click
+            AddHandler toolStripItemPrint.Click, AddressOf toolstripItemPrint_Click
             AddHandler toolStripItemEnd.Click, AddressOf toolstripEnd_Click
         Catch ex
             errProc("frmLabelPrint-toolStripMenuSet", ex.ToString)

@@ -340,7 +340,7 @@ Partial Public Class frmNpShiire
     ''' <summary>
     ''' Clears the status hint set by shiView_MouseDown once the pointer leaves the list.
     ''' </summary>
-    Private Sub uriView_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles shiView.MouseLeave
+    Private Sub shiView_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles shiView.MouseLeave
         Try
             MellaVex.ToolStripStatusLabelOp.Text = Nothing
         Catch ex As Exception

@@ -127,7 +127,7 @@ Exit_Proc:
     ''' <summary>
     ''' This handles SelectedValueChanged, so it also fires when the code sets the month.
     ''' </summary>
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
+    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
         Try
             If Not reDateSet() Then
                 errProc("frmPick-cmbMonth_SelectedIndexChanged", "検索範囲再設定に失敗しました")

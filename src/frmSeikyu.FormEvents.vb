@@ -562,13 +562,13 @@ Partial Public Class frmSeikyu
     End Sub
     '****************************************************************
     '	機能　：請求ヘッダー選択イベント
-    '	関数名：sei_header_SelectedIndexChanged
+    '	関数名：seikyu_header_SelectedIndexChanged
     '	引数　：sender As System.Object
     '	　　　　e As System.EventArgs
     '	戻り値：無し
     '	備考　：
     '****************************************************************
-    Private Sub sei_header_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles seikyu_header.SelectedIndexChanged
+    Private Sub seikyu_header_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles seikyu_header.SelectedIndexChanged
         Try
             If seikyu_header.SelectedIndices.Count > 0 Then
                 Dim targetItem As System.Windows.Forms.ListViewItem = seikyu_header.SelectedItems(0)

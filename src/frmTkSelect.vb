@@ -754,7 +754,7 @@ Public Class frmTkSelect
     '*     OKボタン押下時       *
     '*                          *
     '****************************
-    Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
 
         Try
 
@@ -879,7 +879,7 @@ Public Class frmTkSelect
     '*      キャンセル押下時     *
     '*                          *
     '****************************
-    Private Sub cmdCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCan.Click
+    Private Sub btnCan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCan.Click
         Try
             ' The whole partner code in frmInpDen is selected so the next keystroke replaces it.
             With frmInpDen.txtTrCode

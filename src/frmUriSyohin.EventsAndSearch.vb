@@ -305,7 +305,7 @@ Partial Public Class frmUriSyohin
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tolstripItemExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub toolstripItemExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim strName() As String = {"商品売上管理表", _
                                    "得意先別商品台帳", _
                                    "商品別得意先台帳"}

@@ -578,7 +578,7 @@ Partial Public Class frmUriSyohin
             AddHandler toolStripItemSearch.Click, AddressOf toolstripSearch_Click
             AddHandler toolStripItemPrint.Click, AddressOf toolStripDropDownPrintPut_Click
             AddHandler toolStripItemPrintPreView.Click, AddressOf toolStripDropDownPrintPreView_Click
-            AddHandler toolStripItemExcel.Click, AddressOf tolstripItemExcel_Click
+            AddHandler toolStripItemExcel.Click, AddressOf toolstripItemExcel_Click
             AddHandler toolStripItemEnd.Click, AddressOf toolstripEnd_Click
 
         Catch ex As Exception

@@ -292,7 +292,7 @@ Partial Public Class frmZaikoMei
 
     End Sub
 
-    Private Sub toolstripPrintPreVewi_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub toolstripPrintPreView_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Dim strYN As String = Nothing
 

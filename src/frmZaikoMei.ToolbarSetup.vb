@@ -56,7 +56,7 @@ Partial Public Class frmZaikoMei
             ' run its handler twice.
             AddHandler toolStripItemSearch.Click, AddressOf Me.toolstripSearch_Click
             AddHandler toolStripItemPrint.Click, AddressOf Me.toolstripPrintPut_Click
-            AddHandler toolStripItemPrintPreView.Click, AddressOf Me.toolstripPrintPreVewi_Click
+            AddHandler toolStripItemPrintPreView.Click, AddressOf Me.toolstripPrintPreView_Click
             AddHandler toolStripItemExcel.Click, AddressOf Me.toolstripExcel_Click
             AddHandler toolStripItemEnd.Click, AddressOf Me.toolstripEnd_Click
 
