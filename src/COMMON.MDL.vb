@@ -4,9 +4,13 @@ Imports VB = Microsoft.VisualBasic
 Partial Module COMMONMDL
 
     ''' <summary>
-    ''' Used here only as the number 10, the length of a date written as yyyy/mm/dd.
+    ''' The number of rows on a slip page (rows 1 to 10).
     ''' </summary>
-    Public Const xlEdgeRight As Integer = 10
+    Public Const slipRowMax As Integer = 10
+    ''' <summary>
+    ''' The length of a date written as yyyy/mm/dd.
+    ''' </summary>
+    Public Const dateLength As Integer = 10
     ''' <summary>
     ''' A closing day of "31" means each period ends on the last day of its month.
     ''' </summary>
@@ -168,7 +172,7 @@ Partial Module COMMONMDL
                             End If
                         End If
                         ' Dates not in the 10-character form are converted with cnvReki.
-                        If Len(ftoDate.startDay) <> xlEdgeRight Then
+                        If Len(ftoDate.startDay) <> dateLength Then
                             zeiArea.zeiStart = cnvReki(zeiArea.zeiStart)
                             zeiArea.zeiEnd = cnvReki(zeiArea.zeiEnd)
                         End If

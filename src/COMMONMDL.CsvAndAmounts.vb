@@ -523,9 +523,9 @@ Partial Module COMMONMDL
             If frmInpDen.DenTab.SelectedIndex = 0 Then '売上
                 strTemp = frmInpDen.txt売上金額端数.Text
                 intCnt = 1
-                ' xlEdgeRight (10) serves as the row count. Rows 1 to 10 are found by control
+                ' slipRowMax (10) is the row count. Rows 1 to 10 are found by control
                 ' names such as "uriSu1" and "uriKin1", so every such name must exist on the page.
-                Do Until intCnt > xlEdgeRight
+                Do Until intCnt > slipRowMax
                     ' A row whose quantity or price is not numeric keeps its old amount.
                     If IsNumeric(frmInpDen.uriPage.Controls("uriSu" & intCnt).Text) And _
                     IsNumeric(frmInpDen.uriPage.Controls("uriTanka" & intCnt).Text) Then
@@ -539,7 +539,7 @@ Partial Module COMMONMDL
                 '仕入
                 strTemp = frmInpDen.txt仕入金額端数.Text
                 intCnt = 1
-                Do Until intCnt > xlEdgeRight
+                Do Until intCnt > slipRowMax
                     If IsNumeric(frmInpDen.shiPage.Controls("shiSu" & intCnt).Text) And _
                     IsNumeric(frmInpDen.shiPage.Controls("shiTanka" & intCnt).Text) Then
                         frmInpDen.shiPage.Controls("shiKin" & intCnt).Text _

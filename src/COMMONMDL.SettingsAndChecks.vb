@@ -205,10 +205,10 @@ Partial Module COMMONMDL
         Dim i As Integer = 0
 
         Try
-            ' Page 0 checks the sales tab, any other value the purchase tab. Rows 1 to xlEdgeRight
+            ' Page 0 checks the sales tab, any other value the purchase tab. Rows 1 to slipRowMax
             ' are scanned.
             If intPageNo = 0 Then
-                For i = 1 To xlEdgeRight
+                For i = 1 To slipRowMax
                     ' Comparing with Nothing treats empty text as blank.
                     If frmInpDen.uriPage.Controls("uriSyCode" & i).Text <> Nothing Then
                         blnKei = True
@@ -216,7 +216,7 @@ Partial Module COMMONMDL
                     End If
                 Next i
             Else
-                For i = 1 To xlEdgeRight
+                For i = 1 To slipRowMax
                     If frmInpDen.shiPage.Controls("shiSyCode" & i).Text <> Nothing Then
                         blnKei = True
                         Exit For
@@ -293,7 +293,7 @@ Partial Module COMMONMDL
         Dim intPeriod As Integer = 0
         Dim intCnt As Integer = 0
         Dim siCnt As Integer = 0
-        Dim intW여 As Integer = 0
+        Dim intMonthBack As Integer = 0
         Dim startDay As String = Nothing
 
         Try
@@ -329,9 +329,9 @@ Partial Module COMMONMDL
                         ' With intPeriod = 0 only the current period exists and msg stays Nothing.
                         If intPeriod > 0 Then
                             For intCnt = 1 To intPeriod
-                                intW여 = intCnt * -1
-                                dckAry(intCnt).startDate = DateAdd("m", intW여, stFrDay.startDay)
-                                dckAry(intCnt).endDate = DateAdd("m", intW여, stFrDay.endDay)
+                                intMonthBack = intCnt * -1
+                                dckAry(intCnt).startDate = DateAdd("m", intMonthBack, stFrDay.startDay)
+                                dckAry(intCnt).endDate = DateAdd("m", intMonthBack, stFrDay.endDay)
                                 dckAry(intCnt).endDate = calAdd(strShime, stFrDay.endDay, dckAry(intCnt).endDate)
                             Next intCnt
 

@@ -108,7 +108,7 @@ Partial Module COMMONMDL
 
                 With frmInpDen
 
-                    For tCnt = 1 To xlEdgeRight
+                    For tCnt = 1 To slipRowMax
 
                         If .uriPage.Controls("uriSyCode" & CStr(tCnt)).Text <> Nothing Then
 
@@ -181,7 +181,7 @@ Partial Module COMMONMDL
 
                 With frmInpDen
 
-                    For tCnt = 1 To xlEdgeRight
+                    For tCnt = 1 To slipRowMax
 
                         If .shiPage.Controls("shiSyCode" & CStr(tCnt)).Text <> Nothing Then
 

@@ -120,9 +120,9 @@ Partial Module COMMONMDL
                 '// 課税売上の場合
                 If blnKei(intPageNo) = True Then
 
-                    ' xlEdgeRight (10) is used here as the number of slip rows, 1 to 10. Rows
+                    ' slipRowMax (10) is the number of slip rows, 1 to 10. Rows
                     ' whose amount is not numeric are skipped.
-                    For I = 1 To xlEdgeRight
+                    For I = 1 To slipRowMax
                         If IsNumeric(frmInpDen.uriPage.Controls("uriKin" & I).Text) = True Then
 
                             lngSoKin1 = lngSoKin1 + CLng(frmInpDen.uriPage.Controls("uriKin" & I).Text)
@@ -188,7 +188,7 @@ Partial Module COMMONMDL
                 '// 仕入の場合
                 If blnKei(intPageNo) = True Then
 
-                    For I = 1 To xlEdgeRight
+                    For I = 1 To slipRowMax
 
                         If IsNumeric(frmInpDen.shiPage.Controls("shiKin" & I).Text) = True Then
 
