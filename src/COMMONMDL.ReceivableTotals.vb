@@ -21,7 +21,7 @@ Partial Module COMMONMDL
         ' Index 0 holds exempt amounts dated before the period, and index 1 those inside it.
         Dim arrayZei(1) As Long  ''免税・非課税を入れるための箱 1/6 INSERT
         Dim j As Long
-        Dim strSearchKey As String
+        Dim strSQL As String
         Dim TmpArrayList As ArrayList  ''検索用
         Dim trCodeFrom As Long
         Dim trCodeTo As Long
@@ -29,7 +29,7 @@ Partial Module COMMONMDL
         Dim beforeTaxList As New ArrayList
         Dim afterTaxList As New ArrayList
         Dim flg As Boolean
-        Dim getInfo As Boolean
+        Dim trZanFlg As Boolean
         Dim j10cnt As Long
         Dim trZanArray As ArrayList
         Dim trCodeArray As ArrayList
@@ -45,8 +45,8 @@ Partial Module COMMONMDL
         trCodeTo = 0
         trCodeFrom = 0
 
-        strSearchKey = Nothing
-        getInfo = False
+        strSQL = Nothing
+        trZanFlg = False
 
         'trZan
         trZanArray = New ArrayList
@@ -74,10 +74,10 @@ Partial Module COMMONMDL
             End With
 
             'trZan
-            strSearchKey = "select * from trZan where trKub = '1'"
-            ' If the fetch fails, getInfo stays False and no opening balance is loaded.
-            getInfo = FETCHCLS.fetchtrZan(strSearchKey, trZanArray)
-            If getInfo Then
+            strSQL = "select * from trZan where trKub = '1'"
+            ' If the fetch fails, trZanFlg stays False and no opening balance is loaded.
+            trZanFlg = FETCHCLS.fetchtrZan(strSQL, trZanArray)
+            If trZanFlg Then
                 For FT10i = 0 To trZanArray.Count - 1
                     trCodeArray.Add(trZanArray.Item(FT10i).trCode)
                 Next
@@ -89,7 +89,7 @@ Partial Module COMMONMDL
                 flg = False
                 arrayZei(0) = 0
                 arrayZei(1) = 0
-                If getInfo Then
+                If trZanFlg Then
                     ' ArrayList.IndexOf compares with Equals, so uriCode and trCode must be the
                     ' same boxed type to match. A boxed Long never equals a boxed Integer of the
                     ' same value.

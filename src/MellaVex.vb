@@ -1313,26 +1313,26 @@ Public Class MellaVex
             Dim file As New ToolStripMenuItem
             file.Text = "ファイル(&F)"
             'インポート
-            Dim sarees As New ToolStripMenuItem
-            sarees.Text = "インポート(&I)"
+            Dim imp As New ToolStripMenuItem
+            imp.Text = "インポート(&I)"
             'サブ：商品インポート
             Dim s11 As New ToolStripMenuItem
             With s11
                 .Text = "商品インポート(&P)"
                 .ShortcutKeys = Keys.P Or Keys.Control
             End With
-            '変数sarees(インポート)　にs11（商品インポート)を作成
-            sarees.DropDownItems.Add(s11)
+            '変数imp(インポート)　にs11（商品インポート)を作成
+            imp.DropDownItems.Add(s11)
             'サブ：取引先インポート
             Dim s12 As New ToolStripMenuItem
             With s12
                 .Text = "取引先インポート(&T)"
                 .ShortcutKeys = Keys.T Or Keys.Control
             End With
-            '変数sareesにs12（取引先インポート)を作成
-            sarees.DropDownItems.Add(s12)
+            '変数impにs12（取引先インポート)を作成
+            imp.DropDownItems.Add(s12)
             'インポートメニュー項目作成窓
-            file.DropDownItems.Add(sarees)
+            file.DropDownItems.Add(imp)
             'サブ：バックアップ
             Dim s13 As New ToolStripMenuItem
             With s13
@@ -1363,18 +1363,18 @@ Public Class MellaVex
             MenuStrip.Items.Add(file)
 
             '伝票入力
-            Dim iyk As New ToolStripMenuItem
-            With iyk
+            Dim den As New ToolStripMenuItem
+            With den
                 .Text = "伝票入力(&I)"
                 .ShortcutKeys = Keys.I Or Keys.Control
             End With
             ' This must stay the second top-level item, right after File. limitSet and
             ' menuHelpLogIn address it only as MenuStrip.Items(1).
-            MenuStrip.Items.Add(iyk)
+            MenuStrip.Items.Add(den)
 
             '日報
-            Dim iyssk As New ToolStripMenuItem
-            With iyssk
+            Dim nippo As New ToolStripMenuItem
+            With nippo
                 .Text = "日報(&N)"
                 .ShortcutKeys = Keys.N Or Keys.Control
             End With
@@ -1401,16 +1401,16 @@ Public Class MellaVex
                 .ShortcutKeys = Keys.Z Or Keys.Control
             End With
             '日報メニュー項目生成
-            iyssk.DropDownItems.Add(sw21)
-            iyssk.DropDownItems.Add(sw22)
-            iyssk.DropDownItems.Add(sw23)
-            iyssk.DropDownItems.Add(sw24)
-            iyssk.DropDownItems.Add(sw9)
-            MenuStrip.Items.Add(iyssk)
+            nippo.DropDownItems.Add(sw21)
+            nippo.DropDownItems.Add(sw22)
+            nippo.DropDownItems.Add(sw23)
+            nippo.DropDownItems.Add(sw24)
+            nippo.DropDownItems.Add(sw9)
+            MenuStrip.Items.Add(nippo)
 
             '締日処理
-            Dim irss As New ToolStripMenuItem
-            With irss
+            Dim shime As New ToolStripMenuItem
+            With shime
                 .Text = "締日処理(&S)"
                 .ShortcutKeys = Keys.T Or Keys.Control
             End With
@@ -1433,10 +1433,10 @@ Public Class MellaVex
                 .ShortcutKeys = Keys.S Or Keys.Control
                 .Enabled = False
             End With
-            irss.DropDownItems.Add(sw18)
-            irss.DropDownItems.Add(sw15)
-            irss.DropDownItems.Add(sw14)
-            MenuStrip.Items.Add(irss)
+            shime.DropDownItems.Add(sw18)
+            shime.DropDownItems.Add(sw15)
+            shime.DropDownItems.Add(sw14)
+            MenuStrip.Items.Add(shime)
 
             '販売管理
             Dim ir As New ToolStripMenuItem
@@ -2118,7 +2118,7 @@ Public Class MellaVex
             AddHandler s13.Click, AddressOf menuBackUp_Click
             AddHandler s17.Click, AddressOf menuMdbOpt_Click
             AddHandler s15.Click, AddressOf menuEnd_Click
-            AddHandler iyk.Click, AddressOf menuInpDen_Click
+            AddHandler den.Click, AddressOf menuInpDen_Click
             AddHandler sw21.Click, AddressOf menuUriNp_Click
             AddHandler sw23.Click, AddressOf menuShiNp_Click
             AddHandler sw9.Click, AddressOf menuZaiNp_Click

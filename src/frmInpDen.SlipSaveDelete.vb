@@ -5,7 +5,7 @@ Partial Public Class frmInpDen
 
 #Region "データ更新前用入力データ設定メソッド群"
     Private Function nextAllData() As Boolean
-        Dim denNo As String = Nothing
+        Dim strSQL As String = Nothing
         Dim dt As New fromToDate
         Dim nst As Long = 0
         ' Tab index 0 to 3 (sales, receipt, purchase, payment) maps to slip kind codes "1" to "4".
@@ -24,18 +24,18 @@ Partial Public Class frmInpDen
                     ' or after the shown slip and with a higher number. Rows with FS50060 = 99 or
                     ' FS50260 = '*' are excluded, and results are ordered by date and number,
                     ' newest first.
-                    denNo = "select FS50050 as DenNo from FS50 where FS50010 ='" & syo(DenTab.SelectedIndex) & "'"
-                    denNo = denNo & " and FS50040 between '" & dt.startDay & "'"
-                    denNo = denNo & " and '" & dt.endDay & "'"
-                    denNo = denNo & " and FS50040 >=  '" & denDate() & "'"  '追加１１．９
-                    denNo = denNo & " and FS50050 > " & CLng(txtDenNo.Text)
-                    denNo = denNo & " and FS50060 <> " & 99
-                    denNo = denNo & " and FS50260 <> '*'"
-                    denNo = denNo & chkQuery()
-                    denNo = denNo & " order by FS50040 DESC,FS50050 DESC,FS50060 ASC"
+                    strSQL = "select FS50050 as DenNo from FS50 where FS50010 ='" & syo(DenTab.SelectedIndex) & "'"
+                    strSQL = strSQL & " and FS50040 between '" & dt.startDay & "'"
+                    strSQL = strSQL & " and '" & dt.endDay & "'"
+                    strSQL = strSQL & " and FS50040 >=  '" & denDate() & "'"  '追加１１．９
+                    strSQL = strSQL & " and FS50050 > " & CLng(txtDenNo.Text)
+                    strSQL = strSQL & " and FS50060 <> " & 99
+                    strSQL = strSQL & " and FS50260 <> '*'"
+                    strSQL = strSQL & chkQuery()
+                    strSQL = strSQL & " order by FS50040 DESC,FS50050 DESC,FS50060 ASC"
                 End If
 
-                nst = denNoGet(denNo) '伝票番号取得処理
+                nst = denNoGet(strSQL) '伝票番号取得処理
                 If nst = -1 Then
                     MsgBox("この方向にはデータがありません。", MsgBoxStyle.Information, "伝票検索")
                     ' Selects the whole partner code so the next key press replaces it.
@@ -59,12 +59,12 @@ Partial Public Class frmInpDen
                     Else
                         ' Loads every row of the found slip number except FS50060 = 99, ordered by
                         ' FS50060 so the lines display in that order.
-                        denNo = "select * from FS50 where FS50010 ='" & syo(DenTab.SelectedIndex) & "'"
-                        denNo = denNo & " and FS50050 = " & nst
-                        denNo = denNo & " and FS50060 <> " & 99
-                        denNo = denNo & " order by FS50050,FS50060"
+                        strSQL = "select * from FS50 where FS50010 ='" & syo(DenTab.SelectedIndex) & "'"
+                        strSQL = strSQL & " and FS50050 = " & nst
+                        strSQL = strSQL & " and FS50060 <> " & 99
+                        strSQL = strSQL & " order by FS50050,FS50060"
 
-                        If Not DispMain(denNo, DenTab.SelectedIndex) Then ''データ表示
+                        If Not DispMain(strSQL, DenTab.SelectedIndex) Then ''データ表示
                             errProc("frmInpDen-nextAllData", "データ表示に失敗しました。")
                         End If
                     End If
@@ -325,21 +325,21 @@ Partial Public Class frmInpDen
 #Region "データ削除メソッド群"
     Private Function dataDel() As Boolean
 
-        Dim denNo As String = Nothing
+        Dim strSQL As String = Nothing
         Dim RetVal As String
         Dim RetValS As String
-        Dim gepCode As Long
+        Dim lngDenNo As Long
         Dim listNo As Long
         ' Indexed by the tab, in the same order as syo.
         Dim denName() As String = {"売上", "入金", "仕入", "支払"}
         Dim syo() As String = {"1", "2", "3", "4"}
 
         Try
-            denNo = "select * from FS50 where FS50010 = '" & syo(DenTab.SelectedIndex) & "'"
-            denNo = denNo & " and FS50050 = " & CLng(txtDenNo.Text)
+            strSQL = "select * from FS50 where FS50010 = '" & syo(DenTab.SelectedIndex) & "'"
+            strSQL = strSQL & " and FS50050 = " & CLng(txtDenNo.Text)
             ' Existence is checked before any confirmation, so no prompt appears for a slip number
             ' that has no rows.
-            If Not existCheck(denNo) Then
+            If Not existCheck(strSQL) Then
                 MsgBox("削除対象伝票が存在しません。", MsgBoxStyle.Exclamation, "ARTeMiS")
             Else
                 '売上・入金伝票は締後チェック
@@ -368,25 +368,25 @@ Partial Public Class frmInpDen
                     Else
                         listNo = frmDenSearch.tklist.SelectedIndex
                     End If
-                    denNo = Nothing
+                    strSQL = Nothing
                     ' The delete and a select of this slip kind's FD00 column go in one batch
                     ' (sales FD00020, receipts 30, purchases 40, payments 50). The column holds
-                    ' the last number used, so the next one (gepCode + 1) is shown by clrProc.
-                    denNo = "delete from FS50 where FS50010 = '" & syo(DenTab.SelectedIndex) & "'"
-                    denNo = denNo & " and FS50050 =" & CLng(txtDenNo.Text) & ";"
+                    ' the last number used, so the next one (lngDenNo + 1) is shown by clrProc.
+                    strSQL = "delete from FS50 where FS50010 = '" & syo(DenTab.SelectedIndex) & "'"
+                    strSQL = strSQL & " and FS50050 =" & CLng(txtDenNo.Text) & ";"
                     If DenTab.SelectedIndex = 0 Then
-                        denNo = denNo & "select FD00020 as DenNo from FD00 where FD00010 = '1';"
+                        strSQL = strSQL & "select FD00020 as DenNo from FD00 where FD00010 = '1';"
                     ElseIf DenTab.SelectedIndex = 1 Then
-                        denNo = denNo & "select FD00030 as DenNo from FD00 where FD00010 = '1';"
+                        strSQL = strSQL & "select FD00030 as DenNo from FD00 where FD00010 = '1';"
                     ElseIf DenTab.SelectedIndex = 2 Then
-                        denNo = denNo & "select FD00040 as DenNo from FD00 where FD00010 = '1';"
+                        strSQL = strSQL & "select FD00040 as DenNo from FD00 where FD00010 = '1';"
                     Else
-                        denNo = denNo & "select FD00050 as DenNo from FD00 where FD00010 = '1';"
+                        strSQL = strSQL & "select FD00050 as DenNo from FD00 where FD00010 = '1';"
                     End If
-                    If 伝票削除SQL(denNo, gepCode) = False Then
+                    If 伝票削除SQL(strSQL, lngDenNo) = False Then
                         errProc("frmInpDen-btnDel_Click", "伝票削除に失敗しました。")
                     Else
-                        If clrProc(gepCode + 1, True) Then
+                        If clrProc(lngDenNo + 1, True) Then
                             ''検索一覧表から該当項目を削除（経理時）
                             If Not frmDenSearch.Visible Then
                             ElseIf listNo >= 0 Then

@@ -468,7 +468,7 @@ Partial Public Class frmMT10
                                    ByVal e As System.EventArgs)
 
         Dim fromTo As String
-        Dim msgText As String = Nothing
+        Dim strSQL As String = Nothing
         Dim inpAns As String = Nothing
         '-------------------------------------------------------------------------------------
         Try
@@ -497,10 +497,10 @@ Partial Public Class frmMT10
                     End If
 
                     'データが未登録か調査
-                    msgText = "select * from FT10 where FT10010 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
+                    strSQL = "select * from FT10 where FT10010 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
                     ' A new code is inserted only when no FT10 row has it yet. Otherwise the
                     ' duplicate is refused and focus goes back to the code box.
-                    If FETCHCLS.existCheck(msgText) = False Then
+                    If FETCHCLS.existCheck(strSQL) = False Then
                         If insSQL() = False Then
                             errProc("frmMT10-cmdupd_Click", "ﾃﾞｰﾀ追加に失敗しました。")
                         End If
@@ -529,9 +529,9 @@ Partial Public Class frmMT10
                     End If
 
                     '売掛に存在しているか調査、存在している場合は削除キャンセル
-                    msgText = "select * from FS50 where FS50010 <= '2'"
-                    msgText = msgText & " and FS50070 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
-                    If FETCHCLS.existCheck(msgText) = True Then
+                    strSQL = "select * from FS50 where FS50010 <= '2'"
+                    strSQL = strSQL & " and FS50070 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
+                    If FETCHCLS.existCheck(strSQL) = True Then
                         MsgBox("売掛データに登録済みの為、削除不可です。", MsgBoxStyle.Exclamation, "取引先作成")
                         Exit Sub
                     Else
@@ -563,10 +563,10 @@ Partial Public Class frmMT10
                     End If
 
                     'データが未登録か調査
-                    msgText = "select * from FS10 where FS10010 = '" & Replace(Me.shiCode.Text, "'", "''") & "'"
+                    strSQL = "select * from FS10 where FS10010 = '" & Replace(Me.shiCode.Text, "'", "''") & "'"
                     ' Supplier codes are checked against FS10 before insert, in the same way that
                     ' customer codes are checked against FT10.
-                    If FETCHCLS.existCheck(msgText) = False Then
+                    If FETCHCLS.existCheck(strSQL) = False Then
                         If insSQL() = False Then
                             errProc("frmMT10-toolstripUpd_Click", "ﾃﾞｰﾀ追加に失敗しました。")
                         End If
@@ -597,9 +597,9 @@ Partial Public Class frmMT10
                     If selTab.SelectedIndex = 0 Then
                         '得意先の場合
                         '売掛に存在しているか調査、存在している場合は削除キャンセル
-                        msgText = "select * from FS50 where FS50010 <= '2'"
-                        msgText = msgText & " and FS50070 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
-                        If FETCHCLS.existCheck(msgText) = True Then
+                        strSQL = "select * from FS50 where FS50010 <= '2'"
+                        strSQL = strSQL & " and FS50070 = '" & Replace(Me.tkCode.Text, "'", "''") & "'"
+                        If FETCHCLS.existCheck(strSQL) = True Then
                             MsgBox("売掛データに登録済みの為、削除不可です。", MsgBoxStyle.Exclamation, "取引先作成")
                             Exit Sub
                         Else
@@ -614,9 +614,9 @@ Partial Public Class frmMT10
                     Else
                         '仕入先の場合
                         '買掛に存在しているか調査、存在している場合は削除キャンセル
-                        msgText = "select * from FS50 where FS50010 >= '3'"
-                        msgText = msgText & " and FS50070 = '" & Replace(Me.shiCode.Text, "'", "''") & "'"
-                        If FETCHCLS.existCheck(msgText) = True Then
+                        strSQL = "select * from FS50 where FS50010 >= '3'"
+                        strSQL = strSQL & " and FS50070 = '" & Replace(Me.shiCode.Text, "'", "''") & "'"
+                        If FETCHCLS.existCheck(strSQL) = True Then
                             MsgBox("買掛データに登録済みの為、削除不可です。", MsgBoxStyle.Exclamation, "取引先作成")
                             Exit Sub
                         Else
@@ -695,8 +695,6 @@ Partial Public Class frmMT10
 #Region "toolstripボタン：toolstripEnd_Click　処理"
     Private Sub toolstripEnd_Click(ByVal sender As System.Object, _
                                    ByVal e As System.EventArgs)
-
-        Dim msgText As String = Nothing
 
         Try
             ' Disposing the form closes it.

@@ -28,12 +28,12 @@ Public Class frmMT41
             toolStripMenuSet(ToolStrip)
 
             'テキストボックスへのイベント追加
-            Dim tages As TabPage
+            Dim tbp As TabPage
             ' Only text boxes placed directly on a tab page are hooked here, that is the code and
             ' name boxes. The monthly boxes sit inside mokGp and are hooked by initClr.
-            For Each tages In Page.TabPages
+            For Each tbp In Page.TabPages
                 'TabControlが管理下にある各コントロールを列挙しテキストの有無を判断
-                For Each controls As Object In tages.Controls
+                For Each controls As Object In tbp.Controls
                     If TypeOf controls Is System.Windows.Forms.TextBox Then
                         AddHandler DirectCast(controls, TextBox).GotFocus, AddressOf Me.TextBox_GotFocus
                         ' An empty ContextMenuStrip replaces the standard edit menu on
@@ -911,7 +911,7 @@ Public Class frmMT41
     '戻値:ﾌﾗｸﾞ
     '----------------------------------------------Upd----
     Private Function sheetPrint(Optional ByVal previewFlag As Boolean = False) As Boolean
-        Dim xlApfff As New Object   'Excel変数
+        Dim xlApp As New Object   'Excel変数
         Dim moku As New ArrayList    '目標CSV
         Dim tanAray As New ArrayList '担当者一覧CSV
         Dim i As Integer = 0         'カウント1
@@ -946,9 +946,9 @@ Public Class frmMT41
                     ' Excel is driven through late binding, so each member call below is resolved
                     ' at run time. Without Excel installed, CreateObject throws and the exception
                     ' goes to the calling handler.
-                    xlApfff = CreateObject("Excel.Application")
+                    xlApp = CreateObject("Excel.Application")
 
-                    With xlApfff
+                    With xlApp
                         .Workbooks.Add()
 
                         '行の指定
@@ -1090,7 +1090,7 @@ Public Class frmMT41
                             .Cells(xlRow + 2, 16).Value = Format(rituCmp(ksMot, ksAra), "###0.00") & "%"
 
                             'ﾍﾟｰｼﾞ設定   
-                            If COMMONMDL.printSetup(xlApfff.Worksheets("Sheet1"), "$1:$2", 0, 0) Then
+                            If COMMONMDL.printSetup(xlApp.Worksheets("Sheet1"), "$1:$2", 0, 0) Then
 
                                 '列の幅自動調整
                                 With .UsedRange
@@ -1125,11 +1125,11 @@ Public Class frmMT41
                     End With      '"With-End With
 
                     'リリース処理
-                    If System.Runtime.InteropServices.Marshal.IsComObject(xlApfff) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApfff)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
                     ' ReleaseComObject drops this form's reference to Excel, so the Excel process
                     ' is not held by the application. The collection clears any remaining
                     ' wrappers.
-                    xlApfff = Nothing
+                    xlApp = Nothing
 
                     'ガーベージコレクションを実行。
                     System.GC.Collect()

@@ -235,7 +235,7 @@ Partial Public Class frmNpShiire
         Static lngStartPos As Long = 0
         Static lngWorkNo As Long = 0
 
-        Dim strMyName As String = Nothing
+        Dim strSQL As String = Nothing
         Dim rtnDataSet As New ArrayList
         Dim toriName As New ArrayList
         Dim toriIdx As Long = 0
@@ -244,8 +244,8 @@ Partial Public Class frmNpShiire
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
             ' This query runs again on every page call.
-            strMyName = "select * from FS10 order by FS10010"
-            If fetchFS10(strMyName, rtnDataSet) = True Then
+            strSQL = "select * from FS10 order by FS10010"
+            If fetchFS10(strSQL, rtnDataSet) = True Then
                 For idx = 0 To rtnDataSet.Count - 1
                     toriName.Add(rtnDataSet(idx).FS10010R)
                 Next idx

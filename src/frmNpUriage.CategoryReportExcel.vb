@@ -15,8 +15,8 @@ Partial Public Class frmNpUriage
         ' the monthly total.
         Dim Gokei(1) As Long
         Dim WGokei(1) As Long
-        Dim Mitsu As Single
-        Dim MWitsu As Single
+        Dim dRitsu As Single
+        Dim mRitsu As Single
 
         Const DefaultSheetName As String = "Sheet1"
         ' Excel constant values are declared here because late binding gives no access to Excel's
@@ -35,8 +35,8 @@ Partial Public Class frmNpUriage
         FS40Array = New ArrayList
         FS40Mei = New ArrayList
         FS40idx = 0
-        Mitsu = 0.0
-        MWitsu = 0.0
+        dRitsu = 0.0
+        mRitsu = 0.0
         WRetu = 0
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -144,21 +144,21 @@ Partial Public Class frmNpUriage
                                     ' which also avoids dividing by zero sales. Example: 25,000 /
                                     ' 100,000 * 100 gives "25.00%".
                                     If npView(i).viewdKin <> 0 And npView(i).viewdAra <> 0 Then '売上、粗利とも0でない場合
-                                        Mitsu = (npView(i).viewdAra / npView(i).viewdKin) * 100
+                                        dRitsu = (npView(i).viewdAra / npView(i).viewdKin) * 100
                                     Else
-                                        Mitsu = 0.0
+                                        dRitsu = 0.0
                                     End If
 
-                                    .Cells(WRetu, 5).Value = Format(Mitsu, "##0.00") & "%"
+                                    .Cells(WRetu, 5).Value = Format(dRitsu, "##0.00") & "%"
                                     .Cells(WRetu, 6).Value = Format(npView(i).viewmKin, "###,##0")
                                     .Cells(WRetu, 7).Value = Format(npView(i).viewmAra, "###,##0")
                                     If npView(i).viewmKin <> 0 And npView(i).viewmAra <> 0 Then
-                                        MWitsu = (npView(i).viewmAra / npView(i).viewmKin) * 100
+                                        mRitsu = (npView(i).viewmAra / npView(i).viewmKin) * 100
                                     Else
-                                        MWitsu = 0.0
+                                        mRitsu = 0.0
                                     End If
 
-                                    .Cells(WRetu, 8).Value = Format(MWitsu, "##0.00") & "%"
+                                    .Cells(WRetu, 8).Value = Format(mRitsu, "##0.00") & "%"
 
                                     ' Leaves one blank row between categories. After the loop
                                     ' WRetu is the totals row. It stays at 5 when no category was
@@ -191,24 +191,24 @@ Partial Public Class frmNpUriage
 
                         ' Same zero rule as the detail rows, applied to the accumulated totals.
                         If Gokei(0) <> 0 And Gokei(1) <> 0 Then
-                            Mitsu = (Gokei(1) / Gokei(0)) * 100
+                            dRitsu = (Gokei(1) / Gokei(0)) * 100
                         Else
-                            Mitsu = 0.0
+                            dRitsu = 0.0
                         End If
 
-                        .Cells(WRetu, 5).Value = Format(Mitsu, "###0.00") & "%"
+                        .Cells(WRetu, 5).Value = Format(dRitsu, "###0.00") & "%"
 
                         'WGokei
                         .Cells(WRetu, 6).Value = Format(WGokei(0), "###,##0")
                         .Cells(WRetu, 7).Value = Format(WGokei(1), "###,##0")
 
                         If WGokei(0) <> 0 And WGokei(1) <> 0 Then
-                            MWitsu = (WGokei(1) / WGokei(0)) * 100
+                            mRitsu = (WGokei(1) / WGokei(0)) * 100
                         Else
-                            MWitsu = 0.0
+                            mRitsu = 0.0
                         End If
 
-                        .Cells(WRetu, 8).Value = Format(MWitsu, "###0.00") & "%"
+                        .Cells(WRetu, 8).Value = Format(mRitsu, "###0.00") & "%"
 
                         '罫線設定（下）
                         .Range(.Cells(WRetu, 1), .Cells(WRetu, 8)).Borders(xlEdgeBottom).LineStyle = xlContinuous

@@ -297,22 +297,22 @@ Partial Public Class frmNpUriage
     ''' Runs one FS411 query per row and takes only the first returned record as that row's targets.
     ''' </summary>
     Private Function ArraySet(ByRef npView As ArrayList, ByVal selMonth As String) As Boolean
-        Dim Cody As Integer = 0
+        Dim cnt As Integer = 0
         Dim sqlStr As String = Nothing
         Dim setTemp As ArrayList = New ArrayList
 
         Try
-            For Cody = 0 To npView.Count - 1
+            For cnt = 0 To npView.Count - 1
                 sqlStr = Nothing
 
                 ' Single quotes are doubled so a code or month stays inside its SQL string
                 ' literal.
-                sqlStr = sqlStr & "select * from FS411 where FS411010 = '" & Replace(CStr(npView(Cody).viewCode), "'", "''") & "'"
+                sqlStr = sqlStr & "select * from FS411 where FS411010 = '" & Replace(CStr(npView(cnt).viewCode), "'", "''") & "'"
                 sqlStr = sqlStr & " and FS411030 = '" & Replace(selMonth, "'", "''") & "'"
 
                 If FETCHCLS.fetchFS411(sqlStr, setTemp) Then
-                    npView(Cody).viewmkKin = setTemp(0).FS411040R
-                    npView(Cody).viewmkAra = setTemp(0).FS411050R
+                    npView(cnt).viewmkKin = setTemp(0).FS411040R
+                    npView(cnt).viewmkAra = setTemp(0).FS411050R
                 Else
                     ' A failed fetch is reported but the loop goes on, and the function still
                     ' returns True.

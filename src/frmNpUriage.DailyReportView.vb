@@ -88,7 +88,7 @@ Partial Public Class frmNpUriage
     Private Function bunNpDispFunc(ByRef npView As System.Collections.ArrayList) As Boolean
 
         Dim cnt As Integer = 0
-        Dim Frip As Single = 0
+        Dim ritu As Single = 0
 
         Try
 
@@ -108,21 +108,21 @@ Partial Public Class frmNpUriage
                         ' 1,000 gives 25.00. Zero sales or zero profit shows 0.00 instead of
                         ' dividing.
                         If npView(cnt).viewdKin <> 0 And npView(cnt).viewdAra <> 0 Then
-                            Frip = ((npView(cnt).viewdAra / npView(cnt).viewdKin) * 100)
+                            ritu = ((npView(cnt).viewdAra / npView(cnt).viewdKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00"))
+                        lvItem.SubItems.Add(Format(ritu, "###0.00"))
 
                         lvItem.SubItems.Add(Format(npView(cnt).viewmKin, "#,##0"))
                         lvItem.SubItems.Add(Format(npView(cnt).viewmAra, "#,##0"))
 
                         If npView(cnt).viewmKin <> 0 And npView(cnt).viewmAra <> 0 Then
-                            Frip = ((npView(cnt).viewmAra / npView(cnt).viewmKin) * 100)
+                            ritu = ((npView(cnt).viewmAra / npView(cnt).viewmKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00"))
+                        lvItem.SubItems.Add(Format(ritu, "###0.00"))
 
                         If cnt = npView.Count - 1 Then
                             lvItem.BackColor = Color.AliceBlue
@@ -153,7 +153,7 @@ Partial Public Class frmNpUriage
     Private Function tanNpDispFunc(ByRef npView As System.Collections.ArrayList) As Boolean
 
         Dim cnt As Integer = 0
-        Dim Frip As Single = 0
+        Dim ritu As Single = 0
 
         Try
 
@@ -171,22 +171,22 @@ Partial Public Class frmNpUriage
                         lvItem.SubItems.Add(Format(npView(cnt).viewdAra, "#,##0"))
 
                         If npView(cnt).viewdKin <> 0 And npView(cnt).viewdAra <> 0 Then
-                            Frip = ((npView(cnt).viewdAra / npView(cnt).viewdKin) * 100)
+                            ritu = ((npView(cnt).viewdAra / npView(cnt).viewdKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00") & "%")
+                        lvItem.SubItems.Add(Format(ritu, "###0.00") & "%")
 
                         lvItem.SubItems.Add("目標")
                         lvItem.SubItems.Add(Format(npView(cnt).viewmkKin, "#,##0"))
                         lvItem.SubItems.Add(Format(npView(cnt).viewmkAra, "#,##0"))
 
                         If npView(cnt).viewmkKin <> 0 And npView(cnt).viewmkAra <> 0 Then
-                            Frip = ((npView(cnt).viewmkAra / npView(cnt).viewmkKin) * 100)
+                            ritu = ((npView(cnt).viewmkAra / npView(cnt).viewmkKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00") & "%")
+                        lvItem.SubItems.Add(Format(ritu, "###0.00") & "%")
 
                         If cnt = npView.Count - 1 Then
                             lvItem.BackColor = Color.AliceBlue
@@ -202,11 +202,11 @@ Partial Public Class frmNpUriage
                         lvItem.SubItems.Add(Format(npView(cnt).viewmAra, "#,##0"))
 
                         If npView(cnt).viewmKin <> 0 And npView(cnt).viewmAra <> 0 Then
-                            Frip = ((npView(cnt).viewmAra / npView(cnt).viewmKin) * 100)
+                            ritu = ((npView(cnt).viewmAra / npView(cnt).viewmKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00") & "%")
+                        lvItem.SubItems.Add(Format(ritu, "###0.00") & "%")
 
                         ' The gap is monthly minus target, so a shortfall shows as a negative
                         ' amount.
@@ -223,18 +223,18 @@ Partial Public Class frmNpUriage
                         ' 1,200 against a target of 1,000 gives 120.00%. A zero target or zero
                         ' sales shows 0.00.
                         If npView(cnt).viewmkKin <> 0 And npView(cnt).viewmKin <> 0 Then
-                            Frip = ((npView(cnt).viewmKin / npView(cnt).viewmkKin) * 100)
+                            ritu = ((npView(cnt).viewmKin / npView(cnt).viewmkKin) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00") & "%")
+                        lvItem.SubItems.Add(Format(ritu, "###0.00") & "%")
 
                         If npView(cnt).viewmkAra <> 0 And npView(cnt).viewmAra <> 0 Then
-                            Frip = ((npView(cnt).viewmAra / npView(cnt).viewmkAra) * 100)
+                            ritu = ((npView(cnt).viewmAra / npView(cnt).viewmkAra) * 100)
                         Else
-                            Frip = 0
+                            ritu = 0
                         End If
-                        lvItem.SubItems.Add(Format(Frip, "###0.00") & "%")
+                        lvItem.SubItems.Add(Format(ritu, "###0.00") & "%")
 
                         If cnt = npView.Count - 1 Then
                             lvItem.BackColor = Color.AliceBlue

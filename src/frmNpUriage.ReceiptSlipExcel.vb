@@ -10,7 +10,7 @@ Partial Public Class frmNpUriage
         Dim index As Long = 0
         Dim i As Long = 0
         Dim denCode As Long = 0
-        Dim wkJpn As String
+        Dim strSQL As String
 
         Dim wkKngk As Long = 0
         Dim wkCol As Long = 0
@@ -22,8 +22,8 @@ Partial Public Class frmNpUriage
 
             ' denpyoArray keeps the FT10010R keys in the same order as FT10ArrayList, so an
             ' IndexOf position also indexes FT10ArrayList for the customer name.
-            wkJpn = "select * from FT10 order by FT10010"
-            If FETCHCLS.fetchFT10(wkJpn, FT10ArrayList) Then
+            strSQL = "select * from FT10 order by FT10010"
+            If FETCHCLS.fetchFT10(strSQL, FT10ArrayList) Then
                 For i = 0 To FT10ArrayList.Count - 1
                     denpyoArray.Add(FT10ArrayList(i).FT10010R)
                 Next

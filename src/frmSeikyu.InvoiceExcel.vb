@@ -8,7 +8,7 @@ Partial Public Class frmSeikyu
 
 		' Starts as a plain Object so the Finally block releases nothing when Excel was never
 		' created.
-		Dim cntExcel As Object = New Object 'EXCEL全般
+		Dim objExcel As Object = New Object 'EXCEL全般
 		'-----------↓↓↓充実化対応(Ver.1.03)
 		Dim KensuVal As Long
 		Dim j As Integer, Meisai As Long
@@ -52,10 +52,10 @@ Partial Public Class frmSeikyu
 				End If
 
 				'EXCELｵｰﾌﾟﾝ
-				cntExcel = CreateObject("Excel.Application")
+				objExcel = CreateObject("Excel.Application")
 				'警告を非表示
-				cntExcel.Application.DisplayAlerts = False
-				With cntExcel
+				objExcel.Application.DisplayAlerts = False
+				With objExcel
 					.Workbooks.Add()
 					With .Worksheets("Sheet1")
 						.Select()
@@ -203,7 +203,7 @@ Partial Public Class frmSeikyu
 
 								' Page setup is reapplied after each customer. A failure is
 								' reported but does not stop the output.
-								If Not printSetup(cntExcel.Worksheets("Sheet1"), "$1:$1", 0, 0) Then
+								If Not printSetup(objExcel.Worksheets("Sheet1"), "$1:$1", 0, 0) Then
 									errProc("frmSeikyu-SeikyuExcel", "印刷後ﾍﾟｰｼﾞ設定に失敗しました。")
 								End If
 								' Reapplied after every customer so the rows just added also get
@@ -225,7 +225,7 @@ Partial Public Class frmSeikyu
 					.Visible = True
 				End With
 
-				cntExcel.Application.DisplayAlerts = True
+				objExcel.Application.DisplayAlerts = True
 			End If
 
 			' Also returns True when the date range cannot be set or nothing is to be printed.
@@ -234,15 +234,15 @@ Partial Public Class frmSeikyu
 
 		Catch ex As Exception
 			'エラー処理
-			If System.Runtime.InteropServices.Marshal.IsComObject(cntExcel) AndAlso Not cntExcel.Visible Then
-				cntExcel.Quit()
+			If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) AndAlso Not objExcel.Visible Then
+				objExcel.Quit()
 			End If
 			Throw
 		Finally
-			If System.Runtime.InteropServices.Marshal.IsComObject(cntExcel) Then
-				System.Runtime.InteropServices.Marshal.ReleaseComObject(cntExcel)
+			If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then
+				System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
 			End If
-			cntExcel = Nothing
+			objExcel = Nothing
 			' Collects after the release so no runtime wrappers keep the Excel process alive.
 			GC.Collect()
 			GC.WaitForPendingFinalizers()

@@ -23,7 +23,7 @@ Partial Public Class frmTegPRT
         Dim gk As Long          '期日計
 
         'WINEXCELｵﾌﾞｼﾞｪｸﾄを取得する為のお呪い(ｵﾌﾞｼﾞｪｸﾄ名として有効なものであれば何でもいい)
-        Dim seihinExcel As New Object
+        Dim objExcel As New Object
 
         i = 0                               '配列ｶｳﾝﾀ初期化
         xlmin = 0
@@ -64,9 +64,9 @@ Partial Public Class frmTegPRT
                 End If
 
                 'Excel ｵｰﾌﾟﾝ
-                seihinExcel = CreateObject("Excel.Application")
+                objExcel = CreateObject("Excel.Application")
 
-                With seihinExcel
+                With objExcel
                     'ﾌﾞｯｸを追加
                     .Workbooks.Add()
                     'ﾜｰｸｼｰﾄ"Sheet1"をアクティブにする
@@ -74,7 +74,7 @@ Partial Public Class frmTegPRT
                         .Select()
 
                         'ﾍｯﾀﾞ項目設定
-                        If Me.excelFormat(seihinExcel.Worksheets("Sheet1")) = False Then
+                        If Me.excelFormat(objExcel.Worksheets("Sheet1")) = False Then
 
                             errProc("frmTegPRT-mkExcel", "ｼｰﾄ定義に失敗しました。")
 
@@ -82,7 +82,7 @@ Partial Public Class frmTegPRT
                         ElseIf Me.opDay.Checked = True Then
 
                             '見出し設定
-                            If Me.dayHeader(seihinExcel.Worksheets("Sheet1")) = False Then
+                            If Me.dayHeader(objExcel.Worksheets("Sheet1")) = False Then
 
                                 errProc("frmTegPRT-mkExcel", "見出し作成に失敗しました。")
                             Else
@@ -115,7 +115,7 @@ Partial Public Class frmTegPRT
                                                 ' fills rows 3 to 5. When the fourth note has a new
                                                 ' date, xlmin is already 6, so the subtotal goes to
                                                 ' row 6 and that note moves to row 7.
-                                                If Me.keiExcel(seihinExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
+                                                If Me.keiExcel(objExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
                                                     errProc("TegPRT-tgExcel", "期日計の印刷に失敗しました。")
                                                 End If
                                                 '行位置を進める(見出し行分)
@@ -182,7 +182,7 @@ Partial Public Class frmTegPRT
                                     ' before the final subtotal. This is the reverse of the
                                     ' in-loop break, which writes at the row already advanced.
                                     xlmin = xlmin + 1
-                                    If Me.keiExcel(seihinExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
+                                    If Me.keiExcel(objExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
                                         errProc("frmTegPRT-tgExcel", "期日計の印刷に失敗しました。")
                                     End If
 
@@ -208,7 +208,7 @@ Partial Public Class frmTegPRT
                                 .Cells(xlmin, 6).Value = Format$(dk, "###,##0")   '個別計
                                 .Cells(xlmin, 7).Value = ")"
                                 'ページ設定
-                                If printSetup(seihinExcel.Worksheets("Sheet1"), "$1:$2") = False Then
+                                If printSetup(objExcel.Worksheets("Sheet1"), "$1:$2") = False Then
 
                                     errProc("frmTegPRT-mkExcel", "ﾍﾟｰｼﾞ設定に失敗しました。")
                                 End If
@@ -224,7 +224,7 @@ Partial Public Class frmTegPRT
                         Else    '日付ﾌｫｰﾏｯﾄでない
 
                             'タイトル＆見出し
-                            If Me.tkHeader(seihinExcel.Worksheets("Sheet1")) = False Then
+                            If Me.tkHeader(objExcel.Worksheets("Sheet1")) = False Then
                                 errProc("frmTegPRT-mkExcel", "見出し作成に失敗しました。")
                             Else
 
@@ -254,7 +254,7 @@ Partial Public Class frmTegPRT
                                         If bf <> Me.tegArray.Item(i).FS50070R Then    '支払方法が変わった
                                             '==================計出力===================
                                             If nCnt > 1 Then
-                                                If Me.keiExcel(seihinExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
+                                                If Me.keiExcel(objExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
                                                     errProc("TegPRT-tgExcel", "取引先計の印刷に失敗しました。")
                                                 End If
                                                 xlmin = xlmin + 1
@@ -302,7 +302,7 @@ Partial Public Class frmTegPRT
                                 Next i
                                 If nCnt > 1 Then
                                     xlmin = xlmin + 1
-                                    If Me.keiExcel(seihinExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
+                                    If Me.keiExcel(objExcel.Worksheets("Sheet1"), bf, gk, xlmin) = False Then
                                         errProc("frmTegPRT-tgExcel", "取引先計の印刷に失敗しました。")
                                     End If
                                 End If
@@ -324,7 +324,7 @@ Partial Public Class frmTegPRT
                                 .Cells(xlmin, 7).Value = ")"
 
                                 'ページ設定
-                                If printSetup(seihinExcel.Worksheets("Sheet1"), "$1:$2") = False Then
+                                If printSetup(objExcel.Worksheets("Sheet1"), "$1:$2") = False Then
 
                                     errProc("frmTegPRT-mkExcel", "ﾍﾟｰｼﾞ設定に失敗しました。")
                                 End If
@@ -345,16 +345,16 @@ Partial Public Class frmTegPRT
         Catch ex As Exception
             ' Throw rethrows the exception with its original stack trace. Finally still
             ' releases Excel.
-            If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) AndAlso Not seihinExcel.Visible Then
-                seihinExcel.Quit()
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) AndAlso Not objExcel.Visible Then
+                objExcel.Quit()
             End If
             Throw
         Finally
-            If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) Then
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then
                 ' Drops this process's reference to the Excel application object.
-                If System.Runtime.InteropServices.Marshal.IsComObject(seihinExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(seihinExcel)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             End If
-            seihinExcel = Nothing
+            objExcel = Nothing
             ' Forces a collection so COM wrappers that are no longer referenced can be
             ' reclaimed.
             GC.Collect()

@@ -10,7 +10,7 @@ Partial Public Class frmZaikoMei
     Private Function zaikoMeiExcel_Ido(ByVal inpDate As String, ByRef zaikoArrayList As System.Collections.ArrayList) As Boolean
 
         Dim excelApp As Object = New Object
-        Dim bSheet As String = Nothing
+        Dim strSQL As String = Nothing
         Dim idoArrayList As New System.Collections.ArrayList
         Dim forCount As Integer = 0
         Dim forCount2 As Long = 0
@@ -44,22 +44,22 @@ Partial Public Class frmZaikoMei
                     forShouhinsortType = 2
                 End If
 
-                bSheet = "select * from FS50 where FS50040 between "
-                bSheet += "'" & u_day.startDay & "'"
-                bSheet += " and '" & u_day.endDay & "'"
+                strSQL = "select * from FS50 where FS50040 between "
+                strSQL += "'" & u_day.startDay & "'"
+                strSQL += " and '" & u_day.endDay & "'"
                 ' Rows with FS50060 = 99 are excluded here and in both per-item queries, so the
                 ' existence check and the sheets see the same rows.
-                bSheet += " and FS50060 <> " & 99
+                strSQL += " and FS50060 <> " & 99
                 ' 全在庫？
                 If chkAll.Checked = False Then
                     ' Only the first 13 characters of each combo entry are used as the item range
                     ' bound, and single quotes are doubled for the SQL literal.
-                    bSheet += " and FS50120 between '" & VB.Trim(VB.Left(cmbStart.Text, 13)).Replace("'", "''") & "'"
-                    bSheet += " and '" & VB.Trim(VB.Left(cmbEnd.Text, 13)).Replace("'", "''") & "'"
+                    strSQL += " and FS50120 between '" & VB.Trim(VB.Left(cmbStart.Text, 13)).Replace("'", "''") & "'"
+                    strSQL += " and '" & VB.Trim(VB.Left(cmbEnd.Text, 13)).Replace("'", "''") & "'"
                 End If
 
                 ' When no row matches, Excel is never started and the function still returns True.
-                If FETCHCLS.existCheck(bSheet) = True Then
+                If FETCHCLS.existCheck(strSQL) = True Then
                     Cursor.Current = Cursors.WaitCursor
 
                     '相手先情報
@@ -91,33 +91,33 @@ Partial Public Class frmZaikoMei
                         For forCount = 0 To zaikoArrayList.Count - 1
 
                             ' 期間・在庫
-                            bSheet = Nothing
-                            bSheet = "select * from FS50 where FS50040 between '"
-                            bSheet += u_day.startDay & "'"
-                            bSheet += " and '" & u_day.endDay & "'"
-                            bSheet &= " and FS50120 = '" & Replace(CStr(zaikoArrayList.Item(forCount).zaiCode), "'", "''") & "'"
-                            bSheet += " and FS50060 <> " & 99
+                            strSQL = Nothing
+                            strSQL = "select * from FS50 where FS50040 between '"
+                            strSQL += u_day.startDay & "'"
+                            strSQL += " and '" & u_day.endDay & "'"
+                            strSQL &= " and FS50120 = '" & Replace(CStr(zaikoArrayList.Item(forCount).zaiCode), "'", "''") & "'"
+                            strSQL += " and FS50060 <> " & 99
                             ' Within one date, rows sort by FS50010 descending as text, so type 5
                             ' rows come before type 3 rows and type 3 rows before type 1 rows. The
                             ' running stock in column 11 follows this order.
-                            bSheet += " order by FS50040,FS50010 DESC,FS50050,FS50060"
+                            strSQL += " order by FS50040,FS50010 DESC,FS50050,FS50060"
 
                             ' 印刷
                             ' データ取得
-                            If daiPrint(zaikoArrayList, forCount) = True AndAlso FETCHCLS.fetchMei(bSheet, idoArrayList) = True Then
-                                bSheet = Nothing
-                                bSheet = "select * from FS50"
-                                bSheet += " where FS50060 <> " & 99
-                                bSheet = bSheet & " and FS50120 = '" & Replace(CStr(zaikoArrayList.Item(forCount).zaiCode), "'", "''") & "'"
-                                bSheet += " and FS50040 between '"
-                                bSheet += u_day.startDay & "'"
-                                bSheet += " and '" & u_day.endDay & "'"
-                                bSheet += " order by FS50040,FS50010 DESC"
+                            If daiPrint(zaikoArrayList, forCount) = True AndAlso FETCHCLS.fetchMei(strSQL, idoArrayList) = True Then
+                                strSQL = Nothing
+                                strSQL = "select * from FS50"
+                                strSQL += " where FS50060 <> " & 99
+                                strSQL = strSQL & " and FS50120 = '" & Replace(CStr(zaikoArrayList.Item(forCount).zaiCode), "'", "''") & "'"
+                                strSQL += " and FS50040 between '"
+                                strSQL += u_day.startDay & "'"
+                                strSQL += " and '" & u_day.endDay & "'"
+                                strSQL += " order by FS50040,FS50010 DESC"
 
                                 ' This query has only the date and FS50010 ordering. Its rows go
                                 ' to 入出庫明細売上原価添付, which fills miArrayList for the cost lookups
                                 ' below. A failure here returns False immediately.
-                                If 入出庫明細売上原価添付(zaikoArrayList, bSheet, miArrayList, forCount) = False Then Return False
+                                If 入出庫明細売上原価添付(zaikoArrayList, strSQL, miArrayList, forCount) = False Then Return False
 
                                 'Sheet
                                 If forSheetCount = 0 Then

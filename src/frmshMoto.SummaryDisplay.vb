@@ -333,13 +333,12 @@ Partial Public Class frmshMoto
         Dim lngCnt As Integer
         Dim lngCnt2 As Integer = 0
 
-        Dim HuellAL As New ArrayList
+        Dim tmpLst As New ArrayList
 
         Dim HdDy As FETCHCLS.kaiData
         Dim NaHdDy As FETCHCLS.kaiData
 
         Dim beforeCode As String = Nothing
-        Dim befreDate As String = Nothing
 
         Try
 
@@ -363,30 +362,30 @@ Partial Public Class frmshMoto
                         HdDy.kaiZeikub = FS10ArrayList.Item(lngCnt).kaiZeiKub
                         HdDy.kaiYaku = FS10ArrayList.Item(lngCnt).kaiYaku
                         HdDy.kaiDataCnt = FS10ArrayList.Item(lngCnt).kaiDataCnt
-                        HuellAL.Add(HdDy)
+                        tmpLst.Add(HdDy)
 
                     End If
 
                 Next
-                ' The copies are taken into HuellAL before this clear, because the caller's list
+                ' The copies are taken into tmpLst before this clear, because the caller's list
                 ' itself is refilled. Row N of shi_header then matches item N of FS10ArrayList.
                 FS10ArrayList.Clear() '//買掛管理情報配列クリア
 
-                For lngCnt = 0 To HuellAL.Count - 1
+                For lngCnt = 0 To tmpLst.Count - 1
 
                     NaHdDy = New FETCHCLS.kaiData
 
-                    NaHdDy.kaiCode = HuellAL.Item(lngCnt).kaiCode
-                    NaHdDy.kaiTanCode = HuellAL.Item(lngCnt).kaiTanCode
-                    NaHdDy.kaiName = HuellAL.Item(lngCnt).kaiName
-                    NaHdDy.kaizZan = HuellAL.Item(lngCnt).kaizZan
-                    NaHdDy.kaiNyu = HuellAL.Item(lngCnt).kaiNyu
-                    NaHdDy.kaiUri = HuellAL.Item(lngCnt).kaiUri
-                    NaHdDy.kaiUriZei = HuellAL.Item(lngCnt).kaiUriZei
-                    NaHdDy.kaiZei = HuellAL.Item(lngCnt).kaiZei
-                    NaHdDy.kaiZeikub = HuellAL.Item(lngCnt).kaiZeikub
-                    NaHdDy.kaiYaku = HuellAL.Item(lngCnt).kaiYaku
-                    NaHdDy.kaiDataCnt = HuellAL.Item(lngCnt).kaiDataCnt
+                    NaHdDy.kaiCode = tmpLst.Item(lngCnt).kaiCode
+                    NaHdDy.kaiTanCode = tmpLst.Item(lngCnt).kaiTanCode
+                    NaHdDy.kaiName = tmpLst.Item(lngCnt).kaiName
+                    NaHdDy.kaizZan = tmpLst.Item(lngCnt).kaizZan
+                    NaHdDy.kaiNyu = tmpLst.Item(lngCnt).kaiNyu
+                    NaHdDy.kaiUri = tmpLst.Item(lngCnt).kaiUri
+                    NaHdDy.kaiUriZei = tmpLst.Item(lngCnt).kaiUriZei
+                    NaHdDy.kaiZei = tmpLst.Item(lngCnt).kaiZei
+                    NaHdDy.kaiZeikub = tmpLst.Item(lngCnt).kaiZeikub
+                    NaHdDy.kaiYaku = tmpLst.Item(lngCnt).kaiYaku
+                    NaHdDy.kaiDataCnt = tmpLst.Item(lngCnt).kaiDataCnt
                     FS10ArrayList.Add(NaHdDy)
 
 

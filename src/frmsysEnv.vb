@@ -736,7 +736,7 @@ Public Class frmsysEnv
         Dim SQLbuf As String = Nothing
         Dim dateBuf As String
         Dim dateDim() As String
-        Dim MinData() As String
+        Dim dateParts() As String
         Dim minDim() As String
         Dim maxDim() As String
         Dim minDate As String = Nothing
@@ -752,19 +752,19 @@ Public Class frmsysEnv
         End If
         SQLbuf &= " and FS50260 <> " & "'" & "*" & "'"   '圧縮済みマーク
         SQLbuf &= " order by FS50040"
-        MinData = New String() {}
+        dateParts = New String() {}
         Try
             ' The result is split on ";" into a first and a second date. The part before the first
             ' sMark in each is joined with the zero-padded FC00240K and FC00280Z. With no slips
             ' the fetch throws and the list stays empty.
             dateBuf = FETCHCLS.fetchMeiStartEnd(SQLbuf)
             dateDim = Split(dateBuf, ";")
-            MinData = Split(dateDim(0), sMark)
-            minDate = MinData(0) & sMark
+            dateParts = Split(dateDim(0), sMark)
+            minDate = dateParts(0) & sMark
             minDate &= zeroAdd(FC00240K) & sMark
             minDate &= zeroAdd(FC00280Z)
-            MinData = Split(dateDim(1), sMark)
-            maxDate = MinData(0) & sMark
+            dateParts = Split(dateDim(1), sMark)
+            maxDate = dateParts(0) & sMark
             maxDate &= zeroAdd(FC00240K) & sMark
             maxDate &= zeroAdd(FC00280Z)
             ' The text comparison relies on both sides sharing the same zero-padded, year-first

@@ -160,7 +160,7 @@ Public Class frmyubinPrt
         End Try
     End Function
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
+    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
         Try
             '検索設定の再設定
             If reDateSet() = False Then
@@ -299,7 +299,7 @@ Public Class frmyubinPrt
         intFunc = Nothing
 
         Dim li As Integer = 0       '配列カウンタ
-        Dim retValue As String = Nothing
+        Dim strSQL As String = Nothing
         '出力データ配列(Listview型ダミー)
         Dim outPutData As New ListView
         Dim i As Long = 0           'カウンタ
@@ -311,10 +311,10 @@ Public Class frmyubinPrt
                 ' The handler is detached while items are rebuilt, so adding rows does not run
                 ' flagSet once per item.
                 RemoveHandler yubinView.ItemChecked, AddressOf yubinView_ItemChecked
-                retValue = "select * from FT10 order by FT10010"
+                strSQL = "select * from FT10 order by FT10010"
                 FT10ArrayList.Clear()
                 FT10IndexArray.Clear()
-                If FETCHCLS.fetchFT10(retValue, FT10ArrayList) = True Then
+                If FETCHCLS.fetchFT10(strSQL, FT10ArrayList) = True Then
                     'インデックス番号格納
                     For i = 0 To FT10ArrayList.Count - 1
                         ' FT10IndexArray(i) holds the key of FT10ArrayList(i), so IndexOf on a key
