@@ -351,10 +351,8 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchMeiStartEnd(ByVal strSQL As String) As String
         Dim strOneData As String = Nothing
-        Dim dbOpened As Boolean = False
         Try
             Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
-            dbOpened = True
             rs = Db.OpenRecordset(strSQL)
             ' There is no empty check, so a query with no rows raises a DAO error here, which goes
             ' to the caller.
@@ -369,13 +367,7 @@ Partial Public Class FETCHCLS
 
             Return strOneData
         Catch ex As System.Exception
-            If dbOpened Then
-                dbOpened = False
-                Try
-                    Db.Close()
-                Catch
-                End Try
-            End If
+            closeOpenDb()
             Throw
         End Try
     End Function

@@ -330,14 +330,7 @@ Partial Public Class FETCHCLS
             UnSetClass(Db)
             Return True
         Catch ex As Exception
-            Try
-                If Not rs Is Nothing Then rs.Close()
-            Catch
-            End Try
-            Try
-                If Not Db Is Nothing Then Db.Close()
-            Catch
-            End Try
+            closeOpenDb()
             Throw
         Finally
             Cursor.Current = Cursors.Default
