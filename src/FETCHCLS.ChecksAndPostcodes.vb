@@ -26,7 +26,7 @@ Partial Public Class FETCHCLS
             Dim strNG() As String = New String() {":", "\", "/", "?", "*", "[", "]"}
 
             strSQL = "select * from FS30"
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             ' Only the first FS30 row is examined; with no rows the result stays True.
             If rs.RecordCount <> 0 Then
@@ -66,7 +66,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
 
             ' RecordCount reflects only rows visited so far, so it serves here as an emptiness
@@ -102,7 +102,7 @@ Partial Public Class FETCHCLS
         Dim i As Integer = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
 
             If rs.RecordCount <> 0 Then
@@ -153,7 +153,7 @@ Partial Public Class FETCHCLS
         'テーブル名を指定する
         'テーブルが存在しないときFalse
 
-        Dim dbChk As DAO.Database = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+        Dim dbChk As DAO.Database = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
         Dim tb As DAO.TableDef = New DAO.TableDef
 
         Try
@@ -188,7 +188,7 @@ Partial Public Class FETCHCLS
     Public Shared Function FS50Typ() As Boolean
         Dim i As Integer = 0
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset("FS50", RecordsetTypeEnum.dbOpenDynaset)
             ' If FS50 has no FS50180 column, the loop ends without assigning and the result
             ' stays False, the same as for Single.
@@ -226,7 +226,7 @@ Partial Public Class FETCHCLS
         Dim qdZip As DAO.QueryDef
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             ' The zip code is bound as a parameter rather than concatenated into the SQL text.
             strSQL = "PARAMETERS pZipCode Text; select * from ziptb where zipcode = pZipCode"
 
@@ -279,7 +279,7 @@ Partial Public Class FETCHCLS
         Dim bolRtn As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             ' The query must return a column named strName.
             rs = Db.OpenRecordset(strSQL)
@@ -322,7 +322,7 @@ Partial Public Class FETCHCLS
         Dim zipRow As zipData
         Dim bolRtn As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             ' The query must return zipCode, kenName, shiname and choName.
             rs = Db.OpenRecordset(strSQL)
@@ -372,7 +372,7 @@ Partial Public Class FETCHCLS
 
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             Call DbEngine.BeginTrans()
 
@@ -428,7 +428,7 @@ Partial Public Class FETCHCLS
         Dim strTEKI As String = Nothing
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             'B20
             rs = Db.OpenRecordset(strExistSQL)

@@ -12,7 +12,7 @@ Partial Public Class FETCHCLS
         Try
 
             strSQL = "select* from FS41 order by FS41010"
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             FS41ArrayList.Clear()
             ' A DAO RecordCount of 0 on a fresh recordset means no rows. Otherwise it may count
@@ -68,7 +68,7 @@ Partial Public Class FETCHCLS
         Dim strSQL As String = Nothing
         Try
             strSQL = "select* from FS40 order by FS40010"
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             FS40ArrayList.Clear()
             If rs.RecordCount <> 0 Then
@@ -126,7 +126,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS50ArrayList.Clear()
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 Dim oToolStripPrg As ToolStripProgressBar = MellaVex.ToolStripPrgBar
@@ -227,7 +227,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS50ArrayList.Clear()
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
 
@@ -293,7 +293,7 @@ Partial Public Class FETCHCLS
         Dim arr() As String = New String() {}
         Try
             arr = Split(strSQL, ";")
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(arr(0))
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -327,7 +327,7 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function fetchMeiDate(ByVal strSQL As String, ByRef strfirstDay As String) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -352,7 +352,7 @@ Partial Public Class FETCHCLS
     Public Shared Function fetchMeiStartEnd(ByVal strSQL As String) As String
         Dim strOneData As String = Nothing
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             ' There is no empty check, so a query with no rows raises a DAO error here, which goes
             ' to the caller.
@@ -379,7 +379,7 @@ Partial Public Class FETCHCLS
         Dim RcCNT As Long = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 ' Without MoveLast, RecordCount could report only the rows read so far.
@@ -413,7 +413,7 @@ Partial Public Class FETCHCLS
     '-------------------------------------------------------------------------------
     Public Shared Function fetchFZ60(ByVal strSQL As String, ByRef FZ60ArrayList As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             FZ60ArrayList.Clear()
             If rs.RecordCount <> 0 Then

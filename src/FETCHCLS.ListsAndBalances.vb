@@ -11,7 +11,7 @@ Partial Public Class FETCHCLS
                                ByRef FS10ArrayList As ArrayList) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -60,7 +60,7 @@ Partial Public Class FETCHCLS
         ' Same pattern as shiireSet for customers. The query must also return FS10040, FS10080,
         ' FS10090, FS10100, FS10150, FS10160 and FS10170.
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -117,7 +117,7 @@ Partial Public Class FETCHCLS
                                    ByRef FS30ArrayList As ArrayList) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -158,7 +158,7 @@ Partial Public Class FETCHCLS
 
         ' Loads staff from FS41. The query must return FS41010 and FS41030.
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -200,7 +200,7 @@ Partial Public Class FETCHCLS
         ' intSw selects which FS50 column becomes tanMCode: 1 takes FS50070, any other value takes
         ' FS50120. FS50080 is read in both cases, so the query must return all three columns.
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -246,7 +246,7 @@ Partial Public Class FETCHCLS
         ' The query must alias its columns as "code" and "name", because those are the field names
         ' read here.
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -287,7 +287,7 @@ Partial Public Class FETCHCLS
         ' list.
         Dim ix As Integer = 0
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -333,7 +333,7 @@ Partial Public Class FETCHCLS
                                ByRef trZanR As ArrayList) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -385,7 +385,7 @@ Partial Public Class FETCHCLS
         ' The query must return shimeCode, shimeDay, shimeDate and shimeZan. Every one of these
         ' fields is read, so leaving any of them out of the query fails at run time.
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -434,7 +434,7 @@ Partial Public Class FETCHCLS
     Public Shared Function tranExist(ByVal strSQL As String) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -464,7 +464,7 @@ Partial Public Class FETCHCLS
     Public Shared Function tbDataCnt(ByVal strSQL As String) As Long
         Dim lngCnt As Long = 0
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -492,7 +492,7 @@ Partial Public Class FETCHCLS
         Dim strSQL As String = Nothing
         Try
             strSQL = "select LIMIT_Z from MDBLOCK"
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -520,7 +520,7 @@ Partial Public Class FETCHCLS
         Try
             Dim ix As Integer = 0
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -558,7 +558,7 @@ Partial Public Class FETCHCLS
         Try
             Dim ix As Integer = 0
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -597,7 +597,7 @@ Partial Public Class FETCHCLS
                                         ByRef toriArrayList As ArrayList) As Boolean
         Dim strSQLx As String = Nothing
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 

@@ -20,7 +20,7 @@ Partial Public Class FETCHCLS
             FS10ArrayList.Clear()                                 'ArrayListを初期化する
             ' The two False arguments open the file shared rather than exclusive, and not
             ' read-only. The connect string supplies the database password.
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             ' RecordCount is used only to test for empty or not. For a query recordset it need not
             ' give the full row count until the last record has been visited.
@@ -100,7 +100,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS30ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -160,7 +160,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS40ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -209,7 +209,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS41ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -259,7 +259,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS411ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -311,7 +311,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS42ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -360,7 +360,7 @@ Partial Public Class FETCHCLS
             ' FT47 and FS47 are read with the same column layout under different prefixes.
             ' fetchxyLaf reads either one, chosen by fetchSw.
             FT47ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -412,7 +412,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS47ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -493,7 +493,7 @@ Partial Public Class FETCHCLS
             End If
 
             xyLaf.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             ' True here means the query returned rows, not that any of them passed the stock
             ' filter, so the list may still be empty.
@@ -568,7 +568,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS48ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -616,7 +616,7 @@ Partial Public Class FETCHCLS
         Try
 
             FS49ArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする
@@ -663,7 +663,7 @@ Partial Public Class FETCHCLS
         Try
 
             BANKArrayList.Clear()                                 'ArrayListを初期化する
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")  'データベースオープン
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())  'データベースオープン
             rs = Db.OpenRecordset(strSQL)               'レコードセットオープン
             If rs.RecordCount <> 0 Then                   '取得データが存在する場合
                 Cursor.Current = Cursors.WaitCursor     'カーソルを砂時計にする

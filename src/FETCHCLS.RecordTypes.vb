@@ -14,7 +14,7 @@ Partial Public Class FETCHCLS
 
             ' The second argument opens the database shared rather than exclusive. The third opens
             ' it read-write.
-            Db = DbEngine.OpenDatabase(strPathName, False, False, ";pwd=DB_PASSWORD_PLACEHOLDER")
+            Db = DbEngine.OpenDatabase(strPathName, False, False, ";pwd=" & GetPassWord())
 
             'SQL実行
             rs = Db.OpenRecordset(strSQL)
@@ -115,7 +115,7 @@ Partial Public Class FETCHCLS
             取引先Array.Clear()
 
             'データベース
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=DB_PASSWORD_PLACEHOLDER")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             'SQL実行
             rs = Db.OpenRecordset(strSQL)

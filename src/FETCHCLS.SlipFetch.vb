@@ -20,7 +20,7 @@ Partial Public Class FETCHCLS
         strSQLCD = vbNullString
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             Cursor.Current = Cursors.WaitCursor
             toriArrayList.Clear()
             ' A value of 1 or less takes the customer tables (FT10 and FS41). Any other value
@@ -270,7 +270,7 @@ Partial Public Class FETCHCLS
             Else
                 SQL = "select FD00050 as DenNo from FD00 where FD00010 = '1';"
             End If
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(SQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -311,7 +311,7 @@ Partial Public Class FETCHCLS
         Dim cnt As Integer = 0
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             ' strSQL must hold two statements split on ";": first an action query run inside the
             ' transaction, then a select returning a column named denNo. Neither statement may
             ' contain ";" itself, and with no ";" at all SQL(1) raises, so the function returns 0.
@@ -360,7 +360,7 @@ Partial Public Class FETCHCLS
         Try
             ' The list is cleared first, so an empty result leaves it empty and returns False.
             FT10ArrayList.Clear()
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 ' The wait cursor is shown only when there are rows to copy. Finally restores it

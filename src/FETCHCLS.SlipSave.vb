@@ -46,7 +46,7 @@ Partial Public Class FETCHCLS
 
         Try
 
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             ' Built before the warning dialog but run after it. CLng throws on a non-numeric slip
             ' number, and the exception reaches the caller.

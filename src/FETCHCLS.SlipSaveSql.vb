@@ -306,7 +306,7 @@ End Function
             objFSO = New Scripting.FileSystemObject
             ' TristateFalse opens the file as ANSI text.
             objTStream = objFSO.OpenTextFile(GetAppPath() & "\KEN_ALL.CSV", Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             DbEngine.BeginTrans()
             flg = "create table ziptb(zipcode text(50) not null,"
             flg = flg & "kenname text(50) not null,"
@@ -450,7 +450,7 @@ End Function
         Dim strSQLArray() As String = New String() {}
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             strSQLArray = Split(strSQL, ";")
             For lngCnt = LBound(strSQLArray) To UBound(strSQLArray)
                 rs = Db.OpenRecordset(strSQLArray(lngCnt))
@@ -480,7 +480,7 @@ End Function
         ' select FS50040.
         Dim strBKdata As String = Nothing
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=<DB_PASSWORD>")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveLast()

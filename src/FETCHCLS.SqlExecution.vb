@@ -15,7 +15,7 @@ Partial Public Class FETCHCLS
         Dim i As Integer = 0
         If String.IsNullOrEmpty(strSQL) Then Return True
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             Call DbEngine.BeginTrans()
             strSQLs = Split(strSQL, ";")
             Try
@@ -53,7 +53,7 @@ Partial Public Class FETCHCLS
     Public Shared Function NameSet(ByVal strSQL As String) As String
         Dim strName As String = ""
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 strName = rs.Fields("itemName").Value
@@ -75,7 +75,7 @@ Partial Public Class FETCHCLS
     ''' <param name="strPath">データベースのフォルダ</param>
     Public Shared Function mdbOpt(ByVal strPath As String) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(filePathName(strPath, "hk.mdb"), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(filePathName(strPath, "hk.mdb"), False, False, ";pwd=" & GetPassWord())
             Db.Execute("vacuum")
             Db.Close()
             Call UnSetClass(Db)

@@ -300,7 +300,7 @@ Partial Public Class FETCHCLS
                                   ) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -344,7 +344,7 @@ Partial Public Class FETCHCLS
                                       ) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -388,7 +388,7 @@ Partial Public Class FETCHCLS
                                        , Optional ByVal blnNyu As Boolean = False) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -452,7 +452,7 @@ Partial Public Class FETCHCLS
                                       ) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
             'リストのクリア
@@ -512,7 +512,7 @@ Partial Public Class FETCHCLS
                                    ) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 
@@ -569,7 +569,7 @@ Partial Public Class FETCHCLS
                                     ) As Boolean
 
         Try
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
 
             rs = Db.OpenRecordset(strSQL)
 

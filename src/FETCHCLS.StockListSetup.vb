@@ -15,7 +15,7 @@ Partial Public Class FETCHCLS
     Public Shared Function zaikoSet(ByVal strSQL As String, ByRef zaikoArrayList As ArrayList) As Boolean
         Try
             zaikoArrayList.Clear()
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
@@ -76,7 +76,7 @@ Partial Public Class FETCHCLS
             Dim strNG() As String = New String() {":", "\", "/", "?", "*", "[", "]"}
 
             strSQL = "select * from FS30"
-            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=YOUR_DB_PASSWORD")
+            Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()

@@ -22,9 +22,9 @@ Partial Public Class FETCHCLS
     ''' </summary>
     Public Shared Function dbCreate() As Boolean
         Try
-            ' The pwd set here at creation is the one every OpenDatabase call in this class
-            ' passes, so the two must be changed together.
-            DbEngine.CreateDatabase(DBNAME, ";LANGID=0x0411;CP=932;COUNTRY=0;pwd=DB_PASSWORD_PLACEHOLDER")
+            ' The pwd set here at creation is the ini's PASS_WORD (GetPassWord), which every
+            ' OpenDatabase call in this class passes too.
+            DbEngine.CreateDatabase(DBNAME, ";LANGID=0x0411;CP=932;COUNTRY=0;pwd=" & GetPassWord())
             UnSetClass(DbEngine)
             ' Forces released COM wrappers to be collected and finalized now rather than at some
             ' later point.
@@ -106,7 +106,7 @@ Partial Public Class FETCHCLS
     Public Shared Function initDataSet() As Boolean
         Try
             Dim strSQL As String = Nothing
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD_PLACEHOLDER")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             strSQL = "select * from FC00 where FC00010 = '1'"
             rs = Db.OpenRecordset(strSQL)
             ' A DAO RecordCount is not the full count until MoveLast, but it is 0 only for an
@@ -182,7 +182,7 @@ Partial Public Class FETCHCLS
         Try
             Dim strSQL As String = Nothing
             strSQL = "select * from FC00 where FC00010 = '1'"
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD_PLACEHOLDER")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
             ' With no company row, FC00Typ is left as the caller passed it and False is returned.
             If rs.RecordCount = 0 Then
@@ -243,7 +243,7 @@ Partial Public Class FETCHCLS
                                , ByVal strCode As String _
                                , ByRef xyLafArray As ArrayList) As Boolean
         Try
-            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=DB_PASSWORD_PLACEHOLDER")
+            Db = DbEngine.OpenDatabase(DBNAME, False, False, ";pwd=" & GetPassWord())
             ' The caller builds this whole query, and it must return every FS30 column read below.
             rs = Db.OpenRecordset(strSQL)
             ' Cleared before the emptiness check, so an empty result leaves an empty list, not the
