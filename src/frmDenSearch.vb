@@ -385,15 +385,17 @@ Public Class frmDenSearch
         Dim denHeaderArrayList As New ArrayList                                         '伝票データ取得用配列
         Dim ToriArrayList As New ArrayList                                              '取引先データ取得用配列
         Dim strResult As String = Nothing                                               'メソッド戻値
+        Dim lstBox As ListBox = If(selPage.SelectedIndex = 0, dlist, tklist)             '表示中のリストボックス
 
         Try
             ' Toggling the copy box with a row selected reloads that slip. Disp1Sub then assigns a
             ' new number when the box is checked, or restores the stored one when it is unchecked.
-            If dlist.SelectedIndex <> -1 Then
+            ' getMei sorts and filters by the page shown, so the row is taken from that page's list.
+            If lstBox.SelectedIndex <> -1 Then
                 '伝票データ取得
                 If getMei(denHeaderArrayList, ToriArrayList) Then
                     'リストボックスKeyによる伝票読込
-                    strResult = DispMain(denHeaderArrayList.Item(dlist.SelectedIndex).den050)
+                    strResult = DispMain(denHeaderArrayList.Item(lstBox.SelectedIndex).den050)
                     If strResult <> Nothing Then MsgBox(strResult, MsgBoxStyle.Exclamation, "ARTeMiS")
                 End If
             End If

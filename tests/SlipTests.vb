@@ -302,6 +302,17 @@ Public Class SlipTests
             Assert.That(CLng(f.txtDenNo.Text), [Is].EqualTo(3))
             Save(f)
             Assert.That(Rows("select FS50050,FS50120,FS50180 from FS50 where FS50060 = 1 order by FS50050"), [Is].EqualTo({"1|P001|1", "2|P002|2", "3|P002|2"}))
+            ' 伝票複写 on the 取引先 page copies the row selected in that page's list
+            Tool(f, "検索").PerformClick()
+            Ui.Pump(50)
+            s = App.Forms.frmDenSearch
+            s.dlist.SelectedIndex = 2
+            s.selPage.SelectedIndex = 1
+            s.tklist.SelectedIndex = 0
+            Ui.Pump(30)
+            Raise(s.chkCopy, "OnClick", EventArgs.Empty)
+            Assert.That(CLng(f.txtDenNo.Text) & ":" & f.uriPage.Controls("uriSyCode1").Text, [Is].EqualTo("4:P001"))
+            Key(s.tklist, Keys.Enter)
         End Using
     End Sub
 
