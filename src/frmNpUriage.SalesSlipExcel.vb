@@ -143,13 +143,13 @@ Partial Public Class frmNpUriage
 next_:
 
                             ' Tax lines are not written as rows. They only add to the slip tax and
-                            ' to the grand tax total.
+                            ' to the grand tax total, and subtract when FS50020R is not "1".
                             If isZei(FS50ArrayList.Item(FT10060RNum).FS50120R) = True Then
                                 If FS50ArrayList.Item(FT10060RNum).FS50020R = "1" Then
                                     unZei2 = unZei2 + FS50ArrayList.Item(FT10060RNum).FS50200R
                                     unAll = unAll + FS50ArrayList.Item(FT10060RNum).FS50200R
                                 Else
-                                    unZei2 = unZei2 + FS50ArrayList.Item(FT10060RNum).FS50200R
+                                    unZei2 = unZei2 - FS50ArrayList.Item(FT10060RNum).FS50200R
                                     unAll = unAll - FS50ArrayList.Item(FT10060RNum).FS50200R
 
                                 End If

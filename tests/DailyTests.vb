@@ -262,6 +262,23 @@ Public Class DailyTests
         End Using
     End Sub
 
+    ''' <summary>売上伝票 Excel: a 返品 slip's tax comes off its subtotal, as its lines do.</summary>
+    <Test>
+    Public Sub UriageSlipExcelTakesAReturnSlipsTaxOff()
+        Seed()
+        Row("1", "2", 11, 2, 2, "C02", "zeicode", "消費税", 50, tanto:="002")
+        Using dlg As New Dialogs(DialogResult.Yes)
+            Dim f = OpenFromMenu("売上日報", Function() App.Forms.frmNpUriage)
+            ClickTab(f.NpPage, 1)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10) : SetDate(f.cmbToNen, f.cmbToMonth, f.cmbtoDay, 12)
+            Tool(f.ToolStrip, "検索")
+            Dim since = DateTime.Now
+            Tool(f.ToolStrip, "エクセル")
+            Assert.That(Sheet(since), Does.Contain("(伝票No2計" & vbTab & "税" & vbTab & "-50" & vbTab & vbTab & "-550" & vbTab & "-150"))
+            f.Close()
+        End Using
+    End Sub
+
     <Test>
     Public Sub UriagePrintOfTheMonitorAndPreviewOfTheCategoryReport()
         Seed()
