@@ -280,6 +280,10 @@ Exit_Proc:
                 Return True
             End If
 
+            ' A search that finds nothing leaves an empty list and no output.
+            pickView.Items.Clear()
+            toolStripDropDownPrint.Enabled = False
+            toolStripItemExcel.Enabled = False
             dataDisp = GetDispData()
             If dataDisp Then
 

@@ -342,6 +342,14 @@ Public Class DailyTests
             Tool(f.ToolStrip, "検索")
             Assert.That(Rows(f.pickView), [Is].EqualTo({"C01|得意先A|P01|商品1|2|個|A1|午前着", "||P02|商品2|1|個|B2", "C02|得意先B|P02|商品2|3|個|B2| "}))
             Assert.That(dlg.Shown, [Is].Empty)
+            Dim outputs = Function() f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled)
+            ' a day without sales after one with sales: nothing listed or put out
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 13)
+            Tool(f.ToolStrip, "検索")
+            Assert.That(f.pickView.Items.Count, [Is].EqualTo(0))
+            Assert.That(outputs(), [Is].All.False)
+            SetDate(f.cmbNen, f.cmbMonth, f.cmbDay, 10)
+            Tool(f.ToolStrip, "検索")
             ' a reversed customer range: the message, and nothing listed or put out
             GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.chkAll, {EventArgs.Empty})
             f.cmbStart.SelectedIndex = 1
@@ -349,7 +357,7 @@ Public Class DailyTests
             Tool(f.ToolStrip, "検索")
             Assert.That(dlg.Text, Does.Contain("開始・終了コード選択に誤りがあります"))
             Assert.That(f.pickView.Items.Count, [Is].EqualTo(0))
-            Assert.That(f.ToolStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text.StartsWith("印刷") Or i.Text.StartsWith("エクセル")).Select(Function(i) i.Enabled), [Is].All.False)
+            Assert.That(outputs(), [Is].All.False)
             f.Close()
         End Using
     End Sub
