@@ -255,9 +255,9 @@ Partial Public Class frmSeikyu
 
                 myBook.Visible = True
                 myBook = Nothing
+                objExcel.Application.DisplayAlerts = True
             End If
 
-            objExcel.Application.DisplayAlerts = True
             SeikyuReiExcel = True
         Catch ex As Exception
             ' The exception is rethrown unchanged. The Finally block still releases the Excel

@@ -287,6 +287,27 @@ Public Class SalesTests
         End Using
     End Sub
 
+    ''' <summary>例外請求書: when the listed customers no longer bill per slip, Excel makes nothing and the program goes on.</summary>
+    <Test>
+    Public Sub Seikyu_ExceptionInvoiceExcelAfterTheCustomersChanged_MakesNothing()
+        Seed()
+        Using d = YesToAll()
+            Dim f = Open(App.Forms.frmSeikyu)
+            f.seiPage.SelectedIndex = 3
+            f.cmbRNen.Text = "2025" : f.cmbRMonth.Text = "11" : f.cmbRDay.Text = "05"
+            Tool(f, "検索").PerformClick()
+            Assert.That(Rows(f.sei_r_header)(0), Does.StartWith("C002|緑川商事"))
+            f.sei_r_header.Items(0).Checked = True
+            ' 取引先設定 sets C002 to 請求 meanwhile
+            TestDb.Exec("update FT10 set FT10160 = '2' where FT10010 = 'C002'")
+            Dim since = DateTime.Now
+            Tool(f, "エクセル").PerformClick()
+            Ui.Pump(50)
+            Assert.That(IO.Directory.GetFiles(OutputFolder.Folder, "*.tsv").Where(Function(x) IO.File.GetLastWriteTime(x) >= since), [Is].Empty)
+            f.Close()
+        End Using
+    End Sub
+
     ''' <summary>入金予定表: 入金予定日順 puts the customers in the order of their payment dates.</summary>
     <Test>
     Public Sub Seikyu_ReceiptSchedule_SortsByPaymentDate()
