@@ -18,6 +18,7 @@ Partial Public Class FETCHCLS
         Dim strTmp As String
         Dim strSQL As String = Nothing
         Dim strW As String = Nothing
+        Dim names As New ArrayList
 
         Try
             chkSyName = True
@@ -28,17 +29,24 @@ Partial Public Class FETCHCLS
             strSQL = "select * from FS30"
             Db = DbEngine.OpenDatabase(DBNAME(), False, False, ";pwd=" & GetPassWord())
             rs = Db.OpenRecordset(strSQL)
-            ' Only the first FS30 row is examined; with no rows the result stays True.
+            ' Every FS30 row is examined, as in chkSyCode; with no rows the result stays True.
             If rs.RecordCount <> 0 Then
                 rs.MoveFirst()
 
-                For Each strTmp In strNG
-                    ' CStr on a Null field throws, and the Catch rethrows it to the caller.
-                    If InStr(CStr(rs.Fields("FS30030").Value), strTmp) > 0 Then
-                        chkSyName = False
-                        Exit For
-                    End If
-                Next strTmp
+                Do Until rs.EOF Or chkSyName = False
+                    strW = CStr(rs.Fields("FS30030").Value)
+                    For Each strTmp In strNG
+                        ' CStr on a Null field throws, and the Catch rethrows it to the caller.
+                        If InStr(strW, strTmp) > 0 Then
+                            chkSyName = False
+                            Exit For
+                        End If
+                    Next strTmp
+                    ' A sheet name has at most 31 characters and names one sheet only.
+                    If Len(strW) > 31 Or names.Contains(UCase(strW)) Then chkSyName = False
+                    names.Add(UCase(strW))
+                    rs.MoveNext()
+                Loop
             End If
 
             rs.Close()

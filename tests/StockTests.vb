@@ -175,7 +175,7 @@ Public Class StockTests
         Seed()
         AprilCounted()
         Dim since = DateTime.Now.AddSeconds(-1)
-        Using dlg As New Dialogs(DialogResult.Yes)
+        Using dlg As New Dialogs(DialogResult.Yes, DialogResult.Yes)
             Dim f = Open(App.Forms.frmZaikoMei)
             SetMonth(f.cmbNen, f.cmbMonth, "2024", "05")
             Tool(f, "検索").PerformClick()
@@ -196,7 +196,12 @@ Public Class StockTests
             Dim lines = File.ReadAllLines(sheet.FullName, Encoding.UTF8)
             Assert.That(lines(4), [Is].EqualTo("2024/05/08" & vbTab & "3" & vbTab & "仕入" & vbTab & vbTab & "10" & vbTab & vbTab & "24" & vbTab & "備考3"))
             Assert.That(lines(6), Does.Contain("【次月繰越】").And.Contain(vbTab & "16" & vbTab).And.Contain("1,600)"))
-            Assert.That(dlg.Shown.Count, [Is].EqualTo(1), dlg.Text)
+            ' a name too long for a sheet on a later product row: the sheets take the codes too
+            TestDb.Exec("update FS30 set FS30030 = '商品A' where FS30010 = 'A001';update FS30 set FS30030 = '" & New String("長"c, 32) & "' where FS30010 = 'B002'")
+            since = DateTime.Now
+            Tool(f, "エクセル").PerformClick()
+            Assert.That(New DirectoryInfo(Path.Combine(FETCHCLS.GetAppPath(), "output")).GetFiles("A001_*.tsv").Where(Function(x) x.LastWriteTime >= since).Count(), [Is].EqualTo(1))
+            Assert.That(dlg.Shown.Count, [Is].EqualTo(2), dlg.Text)
             f.Close()
         End Using
     End Sub
