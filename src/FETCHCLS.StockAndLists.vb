@@ -83,9 +83,9 @@ Partial Public Class FETCHCLS
                         End If
                     End If
                 Next
-                ' When no date had a positive total, num still holds the last total tried, so
-                ' zaikoArrayList is left untouched and False is returned.
-                If num <= 0 Then
+                ' When no date was accepted, zaikoArrayList is left untouched and False is
+                ' returned.
+                If Not blnReturn Then
                     Exit Try
                 End If
                 Cursor.Current = Cursors.WaitCursor
