@@ -227,12 +227,13 @@ Partial Public Class FETCHCLS
                 strSQL = strSQL & " where FZ60010 < '" & Replace(inpDate, "'", "''") & "'"
 
                 strSQL = strSQL & " and FZ60020 = '" & Replace(syCode, "'", "''") & "'"
+                strSQL = strSQL & " order by FZ60010"
                 blnReturn = fetchFZ60(strSQL, FZ60ArrayList)
             Else
                 '--------------------------------------------
                 '過去の棚残を読みこみ
                 '--------------------------------------------
-                strSQL = "select * from FZ60 where FZ60020 = '" & Replace(syCode, "'", "''") & "'"
+                strSQL = "select * from FZ60 where FZ60020 = '" & Replace(syCode, "'", "''") & "' order by FZ60010"
                 Dim Ind As Long
                 Ind = 0
                 If fetchFZ60(strSQL, FZ60GArrayList) = True Then
