@@ -344,7 +344,7 @@ Partial Module COMMONMDL
             ''ﾊﾞｲﾄ配列から文字列に変換する
             str = encShiftJIS.GetString(byteChank)
             ''ｶｯﾄした後の長さ
-            rsltStart = Encoding.GetEncoding("Shift_JIS").GetByteCount(str) - intStart + 1
+            rsltStart = Encoding.GetEncoding("Shift_JIS").GetByteCount(str)
             If Asc(Right(str, 1)) = 0 Then
                 '全角文字の途中で切ってしまったため一文字多くなってしまったとき
                 '最後の一文字をカット
