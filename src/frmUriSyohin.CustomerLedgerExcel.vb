@@ -193,8 +193,15 @@ Partial Public Class frmUriSyohin
             Throw
         Finally
             ' This releases the COM reference so the Excel process is not held by this form.
-            ' GC.Collect clears any remaining wrappers.
-            If System.Runtime.InteropServices.Marshal.IsComObject(MyXL) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(MyXL)
+            ' GC.Collect clears any remaining wrappers. An Excel that was never shown (no
+            ' customer written, or an error) is quit.
+            If System.Runtime.InteropServices.Marshal.IsComObject(MyXL) Then
+                If MyXL.Visible = False Then
+                    MyXL.DisplayAlerts = False
+                    MyXL.Quit()
+                End If
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(MyXL)
+            End If
             MyXL = Nothing
             GC.Collect()
         End Try

@@ -214,8 +214,14 @@ Partial Public Class frmUriSyohin
         Finally
 
             ' Runs even after an exception, so the COM reference is released. A visible Excel
-            ' stays open for the user.
-            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)      ' 解放
+            ' stays open for the user; one never shown (no product written, or an error) is quit.
+            If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then
+                If objExcel.Visible = False Then
+                    objExcel.DisplayAlerts = False
+                    objExcel.Quit()
+                End If
+                Call System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)      ' 解放
+            End If
             objExcel = Nothing
             GC.Collect()
         End Try
